@@ -1,0 +1,770 @@
+namespace DraviVia
+{
+    using Microsoft.VisualBasic;
+    using Microsoft.VisualBasic.CompilerServices;
+    using System;
+    using System.Collections.Generic;
+    using System.Diagnostics;
+    using System.Linq;
+    using System.Net;
+    using System.Text.RegularExpressions;
+
+    internal sealed partial class Mod1
+    {
+        /// <summary>
+        /// Returns a boxed bool. The comparison is exact and case-sensitive, because the third
+        /// argument false selects a binary compare.
+        /// </summary>
+        public static object LocationManagerContains(string s)
+        {
+            locationMangerData[] lmDataArray = lmData;
+            int index = 0;
+            while (index < lmDataArray.Length)
+            {
+                locationMangerData mangerData = lmDataArray[index];
+                if (Operators.CompareString(mangerData.name, s, false) == 0)
+                {
+                    return true;
+                }
+                checked { index++; }
+            }
+            return false;
+        }
+
+        /// <summary>
+        /// Returns the boxed index of the first entry whose name matches exactly, or -1 if none
+        /// does. With duplicate names, later entries are never reached.
+        /// </summary>
+        public static object LocationManagerIndexOf(string s)
+        {
+            int num2 = 0;
+            locationMangerData[] lmDataArray = lmData;
+            int index = 0;
+            while (index < lmDataArray.Length)
+            {
+                locationMangerData mangerData = lmDataArray[index];
+                if (Operators.CompareString(mangerData.name, s, false) == 0)
+                {
+                    return num2;
+                }
+                checked { num2++; }
+                checked { index++; }
+            }
+            return -1;
+        }
+
+        /// <summary>
+        /// True only when the shown firmware number is strictly greater than ver. Text that is
+        /// still not numeric after cleanup, such as "n/a" or an empty label, gives false.
+        /// </summary>
+        public static object firmwareAbove(int ver)
+        {
+            string text1 = DraviVia.My.MyProject.Forms.frmMain.lbFirmwareVersion.Text;
+            // The bracketed markers and "n/a" are stripped so that only the number is left for
+            // IsNumeric.
+            text1 = text1.Replace("(O)", "");
+            text1 = text1.Replace("(N)", "");
+            text1 = text1.Replace("(Z)", "");
+            text1 = text1.Replace("(x)", "");
+            text1 = text1.Replace("n/a", "").Trim();
+            // A label containing "2 Port" has no usable number and is treated as level 92.
+            if (text1.Contains("2 Port"))
+            {
+                text1 = Conversions.ToString(92);
+            }
+            if (Versioned.IsNumeric(text1))
+            {
+                if (int.Parse(text1) > ver)
+                {
+                    return true;
+                }
+                return false;
+            }
+            return false;
+        }
+
+        /// <summary>
+        /// Each pass waits 1000 ms, so seconds is roughly the number of one-second attempts. Zero
+        /// or a negative value returns false without trying.
+        /// </summary>
+        public static bool poleVertex(int seconds)
+        {
+            int index = 0;
+            while (index < seconds)
+            {
+                // The flag is cleared before each sync so that only a connection seen in this pass
+                // counts.
+                overallConnected = false;
+                sync(true);
+                waitFor(0x3e8);
+                if (overallConnected)
+                {
+                    return true;
+                }
+                checked { index++; }
+            }
+            return false;
+        }
+
+        /// <summary>
+        /// Each byte becomes two hex digits and the bytes are joined by dashes. For example, {0x0A,
+        /// 0xFF} gives "0A-FF". An empty array gives "".
+        /// </summary>
+        public static string macToString(byte[] mac)
+        {
+            string str2 = "";
+            string str3 = "";
+            int num = checked(mac.Length - 1);
+            for (int i = 0; i <= num; i = checked(i + 1))
+            {
+                str3 = Conversion.Hex(mac[i]);
+                if (str3.Length == 1)
+                {
+                    str3 = "0" + str3;
+                }
+                if (i == 0)
+                {
+                    str2 = str3;
+                }
+                else
+                {
+                    str2 = str2 + "-" + str3;
+                }
+            }
+            return str2;
+        }
+
+        /// <summary>
+        /// Returns the first address the host resolves to. That address may belong to any adapter
+        /// or family.
+        /// </summary>
+        public static object getMyIP()
+        {
+            string host = Dns.GetHostName();
+            return Dns.GetHostByName(host).AddressList[0].ToString();
+        }
+
+        /// <summary>
+        /// 0x7b2 is 1970, so this counts seconds since the Unix epoch using local wall-clock time.
+        /// It differs from the GMT variant by the local offset. The checked cast throws once the
+        /// count passes int.MaxValue.
+        /// </summary>
+        public static int getEpocSeconds() =>
+            checked((int)Math.Round((DateTime.Now - new DateTime(0x7b2, 1, 1, 0, 0, 0, 0)).TotalSeconds));
+
+        public static int getEpocSecondsGMT() =>
+            checked((int)Math.Round((DateTime.UtcNow - new DateTime(0x7b2, 1, 1, 0, 0, 0, 0)).TotalSeconds));
+
+        /// <summary>
+        /// An enabled Set button means that section has an edit not yet sent. The result lists
+        /// those sections separated by "\r", or "none" if there are none.
+        /// </summary>
+        public static string checkForChanges()
+        {
+            string str = "";
+            if (DraviVia.My.MyProject.Forms.frmMain.btSetUnitNumber.Enabled)
+            {
+                str += "  - Unit Number\r";
+            }
+            if (DraviVia.My.MyProject.Forms.frmMain.btSetIPSettings.Enabled)
+            {
+                str += "  - IP Settings\r";
+            }
+            if (DraviVia.My.MyProject.Forms.frmMain.btSetTimeOffset.Enabled)
+            {
+                str += "  - Time Offset\r";
+            }
+            if (DraviVia.My.MyProject.Forms.frmMain.btSetDST.Enabled)
+            {
+                str += "  - Daylight Savings Time\r";
+            }
+            if (DraviVia.My.MyProject.Forms.frmMain.btSetTimeServers.Enabled)
+            {
+                str += "  - Time Servers\r";
+            }
+            if (DraviVia.My.MyProject.Forms.frmMain.btSetDataFormatting.Enabled)
+            {
+                str += "  - Output Formatting\r";
+            }
+            if (DraviVia.My.MyProject.Forms.frmMain.btSendGRData.Enabled)
+            {
+                str += "  - Station Routing Data\r";
+            }
+            if (Operators.CompareString(str, "", false) == 0)
+            {
+                return "none";
+            }
+            return str;
+        }
+
+        /// <summary>
+        /// Rnd is in [0,1), so the value before hex conversion is in [1,255). Single digits are
+        /// padded so the result is always two characters.
+        /// </summary>
+        public static string rndHexNumber()
+        {
+            string str = Conversion.Hex((VBMath.Rnd() * 254f) + 1f);
+            if (str.Length == 1)
+            {
+                return ("0" + str);
+            }
+            return str;
+        }
+
+        /// <summary>
+        /// List order matters. getRealStatus takes the first entry in this list that matches, not
+        /// the earliest position in the text. Each call appends, so calling it twice duplicates
+        /// every entry.
+        /// </summary>
+        public static void populateEventList()
+        {
+            statusEvents item = new statusEvents {
+                searchFor = "INVITE",
+                display = "Invite"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "603 Declined",
+                display = "Declined"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "ACK",
+                display = "Acknowledge"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "480 Temporarily unavailable",
+                display = "Unavailable"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "401 Unauthorized",
+                display = "Unathorized"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "407 Proxy Authentication required",
+                display = "Authenticate"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "181 Call is being forwarded",
+                display = "Forwarded"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "182 Queued",
+                display = "Queued"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "183 Session Progress",
+                display = "In Progress"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "200 OK",
+                display = "OK"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "202 Accepted",
+                display = "Accepted"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "487 Request Terminated",
+                display = "Terminated"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "487 Request Cancelled",
+                display = "Cancelled"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "BYE",
+                display = "Bye"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "CANCEL",
+                display = "Cancel"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "100 Trying",
+                display = "Trying"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "180 Ringing",
+                display = "Ringing"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "OPTIONS",
+                display = "Options"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "NOTIFY",
+                display = "Notify"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "REGISTER",
+                display = "Register"
+            };
+            eventList.Add(item);
+            item = new statusEvents {
+                searchFor = "SUBSCRIBE",
+                display = "Subscribe"
+            };
+            eventList.Add(item);
+        }
+
+        /// <summary>
+        /// The label is chosen from the first list entry found before unknownPoint. Anything else
+        /// gives "Unknown". The result is padded to 14 characters for column alignment.
+        /// </summary>
+        public static string getRealStatus(string rawStatus)
+        {
+            int num4 = 0x3e8;
+            int num2 = 0;
+            string str = "Unknown";
+            using (List<statusEvents>.Enumerator enumerator = eventList.GetEnumerator())
+            {
+                while (enumerator.MoveNext())
+                {
+                    statusEvents current = enumerator.Current;
+                    num2 = rawStatus.Contains(current.searchFor) ? rawStatus.IndexOf(current.searchFor) : -1;
+                    if (num2 >= 0)
+                    {
+                        if (num2 < unknownPoint)
+                        {
+                            str = current.display;
+                            num4 = num2;
+                            break;
+                        }
+                        continue;
+                    }
+                }
+            }
+            if (num4 > unknownPoint)
+            {
+                str = "Unknown";
+            }
+            if (num4 < 0)
+            {
+                str = "Unknown";
+            }
+            while (str.Length < 14)
+            {
+                str += " ";
+            }
+            return str;
+        }
+
+        /// <summary>
+        /// Starts at the earliest position of any event keyword. With no keyword, or one past
+        /// unknownPoint, it starts at fixed offset 0x21 (33). The last character is left out either
+        /// way. Any exception is shown in a message box and gives "".
+        /// </summary>
+        public static string getRawCallData(string myData)
+        {
+            string str2;
+            try
+            {
+                int num = 0x3e8;
+                int num2 = 0;
+                using (List<statusEvents>.Enumerator enumerator = eventList.GetEnumerator())
+                {
+                    while (enumerator.MoveNext())
+                    {
+                        statusEvents current = enumerator.Current;
+                        num2 = myData.Contains(current.searchFor) ? myData.IndexOf(current.searchFor) : -1;
+                        if (num2 >= 0)
+                        {
+                            if (num2 < num)
+                            {
+                                num = num2;
+                            }
+                            continue;
+                        }
+                    }
+                }
+                if ((num == 0x3e8) | (num > unknownPoint))
+                {
+                    str2 = myData.Substring(0x21, checked((myData.Length - 1) - 0x21));
+                }
+                else
+                {
+                    str2 = myData.Substring(num, checked((myData.Length - 1) - num));
+                }
+            }
+            catch (Exception exception1)
+            {
+                ProjectData.SetProjectError(exception1);
+                Exception exception = exception1;
+                Interaction.MsgBox("Getting of raw data exception: " + exception.ToString(), MsgBoxStyle.OkOnly, null);
+                str2 = "";
+                ProjectData.ClearProjectError();
+            }
+            return str2;
+        }
+
+        /// <summary>
+        /// Scans rows 0 through serials inclusive and columns 1 through 50. Column 0 is not
+        /// searched. The first entry that contains phoneId as a substring is returned whole.
+        /// </summary>
+        public static string findPhone(object phoneId)
+        {
+            int serials = DraviVia.Mod1.serials;
+            int num3 = 0;
+            while (num3 <= serials)
+            {
+                int index = 1;
+                do
+                {
+                    if (simFilterData[num3, index].Contains(Conversions.ToString(phoneId)))
+                    {
+                        return simFilterData[num3, index];
+                    }
+                    checked { index++; }
+                }
+                while (index <= 50);
+                checked { num3++; }
+            }
+            return "Unknown Phone";
+        }
+
+        /// <summary>
+        /// A lone process returns false. Otherwise it returns true only if some same-named process
+        /// started earlier, so the newest instance is the one that sees itself as a duplicate.
+        /// </summary>
+        public static bool AlreadyRunning()
+        {
+            Process currentProcess = Process.GetCurrentProcess();
+            string processName = currentProcess.ProcessName;
+            Process[] processesByName = Process.GetProcessesByName(processName);
+            if (processesByName.Length == 1)
+            {
+                return false;
+            }
+            int num2 = checked(processesByName.Length - 1);
+            int index = 0;
+            while (index <= num2)
+            {
+                if (DateTime.Compare(processesByName[index].StartTime, currentProcess.StartTime) < 0)
+                {
+                    return true;
+                }
+                checked { index++; }
+            }
+            return false;
+        }
+
+        /// <summary>
+        /// Encodes the offset in quarter hours with bit 0x80 marking a negative sign. Minute values
+        /// other than 0, 15, 30 and 45 add nothing. For example, -5, 30 gives 5*4+2=22, plus 0x80
+        /// makes 150, and the decimal string "150" is converted to hex "96". The sign is taken only
+        /// from hrs.
+        /// </summary>
+        public static string getTimeOffset(int hrs, int mins)
+        {
+            int num = 0;
+            bool flag;
+            byte num2 = 0;
+            if (hrs < 0)
+            {
+                hrs = checked(hrs * -1);
+                flag = true;
+            }
+            else
+            {
+                flag = false;
+            }
+            num = checked(num + (hrs * 4));
+            switch (mins)
+            {
+                case 0:
+                    break;
+
+                case 15:
+                    num = checked(num + 1);
+                    break;
+
+                case 0x1e:
+                    num = checked(num + 2);
+                    break;
+
+                case 0x2d:
+                    num = checked(num + 3);
+                    break;
+            }
+            if (flag)
+            {
+                num = checked(num + 0x80);
+            }
+            num2 = Conversions.ToByte(num);
+            return Conversion.Hex(Convert.ToString(num2));
+        }
+
+        /// <summary>
+        /// Each field is written in hex without padding. For example, month 3 gives "3" and day 10
+        /// gives "A", so the length of the output varies from 6 to 12 characters. Each value must
+        /// fit in a byte or the conversion throws.
+        /// </summary>
+        public static string getDLST(short sMonth, short sDay, short sPos, short eMonth, short eDay, short ePos)
+        {
+            byte[] buffer;
+            (buffer = new byte[5 + 1])[0] = Conversions.ToByte(sMonth);
+            buffer[1] = Conversions.ToByte(sDay);
+            buffer[2] = Conversions.ToByte(sPos);
+            buffer[3] = Conversions.ToByte(eMonth);
+            buffer[4] = Conversions.ToByte(eDay);
+            buffer[5] = Conversions.ToByte(ePos);
+            string str = "";
+            int num2 = 0;
+            do
+            {
+                str = str + Conversion.Hex(buffer[num2]);
+                checked { num2++; }
+            }
+            while (num2 <= 5);
+            return str;
+        }
+
+        /// <summary>
+        /// Compares with object equality against each listed version. The loop does not stop early,
+        /// but the result is the same.
+        /// </summary>
+        public static bool IsCuttingEdge()
+        {
+            bool flag = false;
+            int[] cutting_edge_versions = DraviVia.Mod1.cutting_edge_versions;
+            for (int i = 0; i < cutting_edge_versions.Length; i = checked(i + 1))
+            {
+                int num3 = cutting_edge_versions[i];
+                if (Operators.ConditionalCompareObjectEqual(ThisUnitsFirmwareVersion, num3, false))
+                {
+                    flag = true;
+                }
+            }
+            return flag;
+        }
+
+        /// <summary>
+        /// Clears the table first so that repeat calls do not throw on duplicate keys. These keys
+        /// are the only lengths that AddRTPPackets and IsRTP accept.
+        /// </summary>
+        public static void PopulateRTPLengths()
+        {
+            RTP_LENGTHS.Clear();
+            RTP_LENGTHS.Add(0x5f, 0);
+            RTP_LENGTHS.Add(0xeb, 0);
+            RTP_LENGTHS.Add(0xed, 0);
+            RTP_LENGTHS.Add(0xef, 0);
+            RTP_LENGTHS.Add(0xf1, 0);
+            RTP_LENGTHS.Add(0xf3, 0);
+            RTP_LENGTHS.Add(0xf7, 0);
+        }
+
+        /// <summary>
+        /// A length that is not in the table throws KeyNotFoundException, so PopulateRTPLengths
+        /// must run first.
+        /// </summary>
+        public static void AddRTPPackets(short rtp_len)
+        {
+            RTP_LENGTHS[rtp_len] = Conversions.ToShort((int)(RTP_LENGTHS[rtp_len] + 1));
+        }
+
+        public static string PrintRTPs()
+        {
+            string str = "";
+            Dictionary<short, short>.KeyCollection.Enumerator enumerator = RTP_LENGTHS.Keys.GetEnumerator();
+            while (enumerator.MoveNext())
+            {
+                short key = enumerator.Current;
+                // Prints each key minus 0x15 (21). For example, key 0x5f (95) prints as "Len: 74".
+                str = str + "Len: " + checked(key - 0x15).ToString() + " => " + RTP_LENGTHS[key].ToString() + Environment.NewLine;
+            }
+            return str;
+        }
+
+        /// <summary>
+        /// Matches only on the total byte count of the packet. No header fields are checked.
+        /// </summary>
+        public static bool IsRTP(byte[] this_packet_bytes)
+        {
+            Dictionary<short, short>.KeyCollection.Enumerator enumerator = RTP_LENGTHS.Keys.GetEnumerator();
+            while (enumerator.MoveNext())
+            {
+                short num = enumerator.Current;
+                if (num == this_packet_bytes.Length)
+                {
+                    return true;
+                }
+            }
+            return false;
+        }
+
+        /// <summary>
+        /// 0x7d0 is a 2000 ms timeout. Any response that completes counts as up. Only WebException
+        /// is caught, so an invalid URI still throws from Create.
+        /// </summary>
+        public static bool ServerUp(string server)
+        {
+            bool flag;
+            WebRequest request = WebRequest.Create(server);
+            request.Timeout = 0x7d0;
+            try
+            {
+                request.GetResponse().Close();
+                flag = true;
+            }
+            catch (WebException exception1)
+            {
+                ProjectData.SetProjectError(exception1);
+                WebException exception = exception1;
+                flag = false;
+                ProjectData.ClearProjectError();
+            }
+            return flag;
+        }
+
+        /// <summary>
+        /// "n/a" passes through unchanged. Input without digits gives "".
+        /// </summary>
+        public static string OnlyDigitsRemain(string str)
+        {
+            if (Operators.CompareString(str, "n/a", false) == 0)
+            {
+                return "n/a";
+            }
+            string str2 = "";
+            foreach (char ch in str.ToArray())
+            {
+                int num;
+                if (int.TryParse(ch.ToString(), out num))
+                {
+                    str2 = str2 + num.ToString();
+                }
+            }
+            return str2;
+        }
+
+        /// <summary>
+        /// An empty first group on either match means no match. The &amp; operator evaluates every
+        /// comparison rather than stopping early.
+        /// </summary>
+        public static bool DetailedCheck(Match m1, Match m2)
+        {
+            if (string.IsNullOrEmpty(m1.Groups[1].Value))
+            {
+                return false;
+            }
+            if (string.IsNullOrEmpty(m2.Groups[1].Value))
+            {
+                return false;
+            }
+            return ((Operators.CompareString(m1.Groups[1].Value, m2.Groups[1].Value, false) == 0) & (Operators.CompareString(m1.Groups[2].Value, m2.Groups[2].Value, false) == 0)) & (Operators.CompareString(m1.Groups[3].Value, m2.Groups[3].Value, false) == 0);
+        }
+
+        /// <summary>
+        /// Requires groups 1 through 9 to be equal, and both first groups must be non-empty.
+        /// </summary>
+        public static bool RegCallMatchCheck(Match m1, Match m2)
+        {
+            if (string.IsNullOrEmpty(m1.Groups[1].Value))
+            {
+                return false;
+            }
+            if (string.IsNullOrEmpty(m2.Groups[1].Value))
+            {
+                return false;
+            }
+            return ((((((((Operators.CompareString(m1.Groups[1].Value, m2.Groups[1].Value, false) == 0) & (Operators.CompareString(m1.Groups[2].Value, m2.Groups[2].Value, false) == 0)) & (Operators.CompareString(m1.Groups[3].Value, m2.Groups[3].Value, false) == 0)) & (Operators.CompareString(m1.Groups[4].Value, m2.Groups[4].Value, false) == 0)) & (Operators.CompareString(m1.Groups[5].Value, m2.Groups[5].Value, false) == 0)) & (Operators.CompareString(m1.Groups[6].Value, m2.Groups[6].Value, false) == 0)) & (Operators.CompareString(m1.Groups[7].Value, m2.Groups[7].Value, false) == 0)) & (Operators.CompareString(m1.Groups[8].Value, m2.Groups[8].Value, false) == 0)) & (Operators.CompareString(m1.Groups[9].Value, m2.Groups[9].Value, false) == 0);
+        }
+
+        /// <summary>
+        /// Compares groups 1 through 7, 9 and 13. Groups 8 and 10 to 12 are not compared.
+        /// </summary>
+        public static bool CallAccountingMatchCheck(Match m1, Match m2)
+        {
+            if (string.IsNullOrEmpty(m1.Groups[1].Value))
+            {
+                return false;
+            }
+            if (string.IsNullOrEmpty(m2.Groups[1].Value))
+            {
+                return false;
+            }
+            return (((((((((Operators.CompareString(m1.Groups[1].Value, m2.Groups[1].Value, false) == 0) & (Operators.CompareString(m1.Groups[1].Value, m2.Groups[1].Value, false) == 0)) & (Operators.CompareString(m1.Groups[2].Value, m2.Groups[2].Value, false) == 0)) & (Operators.CompareString(m1.Groups[3].Value, m2.Groups[3].Value, false) == 0)) & (Operators.CompareString(m1.Groups[4].Value, m2.Groups[4].Value, false) == 0)) & (Operators.CompareString(m1.Groups[5].Value, m2.Groups[5].Value, false) == 0)) & (Operators.CompareString(m1.Groups[6].Value, m2.Groups[6].Value, false) == 0)) & (Operators.CompareString(m1.Groups[7].Value, m2.Groups[7].Value, false) == 0)) & (Operators.CompareString(m1.Groups[9].Value, m2.Groups[9].Value, false) == 0)) & (Operators.CompareString(m1.Groups[13].Value, m2.Groups[13].Value, false) == 0);
+        }
+
+        public struct callEventData
+        {
+            public string callID;
+            public string myEvent;
+            public string fromWho;
+            public string toWho;
+            public string fromMac;
+            public string toMac;
+            public string type;
+            public string myTime;
+            public string raw;
+            public string header;
+            public string captureType;
+        }
+
+        public struct groupRoutingData
+        {
+            public string stationName;
+            public string comIP;
+            public string phoneMAC;
+            public string phoneID;
+        }
+
+        public struct locationMangerData
+        {
+            public string name;
+            public string ip;
+            public int port;
+        }
+
+        public struct portTesting
+        {
+            public bool p364;
+            public bool p393;
+            public bool p427;
+        }
+
+        public struct saveLoadFields
+        {
+            public string name;
+            public string detailed;
+            public int address;
+            public int length;
+            public string old;
+            public string now;
+            public string sent;
+            public string received;
+        }
+
+        public struct statusEvents
+        {
+            public string searchFor;
+            public string display;
+        }
+
+        public struct timeZones
+        {
+            public int offsetHrs;
+            public int offsetMins;
+            public string name;
+        }
+    }
+}
