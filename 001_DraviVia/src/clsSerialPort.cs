@@ -84,7 +84,7 @@ namespace DraviVia
 			{
 				portSpeed = baud;
 				// Assigning comPort moves the DataReceived handler onto the new port.
-				comPort = My.MyProject.Computer.Ports.OpenSerialPort(port,portSpeed);
+				comPort = new Microsoft.VisualBasic.Devices.Computer().Ports.OpenSerialPort(port,portSpeed);
             }
             catch (UnauthorizedAccessException ex)
             {

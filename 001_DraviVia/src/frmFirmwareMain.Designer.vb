@@ -210,5 +210,6 @@ Partial Class frmFirmwareMain
     Friend WithEvents btnUploadCancel As System.Windows.Forms.Button
     Friend WithEvents lblCurrentFirmware As System.Windows.Forms.Label
     Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents tbBoxPort As New System.Windows.Forms.TextBox
 End Class
 End Namespace

@@ -13,7 +13,7 @@ Public Class frmFirmwareMain
 
 #Region "Vars"
 
-    Public WithEvents UdpReceiver As New UdpFirmwareReceiverClass
+    Public WithEvents UdpReceiver As New UdpFirmwareReceiverClass With {.nListenPort = boxPort}
     Public UdpReceiveThread As New Threading.Thread(AddressOf UdpReceiver.UdpIdleReceive)
     Private tt As New ToolTip
     Public newUnitGreenLight As Boolean = False
@@ -28,6 +28,9 @@ Public Class frmFirmwareMain
     Public progressBox As Integer
     Public progressBoxMax As Integer
     Public commPort As Integer = 3520
+    Public rMessage As String
+    Public rMessageB As Byte()
+    Public responseMade As Boolean
 #End Region
 #Region "UDP Receiver"
 
@@ -371,7 +374,7 @@ Public Class frmFirmwareMain
                     Exit Sub
                 End If
 
-                Dim fileFirmVersion As Integer = Integer.Parse(stripNonnumeric(sections(1)))
+                Dim fileFirmVersion As Integer = Integer.Parse(Mod1.stripNonnumeric(sections(1)))
 
                 ' Patch in case number is less than 50
                 If thisUnitFirmware < 50 Then thisUnitFirmware += 100
@@ -521,7 +524,7 @@ Public Class frmFirmwareMain
         Me.Location = New Point(Me.Location.X, Me.Location.Y - 200)
 
         ' Make sure that another instance of the UDP receiver is not already running.
-        If AlreadyRunning() Then
+        If Mod1.AlreadyRunning() Then
             MsgBox("Another instance is already running. This instance will now close.", MsgBoxStyle.OkOnly, "Alert!")
             End
         End If

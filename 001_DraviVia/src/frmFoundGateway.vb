@@ -2,8 +2,8 @@ Namespace DraviVia
 Public Class frmFoundGateway
 
     Private Sub btSetGateway_Click(sender As Object, e As EventArgs) Handles btSetGateway.Click
-        If frmMain.FrmSIPGatewayType.Visible = True Then
-            frmMain.FrmSIPGatewayType.Close()
+        If FrmSIPGatewayType.Visible = True Then
+            FrmSIPGatewayType.Close()
         End If
 
         ' The all-zero MAC is the label's designer default and is never sent to the unit.
@@ -17,8 +17,8 @@ Public Class frmFoundGateway
 
             ' Checked both before and after applying settings so the gateway type form is not left
             ' open.
-            If frmMain.FrmSIPGatewayType.Visible = True Then
-                frmMain.FrmSIPGatewayType.Close()
+            If FrmSIPGatewayType.Visible = True Then
+                FrmSIPGatewayType.Close()
             End If
 
             Me.Close()

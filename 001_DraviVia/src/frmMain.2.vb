@@ -11,7 +11,7 @@ Namespace DraviVia
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Dim macSearch As New Object
+    Public macSearch As New Object
     Private tt As New ToolTip
     Private tt_long As New ToolTip
     Dim uploadFilename As String = ""

@@ -104,7 +104,7 @@ Public Class splashScreen
 
         ' End stops at once without FormClosing, so no defaults are applied and the watcher never
         ' starts.
-        If AlreadyRunning() Then
+        If Mod1.AlreadyRunning() Then
             MsgBox("Another instance is already running. This instance will now close.", vbOKOnly, "Alert!")
             End
         End If

@@ -4,9 +4,9 @@ using System.Net.Sockets;
 
 namespace VertexFirmware
 {
-    public class UdpReceiverClass
+    public class UdpFirmwareReceiverClass
     {
-        public delegate void DataReceivedEventHandler();
+        public delegate void DataReceivedEventHandler(byte[] data);
 
 
 
@@ -20,10 +20,10 @@ namespace VertexFirmware
         public bool sending;
         private DataReceivedEventHandler DataReceivedEvent;
 
-        public UdpReceiverClass()
+        public UdpFirmwareReceiverClass()
         {
             bPause = false;
-            nListenPort = Microsoft.VisualBasic.CompilerServices.Conversions.ToInteger(Mod1.boxPort);
+            // nListenPort is the program's boxPort, set by the program where it creates the receiver.
             sending = false;
         }
 
@@ -105,7 +105,7 @@ namespace VertexFirmware
                 // Subscribers are notified only for datagrams longer than 10 bytes. The stored
                 // text and bytes are still updated for shorter ones.
                 if (intReceivedLength > nMargin)
-                    DataReceivedEvent?.Invoke();
+                    DataReceivedEvent?.Invoke(receviedMessageBytesOnly);
             }
         }
     }

@@ -1,0 +1,5 @@
+Namespace DraviVia
+Public Class AboutBox
+    Inherits Form
+End Class
+End Namespace

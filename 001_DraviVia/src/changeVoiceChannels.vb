@@ -1,0 +1,5 @@
+Namespace DraviVia
+Public Class changeVoiceChannels
+    Inherits Form
+End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace DraviVia
+Public Class dataFormatDatabase
+    Inherits Form
+
+    Friend WithEvents btnCancel As New Button
+End Class
+End Namespace

@@ -1,0 +1,5 @@
+Namespace DraviVia
+Public Class frmBadBootError
+    Inherits Form
+End Class
+End Namespace

@@ -1,0 +1,5 @@
+Namespace DraviVia
+Public Class frmInstallationDiagram
+    Inherits Form
+End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace DraviVia
+Public Class frmSerialMonitoring
+    Inherits Form
+
+    Public comPort As clsSerialPort
+End Class
+End Namespace

@@ -1,0 +1,5 @@
+Namespace DraviVia
+Public Class frmWizTestCalls
+    Inherits Form
+End Class
+End Namespace
