@@ -104,9 +104,6 @@ Partial Module Mod1
     Public wizFormatSet As Boolean
     Public wizStaticGateway As String = ""
 
-    Public Sub populateSLData()
-    End Sub
-
     Public Sub setTimeOffset(hrs As Integer, mins As Integer, fromList As Boolean)
     End Sub
 

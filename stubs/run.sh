@@ -1,0 +1,36 @@
+#!/usr/bin/env bash
+# Runs a command (the program, or the tests) on a stand-in network: two network namespaces joined by
+# a veth pair, the command in one ("pc") and the unit stand-in (stubs/VertexUnit) in the other ("unit").
+# The program's broadcasts reach the stand-in and nothing else. Starts Xvfb when no display is set.
+#   usage: stubs/run.sh COMMAND [ARGS...]      e.g. stubs/run.sh mono 001_DraviVia/src/bin/Debug/net48/DraviVia.exe
+set -u
+here=$(cd "$(dirname "$0")" && pwd)
+id=$$
+pc=vctpc$id; unit=vctunit$id
+cleanup() {
+  [ -n "${unitpid:-}" ] && kill "$unitpid" 2>/dev/null
+  [ -n "${xvfbpid:-}" ] && kill "$xvfbpid" 2>/dev/null
+  ip netns del "$pc" 2>/dev/null; ip netns del "$unit" 2>/dev/null
+}
+trap cleanup EXIT
+ip netns add "$pc"; ip netns add "$unit"
+ip link add "p$id" type veth peer name "u$id"
+ip link set "p$id" netns "$pc"; ip link set "u$id" netns "$unit"
+ip -n "$pc" addr add 192.168.50.10/24 dev "p$id"
+ip -n "$unit" addr add 192.168.50.2/24 dev "u$id"
+ip -n "$unit" addr add 172.16.16.2/24 dev "u$id"
+for ns in "$pc" "$unit"; do ip -n "$ns" link set lo up; done
+ip -n "$pc" link set "p$id" up; ip -n "$unit" link set "u$id" up
+ip -n "$pc" route add default via 192.168.50.2
+ip -n "$unit" route add default via 192.168.50.10
+if [ -z "${DISPLAY:-}" ]; then
+  export DISPLAY=:$((90 + id % 400))
+  Xvfb "$DISPLAY" -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 & xvfbpid=$!
+  sleep 1
+fi
+export MONO_IOMAP=all PATH="$here/bin:$PATH"
+unitexe="$here/VertexUnit/bin/Debug/net48/VertexUnit.exe"
+if [ -f "$unitexe" ]; then
+  ip netns exec "$unit" mono "$unitexe" & unitpid=$!
+fi
+ip netns exec "$pc" "$@"
