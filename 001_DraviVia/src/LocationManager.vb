@@ -65,7 +65,7 @@ Public Class LocationManager
             Dim targetRow As Integer = dgvLocations.CurrentCell.RowIndex
             ' The reserved unicast entry is matched by its name text. It can be neither edited nor
             ' deleted.
-            If dgvLocations.Rows(targetRow).Cells(0).Value.ToString = "CalviVo Unicast" Then
+            If dgvLocations.Rows(targetRow).Cells(0).Value.ToString = "TalbeTor's Unicast" Then
                 tMsgBox("This cannot be edited.", True, 2000, True, False)
 
             Else
@@ -87,7 +87,7 @@ Public Class LocationManager
 
     Private Sub btChoose_Click(sender As Object, e As EventArgs) Handles btChoose.Click
         Dim targetRow As Integer = dgvLocations.CurrentCell.RowIndex
-        If lmData(targetRow).name = "CalviVo Unicast" Then
+        If lmData(targetRow).name = "TalbeTor's Unicast" Then
             ' The MAC label is put straight into the arp command line. It must be known (not
             ' "n/a") and contain only hex digits, colons and dashes.
             If frmMain.lbUnitMAC.Text = "n/a" OrElse Not System.Text.RegularExpressions.Regex.IsMatch(frmMain.lbUnitMAC.Text, "^[0-9A-Fa-f:-]+$") Then
@@ -171,7 +171,7 @@ Public Class LocationManager
         Dim i As Integer
         If dgvLocations.CurrentCell Is Nothing = False Then
             targetRow = dgvLocations.CurrentCell.RowIndex
-            If dgvLocations.Rows(targetRow).Cells(0).Value.ToString = "CalviVo Unicast" Then
+            If dgvLocations.Rows(targetRow).Cells(0).Value.ToString = "TalbeTor's Unicast" Then
                 tMsgBox("This cannot be deleted.", True, 2000, True, False)
             Else
                 If MsgBox("Remove: " & dgvLocations.Rows(targetRow).Cells(0).Value.ToString, MsgBoxStyle.OkCancel, "Remove?") = MsgBoxResult.Ok Then
