@@ -90,7 +90,7 @@ Public Class CallRecords
             SaveFileDialogCallRecords.Filter = "sip record files (*.dat)|*.dat|All files (*.*)|*.*"
             fileExists = False
             ' The folder is created first so that InitialDirectory points at a folder that exists.
-            fileDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\FenmeMex\VCT\MyFiles\"
+            fileDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\MyFiles\"
             If Not System.IO.Directory.Exists(fileDirectory) Then
                 Directory.CreateDirectory(fileDirectory)
             End If
@@ -439,7 +439,7 @@ Public Class CallRecords
                 callRecordCapture = callRecordCapture & System.Environment.NewLine
                 SaveFileDialogCapture.Filter = "log text file (*.txt)|*.txt|All files (*.*)|*.*"
                 fileExists = False
-                fileDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\FenmeMex\VCT\MyLogs\"
+                fileDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\MyLogs\"
                 If Not System.IO.Directory.Exists(fileDirectory) Then
                     Directory.CreateDirectory(fileDirectory)
                 End If

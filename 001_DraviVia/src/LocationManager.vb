@@ -15,7 +15,7 @@ Public Class LocationManager
         ' The list file is opened by the relative name "LocationManager.dat", so the process-wide
         ' current directory is set here first. This affects every later relative path in the
         ' program.
-        System.IO.Directory.SetCurrentDirectory(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\FenmeMex\VCT")
+        System.IO.Directory.SetCurrentDirectory(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT")
 
 
         If System.IO.File.Exists("LocationManager.dat") Then

@@ -74,11 +74,11 @@ Partial Public Class LogWindow
 
             ' Each call overwrites the same file, so only the most recent faulty payload is kept
             ' on disk.
-            If Directory.Exists(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\FenmeMex\VCT\errors") = False Then
-                Directory.CreateDirectory(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\FenmeMex\VCT\errors")
+            If Directory.Exists(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\errors") = False Then
+                Directory.CreateDirectory(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\errors")
             End If
 
-            File.WriteAllBytes(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\FenmeMex\VCT\errors\xCommandReadError.hex", myBytes)
+            File.WriteAllBytes(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\errors\xCommandReadError.hex", myBytes)
 
         End If
 

@@ -31,7 +31,7 @@ Partial Module Mod1
     Public Sub locationManagerSave()
         ' This changes the working directory for the whole process, so every later relative path
         ' resolves under Documents\FenmeMex\VCT.
-        System.IO.Directory.SetCurrentDirectory(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\FenmeMex\VCT")
+        System.IO.Directory.SetCurrentDirectory(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT")
         If lmEntries > 0 Then
             Dim send As String
 
@@ -72,7 +72,7 @@ Partial Module Mod1
         Dim startIndex As Integer = 0
         Dim endIndex As Integer = 0
 
-        System.IO.Directory.SetCurrentDirectory(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\FenmeMex\VCT")
+        System.IO.Directory.SetCurrentDirectory(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT")
 
         Try
             Using sr As New System.IO.StreamReader("LocationManager.dat")

@@ -30,7 +30,7 @@ Partial Module Mod1
         Dim defaultXML As String = ""
         ' The file is looked up only in this folder under the user's Documents folder. There is no
         ' fallback location.
-        Dim defaultXMLPath As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\vendor.example\VCT"
+        Dim defaultXMLPath As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT"
 
         Dim fileStartPos As Integer
         Dim fileEndPos As Integer

@@ -12,7 +12,7 @@ Public Class SIMFilterView
         Dim strContents As String = ""
 
 
-        Dim devPath As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\Vendor.example\VCT\MyFiles\"
+        Dim devPath As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\MyFiles\"
         ' The folder is created first so the dialog can open there even on first use.
         If System.IO.Directory.Exists(devPath) = False Then
             System.IO.Directory.CreateDirectory(devPath)

@@ -7,7 +7,7 @@ Public Class frmLastKnown
     Private Sub frmLastKnown_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         cbUnitNumber.Items.Clear()
 
-        Dim baseDir As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments + "\FenmeMex\VCT\MyFiles\Backups"
+        Dim baseDir As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments + "\CalleRio.com\VCT\MyFiles\Backups"
 
         If Directory.Exists(baseDir) Then
             Dim d = New DirectoryInfo(baseDir)
@@ -53,7 +53,7 @@ Public Class frmLastKnown
     Public Sub fillDates(ByVal unitNumber As String)
         cbDate.Items.Clear()
 
-        Dim baseDir As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments + "\FenmeMex\VCT\MyFiles\Backups"
+        Dim baseDir As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments + "\CalleRio.com\VCT\MyFiles\Backups"
 
         If Directory.Exists(baseDir) Then
             Dim cbDates As New List(Of Date)

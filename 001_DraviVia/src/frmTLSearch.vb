@@ -25,7 +25,7 @@ Public Class frmTLSearch
 
         Dim allTheLogs As New Collections.Generic.List(Of String)
 
-        Dim theSearchDirectory As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\FenmeMex\VCT\MyLogs\"
+        Dim theSearchDirectory As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\MyLogs\"
         Dim dirInfo As New IO.DirectoryInfo(theSearchDirectory)
         Dim logFiles() As IO.FileInfo
 

@@ -82,7 +82,7 @@ Public Class simFilter
             'dialog box variables
             SaveFileDialogDevices.Filter = "sip device files (*.dat)|*.dat|All files (*.*)|*.*"
             Dim intDialogCancel As Boolean = False
-            Dim dirSave As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\FenmeMex\VCT\MyFiles\"
+            Dim dirSave As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\MyFiles\"
             If Not (System.IO.Directory.Exists(dirSave)) Then
                 System.IO.Directory.CreateDirectory(dirSave)
             End If
