@@ -23,6 +23,7 @@ Partial Module Mod1
         ' This changes the working directory for the whole process, so relative paths used later
         ' resolve against the Backups folder.
         System.IO.Directory.SetCurrentDirectory(myBackUpFolder)
+        If IO.Path.IsPathRooted(myFilename) Then myBackUpFolder = "" ' a file picked by Load from file
 
         ' myFilename is appended to the folder as it is, so it must be a bare file name with no
         ' folder part.
