@@ -25,8 +25,7 @@ Partial Module Mod1
         System.IO.Directory.SetCurrentDirectory(myBackUpFolder)
         If IO.Path.IsPathRooted(myFilename) Then myBackUpFolder = "" ' a file picked by Load from file
 
-        ' myFilename is appended to the folder as it is, so it must be a bare file name with no
-        ' folder part.
+        ' A bare file name is looked for in the Backups folder; a full path is used as it is.
         If File.Exists(myBackUpFolder & myFilename) Then
             Try  'Pass the file path and the file name to the StreamReader constructor.
                 Using sr As StreamReader = New StreamReader(myBackUpFolder & myFilename)
