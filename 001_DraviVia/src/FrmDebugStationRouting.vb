@@ -1,7 +1,15 @@
 Namespace DraviVia
+''' <summary>
+''' Debug > Station routing: the unit's [SR] report, which LogWindow writes into rtbSTLog.
+''' </summary>
 Public Class FrmDebugStationRouting
-    Inherits Form
 
-    Friend WithEvents rtbSTLog As New RichTextBox
+    Private Sub FrmDebugStationRouting_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
+    End Sub
+
 End Class
 End Namespace

@@ -1,5 +1,7 @@
 Namespace DraviVia
+''' <summary>
+''' Help > Installation guide. The diagram's art is not in the project: a blank placeholder.
+''' </summary>
 Public Class frmInstallationDiagram
-    Inherits Form
 End Class
 End Namespace

@@ -1,0 +1,134 @@
+Imports System.Net.Sockets
+Imports System.Text
+
+Public Class FormsTests
+    Private ReadOnly F As My.MyProject.MyForms = My.MyProject.Forms
+
+    <SetUp>
+    Public Sub StartProgram()
+        TestProgram.Main()
+        boxIP = "255.255.255.255"
+    End Sub
+
+    ''' <summary>A captured frame as the unit streams it: header, Ethernet (dst, src MAC), IPv4, UDP, SIP text.</summary>
+    Private Shared Sub SendCapturedFrame(sip As String)
+        Dim b As New List(Of Byte)(Encoding.ASCII.GetBytes("~V<U>000001<S>"))
+        b.AddRange({0, &H1A, &H2B, &H3C, &H4D, &H5E, AscW("S"c)})
+        b.AddRange({0, &H1A, &H2B, 0, 0, &H60, 0, &H1A, &H2B, 0, 0, &H61, 8, 0})
+        b.AddRange({&H45, 0, 0, 0, 0, 0, 0, 0, 64, 17, 0, 0, 192, 168, 50, 11, 192, 168, 50, 10})
+        b.AddRange(New Byte(7) {})
+        b.AddRange(Encoding.ASCII.GetBytes(sip))
+        SendAsUnit(b.ToArray())
+    End Sub
+
+    Private Shared Sub SendAsUnit(data As Byte())
+        Using c As New UdpClient()
+            c.Send(data, data.Length, "127.0.0.1", CInt(boxPort))
+        End Using
+    End Sub
+
+    Private Shared Sub WaitUntil(done As Func(Of Boolean), Optional ms As Integer = 5000)
+        Dim sw = Stopwatch.StartNew()
+        While Not done() And sw.ElapsedMilliseconds < ms
+            waitFor(100)
+        End While
+    End Sub
+
+    <Test>
+    Public Sub StationRoutingEditorBuildsATableFromAFoundPhoneAndSavesItToTheUnit()
+        F.frmMain.tcMainControl.SelectedTab = F.frmMain.tpGroupRouting
+        F.frmMain.btEditRoutingTable.PerformClick()
+        Dim ed = F.editGroupRouting
+        ed.StartOverClearAllToolStripMenuItem.PerformClick()
+        ed.btDetectPhones.PerformClick()
+        WaitUntil(Function() sipDumpRunning)
+        SendCapturedFrame("OPTIONS sip:1001@192.168.50.11 SIP/2.0" & vbCrLf & "To: <sip:1001@192.168.50.11>" & vbCrLf & vbCrLf)
+        WaitUntil(Function() ed.tvFoundPhones.Nodes.Count = 1)
+        ed.btStop.PerformClick()
+        Assert.AreEqual("00-1A-2B-00-00-60  1001", ed.tvFoundPhones.Nodes(0).Text)
+
+        ed.tvFoundPhones.SelectedNode = ed.tvFoundPhones.Nodes(0)
+        ed.btAdd.PerformClick()
+        F.addToRoutingTableCustom.tbStationName.Text = "Desk1"
+        F.addToRoutingTableCustom.ipComIP.Text = "192.168.50.10"
+        F.addToRoutingTableCustom.btAdd.PerformClick()
+        Assert.AreEqual(1, grEntries)
+        Assert.AreEqual("00-1A-2B-00-00-60", grData(0).phoneMAC)
+        Assert.AreEqual(0, ed.tvFoundPhones.Nodes.Count)
+        Assert.AreEqual("Desk1", F.frmMain.dgvMainRoutingTable.Rows(0).Cells(0).Value)
+
+        savedSRData = False
+        ed.btSaveToVertex.PerformClick()
+        Assert.IsTrue(savedSRData)
+    End Sub
+
+    <Test>
+    Public Sub CallFlowListsACallsSIPMessagesDuringACapture()
+        Dim cf = F.callFilter
+        cf.Show()
+        cf.ClearToolStripMenuItem.PerformClick()
+        cf.btStart.PerformClick()
+        WaitUntil(Function() sipDumpRunning)
+        Assert.AreEqual("Active", cf.lbCallFilterActive.Text)
+        SendCapturedFrame("INVITE sip:2002@192.168.50.10 SIP/2.0" & vbCrLf & "From: <sip:1001@192.168.50.11>" & vbCrLf &
+                          "To: <sip:2002@192.168.50.10>" & vbCrLf & "Call-ID: 5a7b9012@host" & vbCrLf & "Content-Length: 0" & vbCrLf & vbCrLf)
+        WaitUntil(Function() cf.tvCallFilter.Nodes.Count > 0)
+        cf.btStop.PerformClick()
+        Assert.AreEqual("9012", cf.tvCallFilter.Nodes(0).Text)
+        Assert.AreEqual(1, cf.tvCallFilter.Nodes(0).Nodes.Count)
+    End Sub
+
+    <Test>
+    Public Sub VoiceChannelsChangeOnTheUnit()
+        F.changeVoiceChannels.Show()
+        F.changeVoiceChannels.ndVoiceChannels.Value = 6
+        F.changeVoiceChannels.btSet.PerformClick()
+        Assert.AreEqual("6", F.frmMain.lbVoiceChannels.Text)
+        F.changeVoiceChannels.Close()
+    End Sub
+
+    <Test>
+    Public Sub WizardStaticGatewayGivesTheChosenGatewayOrCancel()
+        F.frmWizStaticGateway.Show()
+        F.frmWizStaticGateway.loadGateways(New List(Of String) From {"192.168.50.1", "192.168.50.2"})
+        F.frmWizStaticGateway.lbGateways.SelectedIndex = 1
+        F.frmWizStaticGateway.btOK.PerformClick()
+        Assert.AreEqual("192.168.50.2", wizStaticGateway)
+        F.frmWizStaticGateway.Show()
+        F.frmWizStaticGateway.btCancel.PerformClick()
+        Assert.AreEqual("cancel", wizStaticGateway)
+        Assert.IsFalse(F.frmWizStaticGateway.Visible)
+    End Sub
+
+    <Test>
+    Public Sub WizardTestCallTakesTheInboundCallersNumber()
+        wizInboundCallSeen = False
+        wizInboundCallCorrect = False
+        F.frmWizTestCalls.Show()
+        F.CallRecords.dgvCalls.Rows.Add("00-1A2B3C-4D-5E", "01", "O", "S", "0000", "G", "A0", "01/01", "00:00 PM", "555-000-0000", "Out")
+        F.CallRecords.dgvCalls.Rows.Add("00-1A2B3C-4D-5E", "01", "I", "S", "0000", "G", "A0", "01/01", "00:00 PM", "777-000-0000 ", "In")
+        WaitUntil(Function() wizInboundCallSeen)
+        Assert.AreEqual("777-000-0000", wizCallFrom)
+        F.frmWizTestCalls.btCorrect.PerformClick()
+        Assert.IsTrue(wizInboundCallCorrect)
+        Assert.IsFalse(F.frmWizTestCalls.Visible)
+    End Sub
+
+    <Test>
+    Public Sub SoftwareFormatSelectorSetsTheSerialOutput()
+        F.dataFormatDatabase.Show()
+        F.dataFormatDatabase.lbFormats.SelectedIndex = 2
+        F.dataFormatDatabase.btnSet.PerformClick()
+        Assert.IsTrue(F.frmMain.rbSerial.Checked)
+        Assert.AreEqual("Serial Port", wizSoftware)
+        Assert.IsTrue(wizFormatSet)
+    End Sub
+
+    <Test>
+    Public Sub DebugStationRoutingShowsTheUnitsStationReport()
+        F.FrmDebugStationRouting.Show()
+        SendAsUnit(Encoding.ASCII.GetBytes("^^<U>000001<S>" & "ABCDEF$" & "[SR][StationStart]Desk1 1001[StationEnd]"))
+        WaitUntil(Function() F.FrmDebugStationRouting.rtbSTLog.Text <> "")
+        Assert.That(F.FrmDebugStationRouting.rtbSTLog.Text, Does.StartWith("Desk1 1001"))
+    End Sub
+End Class
