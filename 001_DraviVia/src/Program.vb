@@ -336,7 +336,7 @@ Partial Public Class frmMain
         ckDataFormattingForChanges()
     End Sub
 
-    Private Sub rbSR_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rbSR.MouseClick
+    Private Sub rbSR_MouseClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbSR.MouseClick, rbSR.CheckedChanged
         slData(15).now = "G"
         ckDataFormattingForChanges()
     End Sub
@@ -346,19 +346,18 @@ Partial Public Class frmMain
         ckDataFormattingForChanges()
     End Sub
 
-    Private Sub rb1200_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rb1200.MouseClick
-        ' Mouse click only, as with the output mode buttons. Setting Checked in code leaves
-        ' slData(22) unchanged.
+    Private Sub rb1200_MouseClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb1200.MouseClick, rb1200.CheckedChanged
+        ' Runs on CheckedChanged too, so setting Checked in code also updates slData(22).
         slData(22).now = "1"
         ckDataFormattingForChanges()
     End Sub
 
-    Private Sub rb9600_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rb9600.MouseClick
+    Private Sub rb9600_MouseClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb9600.MouseClick, rb9600.CheckedChanged
         slData(22).now = "9"
         ckDataFormattingForChanges()
     End Sub
 
-    Private Sub rb38400_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rb38400.MouseClick
+    Private Sub rb38400_MouseClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb38400.MouseClick, rb38400.CheckedChanged
         slData(22).now = "3"
         ckDataFormattingForChanges()
     End Sub

@@ -175,7 +175,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub cbDestPortSIP_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub cbDestPortSIP_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cbDestPort.KeyPress
         If Not "1234567890".Contains(Char.ToUpper(e.KeyChar)) AndAlso Not e.KeyChar = vbBack Then
             e.Handled = True
         End If

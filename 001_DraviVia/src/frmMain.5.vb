@@ -812,7 +812,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnViewWiresharkFiles_Click(sender As Object, e As EventArgs) Handles btnViewWiresharkFiles.Click
-        Dim capturePath As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\FenmeMex\VCT\MyRAWCapture"
+        Dim capturePath As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\MyRAWCapture"
         Process.Start("explorer.exe", capturePath)
     End Sub
 

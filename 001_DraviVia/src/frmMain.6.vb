@@ -93,7 +93,7 @@ NoSaverino:
     End Sub
 
     Private Sub btSuggestGatewayMACs_Click_1(sender As Object, e As EventArgs) Handles btSuggestGatewayMACs.Click
-
+        FrmSIPGatewayType.Show()
     End Sub
 
     Private Sub UpdateFirmwareToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UpdateFirmwareToolStripMenuItem.Click

@@ -1,0 +1,164 @@
+Imports System.Net.Sockets
+
+''' <summary>
+''' frmMain's handlers, against the unit stand-in where they talk to the unit.
+''' </summary>
+Public Class FrmMainTests
+    Private Shared ReadOnly Property Main As frmMain
+        Get
+            Return TestProgram.Main()
+        End Get
+    End Property
+
+    Private Shared Sub Click(c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Captures() As FileInfo()
+        Dim folder As New DirectoryInfo(My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\MyRAWCapture")
+        If Not folder.Exists Then Return {}
+        Return folder.GetFiles("*.cap").OrderBy(Function(f) f.LastWriteTime).ToArray()
+    End Function
+
+    <Test>
+    Public Sub SetPortsWritesTheNetworkPortAsTwoBytes()
+        Main.cbDestPort.Text = "3520"
+        Assert.AreEqual("3520", slData(7).now)
+        Main.btSetPorts_Click(Nothing, EventArgs.Empty)
+        waitFor(500)
+        Assert.AreEqual("DC0", slData(7).sent)
+        Assert.IsTrue(overallConnected, "the unit answered PRTD")
+    End Sub
+
+    <Test>
+    Public Sub EditingDnsOrGatewayMacLightsItsSetButton()
+        Main.ipDNSAddress.Text = "10.9.8.7"
+        Main.miGatewayMACAddress.Text = "00-11-22-33-44-55"
+        Assert.IsTrue(Main.btSetDNSAddress.Enabled)
+        Assert.IsTrue(Main.btSetIPSettings.Enabled)
+        Assert.AreEqual("00-11-22-33-44-55", slData(10).now)
+    End Sub
+
+    <Test>
+    Public Sub StopAndSaveWritesAPcapFileAndZipThatCopyRecentFinds()
+        Main.ckbDebug.Checked = True
+        Main.btRCStart_Click(Nothing, EventArgs.Empty)
+        Dim frame As Byte() = Text.Encoding.ASCII.GetBytes("~V<U>000001<S>123456X" & "frame-from-the-unit")
+        Using udp As New UdpClient()
+            udp.Send(frame, frame.Length, "127.0.0.1", CInt(boxPort))
+        End Using
+        waitFor(500)
+        Main.btRCStop_Click(Nothing, EventArgs.Empty)
+        Main.ckbDebug.Checked = False
+
+        Dim cap As FileInfo = Captures().Last()
+        Dim bytes As String = Text.Encoding.ASCII.GetString(File.ReadAllBytes(cap.FullName))
+        StringAssert.StartsWith(Text.Encoding.ASCII.GetString({&HD4, &HC3, &HB2, &HA1}), bytes)
+        StringAssert.Contains("frame-from-the-unit", bytes)
+        Assert.IsTrue(File.Exists(cap.DirectoryName & "ZIP/" & Path.ChangeExtension(cap.Name, ".zip")))
+        Click(Main.btnCopyRecent)
+        StringAssert.EndsWith(cap.Name, CType(Clipboard.GetDataObject().GetData(DataFormats.FileDrop), String())(0))
+    End Sub
+
+    <Test>
+    Public Sub CancelSavesNothing()
+        Dim before As Integer = Captures().Length
+        Main.ckbDebug.Checked = True
+        Main.btRCStart_Click(Nothing, EventArgs.Empty)
+        Main.ckbDebug.Checked = False
+        Click(Main.btRCCancel)
+        Assert.AreEqual(before, Captures().Length)
+        Assert.IsTrue(Main.btRCStart.Enabled)
+    End Sub
+
+    <Test>
+    Public Sub SetFormatSendsTheChosenSignalingFormat()
+        Main.cbSigFormat.SelectedIndex = 1
+        Click(Main.btnSetSigFormat)
+        Assert.AreEqual(64, CInt(slData(19).sent) And 64)
+        Main.cbSigFormat.SelectedIndex = 0
+        Click(Main.btnSetSigFormat)
+        Assert.AreEqual(0, CInt(slData(19).sent) And 64)
+    End Sub
+
+    <Test>
+    Public Sub ExtraSipFieldsFollowsTheUnitsReply()
+        Dim wasChecked As Boolean = Main.ckbExtraSipFields.Checked
+        Click(Main.ckbExtraSipFields)
+        Assert.AreEqual(Not wasChecked, Main.ckbExtraSipFields.Checked)
+        Click(Main.ckbExtraSipFields)
+        Assert.AreEqual(wasChecked, Main.ckbExtraSipFields.Checked)
+    End Sub
+
+    <Test>
+    Public Sub ExtensionDigitsBoxUnlocksTheLengthAndSetsIt()
+        If Main.ckbExtDigits.Checked Then Click(Main.ckbExtDigits)
+        Click(Main.ckbExtDigits)
+        Main.ndExtDigits.Value = 4
+        Assert.IsTrue(Main.ndExtDigits.Enabled)
+        Assert.AreEqual("4", slData(8).now)
+        Click(Main.ckbExtDigits)
+        Assert.IsFalse(Main.ndExtDigits.Enabled)
+        Assert.AreEqual("0", slData(8).now)
+    End Sub
+
+    <Test>
+    Public Sub BaudButtonsSetTheBaudWhenCheckedInCode()
+        Main.rbSerial.Checked = True
+        Main.rb38400.Checked = True
+        Assert.AreEqual("3", slData(22).now)
+        Main.rb9600.Checked = True
+        Assert.AreEqual("9", slData(22).now)
+        Main.rbBroadcast.Checked = True
+    End Sub
+
+    <Test>
+    Public Sub CallProcessingMenuTurnsProcessingOff()
+        Main.CallMonitoringToolStripMenuItem.Checked = True
+        Main.CallMonitoringToolStripMenuItem.PerformClick()
+        Assert.IsFalse(Main.CallMonitoringToolStripMenuItem.Checked)
+        Assert.AreEqual("Call Processing Off", Main.lbCallProcessing.Text)
+        Main.CallMonitoringToolStripMenuItem.PerformClick()
+        Assert.AreEqual("", Main.lbCallProcessing.Text)
+    End Sub
+
+    <Test>
+    Public Sub MyComputerIPShowsThisComputersAddress()
+        Main.MyComputerIPToolStripMenuItem.PerformClick()
+        StringAssert.Contains("192.168.50.10", My.MyProject.Forms.timerMsgbox.lbMessage.Text)
+        My.MyProject.Forms.timerMsgbox.Close()
+    End Sub
+
+    <Test>
+    Public Sub RebootWaitsForTheUnitsBootText()
+        Main.RebootUnitToolStripMenuItem_Click(Nothing, EventArgs.Empty)
+        Assert.IsTrue(bootUpFinished)
+    End Sub
+
+    <Test>
+    Public Sub BroadcastConnectionFindsTheLocalUnit()
+        Main.BroadcastConnectionToolStripMenuItem.PerformClick()
+        Assert.IsTrue(localUnitFound)
+        Assert.AreEqual("255.255.255.255", boxIP)
+    End Sub
+
+    <TestCase("PINGToolStripMenuItem", "frmPing")>
+    <TestCase("PortTestToolStripMenuItem", "frmPortTest")>
+    <TestCase("CheckForUpdatesToolStripMenuItem", "frmUpdater")>
+    <TestCase("SearchForChangesToolStripMenuItem", "frmTLSearch")>
+    <TestCase("FindVertexPortToolStripMenuItem", "frmVertexPortSearch")>
+    <TestCase("SerialDataToolStripMenuItem", "frmSerialMonitoring")>
+    <TestCase("ARPTableToolStripMenuItem", "arpTable")>
+    <TestCase("Button1", "dataFormatDatabase")>
+    <TestCase("btVoipPhonesDevices", "simFilter")>
+    <TestCase("btSIPCallData", "callFilter")>
+    <TestCase("btSuggestGatewayMACs", "FrmSIPGatewayType")>
+    Public Sub OpensItsForm(item As String, form As String)
+        Dim opener As Object = GetType(frmMain).GetProperty(item, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Main)
+        opener.Enabled = True
+        If TypeOf opener Is Control Then Click(opener) Else opener.PerformClick()
+        Dim opened As Form = CallByName(TestProgram.Forms, form, CallType.Get)
+        Assert.IsTrue(opened.Visible)
+        opened.Close()
+    End Sub
+End Class
