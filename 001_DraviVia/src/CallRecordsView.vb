@@ -10,7 +10,7 @@ Public Class CallRecordsView
         Dim strData As String = ""   'variable to store the contents of the file
 
         'define filepath string for the default program path to store the saved data
-        Dim strFilePath As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments + "\Vendorsoft.example\VCT\MyFiles\"
+        Dim strFilePath As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments + "\FenmeMex\VCT\MyFiles\"
 
         'if the directory doesn't exist create it
         If System.IO.Directory.Exists(strFilePath) = False Then

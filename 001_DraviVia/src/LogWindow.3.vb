@@ -46,6 +46,15 @@ Partial Public Class LogWindow
                 MOD1.searchingForPort = "6699"
             End If
         End If
+        If GetLogs Then
+            SendToErrorLogs(receivedBytesOnly)
+            GetLogs = False
+            Exit Sub
+        End If
+        If GetLog Then
+            SendToErrorLogsText(receivedBytesOnly)
+            Exit Sub
+        End If
 
         ' The three capture lists are appended together under captureLock so that index i in each
         ' refers to the same packet. Any other writer must take the same lock and keep that order.

@@ -34,17 +34,19 @@ Public Class UdpReceiverClass
     End Sub
 
     Private Sub Listen(port As Integer)
-        socket = New Socket(AddressFamily.InterNetwork, SocketType.Dgram, ProtocolType.Udp)
-        socket.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
-        socket.EnableBroadcast = True
-        socket.Bind(New IPEndPoint(IPAddress.Any, port))
+        ' The loop keeps its own socket, so a restart that replaces the field ends only this loop.
+        Dim s As New Socket(AddressFamily.InterNetwork, SocketType.Dgram, ProtocolType.Udp)
+        socket = s
+        s.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+        s.EnableBroadcast = True
+        s.Bind(New IPEndPoint(IPAddress.Any, port))
         boundPort = port
         Dim buffer(8100) As Byte
         Do
             Dim remote As EndPoint = New IPEndPoint(IPAddress.Any, 0)
             Dim length As Integer
             Try
-                length = socket.ReceiveFrom(buffer, 0, 2000, SocketFlags.None, remote)
+                length = s.ReceiveFrom(buffer, 0, 2000, SocketFlags.None, remote)
             Catch ex As Exception
                 Exit Do
             End Try
