@@ -30,7 +30,7 @@ Partial Module Mod1
 
     Public Sub locationManagerSave()
         ' This changes the working directory for the whole process, so every later relative path
-        ' resolves under Documents\FenmeMex\VCT.
+        ' resolves under Documents\CalleRio.com\VCT.
         System.IO.Directory.SetCurrentDirectory(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT")
         If lmEntries > 0 Then
             Dim send As String
