@@ -5,7 +5,7 @@ Partial Module Mod1
     Public connectionError As String = "No response from the Vertex unit. Check the connection and try again."
     Public lmConnectionError As String = "No response from the Location Manager unit. Check the location's IP address and port."
     Public debugging As Boolean
-    Public appPort() As Integer = {3520, 6699}
+    Public appPort() As Integer = {6699, 3520}
     Public appPortThread(1) As Threading.Thread
     Public udpReceiverThread As Threading.Thread
     Public activeReceiver As UdpReceiverClass
