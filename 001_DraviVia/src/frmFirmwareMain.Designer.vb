@@ -40,6 +40,7 @@ Partial Class frmFirmwareMain
         Me.firmwareMonitor = New System.Windows.Forms.Timer(Me.components)
         Me.lblCurrentFirmware = New System.Windows.Forms.Label()
         Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.tbBoxPort = New System.Windows.Forms.TextBox()
         Me.SuspendLayout()
         '
         'btnUploadCancel
@@ -169,11 +170,20 @@ Partial Class frmFirmwareMain
         Me.LinkLabel1.TabStop = True
         Me.LinkLabel1.Text = "Vertex Firmware Website"
         '
+        'tbBoxPort
+        '
+        Me.tbBoxPort.Location = New System.Drawing.Point(277, 37)
+        Me.tbBoxPort.Name = "tbBoxPort"
+        Me.tbBoxPort.Size = New System.Drawing.Size(50, 20)
+        Me.tbBoxPort.TabIndex = 17
+        Me.tbBoxPort.Text = "3520"
+        '
         'frmFirmwareMain
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.ClientSize = New System.Drawing.Size(470, 173)
+        Me.Controls.Add(Me.tbBoxPort)
         Me.Controls.Add(Me.LinkLabel1)
         Me.Controls.Add(Me.lblCurrentFirmware)
         Me.Controls.Add(Me.btnUploadCancel)
@@ -210,6 +220,6 @@ Partial Class frmFirmwareMain
     Friend WithEvents btnUploadCancel As System.Windows.Forms.Button
     Friend WithEvents lblCurrentFirmware As System.Windows.Forms.Label
     Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
-    Friend WithEvents tbBoxPort As New System.Windows.Forms.TextBox
+    Friend WithEvents tbBoxPort As System.Windows.Forms.TextBox
 End Class
 End Namespace
