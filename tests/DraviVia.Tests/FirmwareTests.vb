@@ -5,8 +5,9 @@ Imports System.Text
 Imports ICSharpCode.SharpZipLib.Zip
 
 ''' <summary>
-''' Tools > Update firmware against a unit answered from this process: it listens on
-''' 127.0.0.2:boxPort and broadcasts its replies to the program's port on 127.255.255.255.
+''' Tools > Update firmware against a unit answered from this process on 127.0.0.2:boxPort. The
+''' window is made while boxPort names another port, and the unit broadcasts its replies there,
+''' so only the firmware window hears them (the main window cannot read this unit's X reply).
 ''' </summary>
 Public Class FirmwareTests
     Private form As frmFirmwareMain
@@ -22,10 +23,13 @@ Public Class FirmwareTests
         IO.Directory.CreateDirectory(dir)
         File.WriteAllBytes(dir & "\Vertex-119n.hex", hex)
         File.WriteAllBytes(dir & "\Vertex-119o.hex", hex)
-        unit = New FakeUnit
         oldBoxIP = boxIP
         boxIP = "127.0.0.2"
+        Dim mainPort As String = boxPort
+        boxPort = CStr(CInt(mainPort) + 1)
         form = My.MyProject.Forms.frmFirmwareMain
+        boxPort = mainPort
+        unit = New FakeUnit(form.UdpReceiver.nListenPort)
         form.Show()
     End Sub
 
@@ -54,7 +58,7 @@ Public Class FirmwareTests
     Public Sub FindCopiesTheChosenHexIntoTheFirmwareFolder()
         IO.Directory.CreateDirectory(docs & "/Download")
         File.WriteAllBytes(docs & "/Download/Vertex-120n.hex", hex)
-        ChooseFile(docs & "/Download\Vertex-120n.hex")
+        ChooseFile(docs & "/Download\Vertex-120n.hex") 'MONO_IOMAP reads the "\"; the form takes the name after it
         form.btFind.PerformClick()
         Assert.IsTrue(File.Exists(dir & "\Vertex-120n.hex"))
         Assert.AreEqual("Vertex.120n", form.cbFirmwares.SelectedItem)
@@ -108,10 +112,10 @@ Public Class FirmwareTests
     <Test>
     Public Sub FirmwareForOtherHardwareIsRefused()
         Dim caption As String = Nothing
-        WhenDialogOpens(Sub(d)
-                            caption = d.Text
-                            d.Close()
-                        End Sub)
+        WhenDialogOpens("Error", Sub(d)
+                                     caption = d.Text
+                                     d.Close()
+                                 End Sub)
         form.cbFirmwares.SelectedItem = "Vertex.119o"
         form.btUploadFirmware.PerformClick()
         Assert.AreEqual("Error", caption)
@@ -160,10 +164,10 @@ Public Class FirmwareTests
     End Function
 
     ''' <summary>Answers the next modal dialog (file dialog or message box) from a timer.</summary>
-    Private Shared Sub WhenDialogOpens(answer As Action(Of Form))
+    Private Shared Sub WhenDialogOpens(caption As String, answer As Action(Of Form))
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
-                               Dim dialog = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
+                               Dim dialog = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal And f.Text = caption)
                                If dialog Is Nothing Then Exit Sub
                                t.Stop()
                                answer(dialog)
@@ -172,10 +176,10 @@ Public Class FirmwareTests
     End Sub
 
     Private Shared Sub ChooseFile(path As String)
-        WhenDialogOpens(Sub(d)
-                            d.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                            d.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
-                        End Sub)
+        WhenDialogOpens("Please select .hex file.", Sub(d)
+                                                        d.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                                        d.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                                                    End Sub)
     End Sub
 
     Private Class FakeUnit
@@ -184,9 +188,10 @@ Public Class FirmwareTests
         Public AckDelay As Integer
         Private ReadOnly packets As New List(Of Byte())
         Private ReadOnly udp As New UdpClient With {.EnableBroadcast = True}
-        Private ReadOnly pc As New IPEndPoint(IPAddress.Parse("127.255.255.255"), CInt(boxPort))
+        Private ReadOnly pc As IPEndPoint
 
-        Public Sub New()
+        Public Sub New(replyPort As Integer)
+            pc = New IPEndPoint(IPAddress.Parse("127.255.255.255"), replyPort)
             Reset()
             udp.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
             udp.Client.Bind(New IPEndPoint(IPAddress.Parse("127.0.0.2"), CInt(boxPort)))
