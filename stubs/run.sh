@@ -28,9 +28,24 @@ if [ -z "${DISPLAY:-}" ]; then
   Xvfb "$DISPLAY" -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 & xvfbpid=$!
   sleep 1
 fi
+# --- Serial ports (stand-ins) ---------------------------------------------------------------------
+# Two pseudo-terminals (socat) stand in for COM ports. The command sees them as /dev/ttyS0, answered
+# as the unit answers (stubs/bin/vertex-serial; each line written to $VCT_SERIAL_LINES goes out on it),
+# and /dev/ttyS1, a loopback plug. Only the command sees them: it gets an overlay on /dev in its own
+# mount namespace, which also hides this machine's real /dev/ttyS0. Mono's SerialPort fails setting
+# DTR/RTS on a pseudo-terminal, so MONO_CONFIG maps that call (set_signal) to one that returns 0.
+ser=$(mktemp -d /tmp/vctserial.XXXXXX); mkdir "$ser/old" "$ser/up" "$ser/work"; mkfifo "$ser/lines"
+socat pty,rawer,link="$ser/unit" EXEC:"$here/bin/vertex-serial $ser/lines" & serpids=$!
+socat pty,rawer,link="$ser/loop" PIPE & serpids="$serpids $!"
+sed 's#<dllmap dll="MonoPosixHelper" [^>]*/>#&<dllmap dll="MonoPosixHelper"><dllentry dll="libMonoPosixHelper.so" name="set_signal" target="Mono_Posix_Stdlib_EXIT_SUCCESS"/></dllmap>#' /etc/mono/config >"$ser/config"
+export VCT_SERIAL_LINES="$ser/lines" MONO_CONFIG="$ser/config"
+serialdev="mount --rbind /dev $ser/old && mount -t overlay overlay -o lowerdir=$ser/old,upperdir=$ser/up,workdir=$ser/work /dev &&
+  mount --rbind $ser/old/pts /dev/pts && mount --rbind $ser/old/shm /dev/shm && ln -sf $ser/unit /dev/ttyS0 && ln -s $ser/loop /dev/ttyS1"
+trap 'cleanup; kill $serpids 2>/dev/null; rmdir "$ser/old" && rm -rf "$ser"' EXIT
+# ---------------------------------------------------------------------------------------------------
 export MONO_IOMAP=all PATH="$here/bin:$PATH"
 unitexe="$here/VertexUnit/bin/Debug/net48/VertexUnit.exe"
 if [ -f "$unitexe" ]; then
   ip netns exec "$unit" mono "$unitexe" & unitpid=$!
 fi
-ip netns exec "$pc" "$@"
+ip netns exec "$pc" sh -c "$serialdev"' && exec "$@"' sh "$@"

@@ -1,0 +1,66 @@
+Imports System.Reflection
+
+''' <summary>
+''' Jobs that use the host stand-ins of stubs/run.sh: cmd.exe (arp), explorer.exe, ping of the unit's
+''' address and the two serial ports (/dev/ttyS0 answers as the unit, /dev/ttyS1 is a loopback plug).
+''' </summary>
+Public Class HostsTests
+    Private Const UnitIP As String = "192.168.50.2"
+
+    Private Shared Sub Click(form As Form, handler As String)
+        form.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {Nothing, EventArgs.Empty})
+    End Sub
+
+    Private Shared Function UnitMacInArp() As String
+        Call New Net.NetworkInformation.Ping().Send(UnitIP, 1000)
+        Dim line = File.ReadAllLines("/proc/net/arp").First(Function(l) l.StartsWith(UnitIP & " "))
+        Return line.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)(3).Replace(":", "-")
+    End Function
+
+    <Test>
+    Public Sub GetGatewayMacTakesTheGatewayEntryOfArp()
+        Dim main = TestProgram.Main()
+        Dim mac = UnitMacInArp()
+        main.ipGatewayAddress.Text = UnitIP
+        Click(main, "btGetGatewayMAC_Click")
+        Assert.AreEqual(mac.ToUpper, main.miGatewayMACAddress.Text)
+    End Sub
+
+    <Test>
+    Public Sub AGatewayMissingFromArpOpensTheArpTableToChooseFrom()
+        Dim main = TestProgram.Main()
+        Dim mac = UnitMacInArp()
+        main.ipGatewayAddress.Text = "192.168.50.99"
+        Click(main, "btGetGatewayMAC_Click")
+        Dim table = My.MyProject.Forms.arpTable
+        Assert.IsTrue(table.Visible)
+        Assert.That(table.cbMACS.Items.Cast(Of String), Has.Some.Match(UnitIP & "\s+" & mac))
+        table.Close()
+    End Sub
+
+    <Test>
+    Public Sub PingOfTheUnitReplies()
+        TestProgram.Main()
+        Dim ping = My.MyProject.Forms.frmPing
+        ping.Show()
+        ping.ipPingAddress.Text = UnitIP
+        Click(ping, "btnPing_Click")
+        Assert.AreEqual("Ping replied.", ping.rtbPingResponse.Text)
+        ping.Close()
+    End Sub
+
+    <Test>
+    Public Sub SerialScanFindsTheUnitAndTheLoopbackPlug()
+        ' Only under stubs/run.sh are /dev/ttyS0 and ttyS1 the stand-ins and not this machine's port.
+        Assume.That(Environment.GetEnvironmentVariable("VCT_SERIAL_LINES"), [Is].Not.Null)
+        Dim ports = New clsSerialPort().Scan()
+        Assert.AreEqual(clsSerialPort.CID_UNIT, ports("/dev/ttyS0"))
+        Assert.AreEqual(clsSerialPort.LOOPBACK, ports("/dev/ttyS1"))
+    End Sub
+
+    <Test>
+    Public Sub ViewCapturesOpensTheCaptureFolder()
+        Dim main = TestProgram.Main()
+        Assert.DoesNotThrow(Sub() Click(main, "btnViewWiresharkFiles_Click"))
+    End Sub
+End Class
