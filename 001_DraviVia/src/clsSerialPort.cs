@@ -85,6 +85,10 @@ namespace DraviVia
 				portSpeed = baud;
 				// Assigning comPort moves the DataReceived handler onto the new port.
 				comPort = new Microsoft.VisualBasic.Devices.Computer().Ports.OpenSerialPort(port,portSpeed);
+				// Mono never raises DataReceived: a thread watches the open port instead.
+				SerialPort opened = comPort;
+				if (Type.GetType("Mono.Runtime") != null)
+					new Thread(() => { while (opened.IsOpen) { if (opened.BytesToRead > 0) comPort_DataReceived(opened, null); Thread.Sleep(10); } }) { IsBackground = true }.Start();
             }
             catch (UnauthorizedAccessException ex)
             {
