@@ -46,7 +46,8 @@ Module VertexUnit
         New Field("SNDD", 88, A("N")), New Field("STOP", 89, A("N")), New Field("DLST", 90, B(3, 1, 2, 11, 1, 1)),
         New Field("TDS1", 101, A("pool.ntp.org", 20)), New Field("TDS2", 121, A("time.nist.gov", 20)), New Field("TDS4", 141, A("", 20))}
     ReadOnly Serial As Byte() = B(0, &H1A, &H2B, &H3C, &H4D, &H5E)
-    Const VoiceChannels As Byte = 4, FirmwareDigits As String = "33", StationsAt As Integer = 202
+    Const FirmwareDigits As String = "33", StationsAt As Integer = 202
+    Dim VoiceChannels As Byte = 4
     ' Station routing: count, then 35 bytes each (name 10, PC IP 4, phone MAC 6, phone ID 15).
     Dim Stations As Byte() = B(2).Concat(Station("Front Desk", "1001", &H33)).Concat(Station("Lobby", "1002", &H44)).ToArray()
     ' Log files for ^^VxD / ^^VxU: name (13 chars), month, text.
@@ -166,6 +167,11 @@ Module VertexUnit
             Case "BOOT"
                 Reboot(peer)
                 Return
+            Case "DMCP" ' the unit's MAC, for the voice channel change
+                peer.Send(Header("~V", "W"), Serial)
+                Return
+            Case "VCHN" ' 0, voice channel count
+                If value.Length = 2 Then VoiceChannels = value(1)
             Case "NOTE"
                 If value.Length > 0 Then Stations = value
             Case "SIPD"
@@ -175,8 +181,9 @@ Module VertexUnit
                 ElseIf value.Length > 0 AndAlso value(0) = 0 Then
                     capturing = False
                 End If
-            Case Else
+            Case Else ' a name with no value asks for the setting
                 Dim f = Setting(name)
+                If f IsNot Nothing AndAlso value.Length = 0 Then value = f.Value
                 If f IsNot Nothing Then f.Value = value.Concat(New Byte(f.Value.Length - 1) {}).Take(f.Value.Length).ToArray()
         End Select
         peer.Send(Header("~V", "W"), value)
