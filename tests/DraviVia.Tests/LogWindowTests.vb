@@ -26,7 +26,7 @@ Public Class LogWindowTests
         boxPort = "3520"
         boxIP = "255.255.255.255"
         settingThis = "none"
-        populateSLData()
+        TestProgram.Main()
         Log.Show()
         Log.Hide()
         Log.dgvMon.Rows.Clear()
