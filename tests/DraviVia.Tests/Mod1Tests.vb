@@ -186,10 +186,13 @@ Public Class Mod1Tests
     <Test>
     Public Sub SaveNetworkSettingsIsConfirmedByTheUnit()
         Dim main = Unit()
+        downloadAll() ' the unit's own addresses, not what an earlier test left on the form
         main.rbStatic.Checked = True
         main.btSetIPSettings_Click(main.btSetIPSettings, EventArgs.Empty)
         Assert.IsTrue(wizSaveConfirmed)
         StringAssert.Contains("Responded", main.tsLastCommand.Text)
+        main.rbDHCP.Checked = True
+        main.btSetIPSettings_Click(main.btSetIPSettings, EventArgs.Empty)
     End Sub
 
     <Test>
