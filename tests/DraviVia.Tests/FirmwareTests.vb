@@ -45,6 +45,12 @@ Public Class FirmwareTests
         unit.Reset()
     End Sub
 
+    ''' <summary>Lets the receivers deliver what the unit still sends.</summary>
+    <TearDown>
+    Public Sub Drain()
+        waitFor(300)
+    End Sub
+
     <Test>
     Public Sub DetectFindsTheUnitAndShowsItsFirmware()
         unit.Firmware = "20"

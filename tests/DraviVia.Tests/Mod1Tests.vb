@@ -46,6 +46,12 @@ Public Class Mod1Tests
         Return My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments & "/CalleRio.com/VCT/MyLogs/TransferLog_" & Now.Month & "-" & Now.Day & "-" & Now.Year & ".dat"
     End Function
 
+    ''' <summary>Lets the receivers deliver what the unit still sends.</summary>
+    <TearDown>
+    Public Sub Drain()
+        waitFor(300)
+    End Sub
+
     <Test>
     Public Sub TimeOffsetIsQuarterHoursWithTheSignBit()
         Dim main = TestProgram.Main()

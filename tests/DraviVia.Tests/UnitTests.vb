@@ -1,4 +1,10 @@
 Public Class UnitTests
+    ''' <summary>Lets the receivers deliver what the unit still sends.</summary>
+    <TearDown>
+    Public Sub Drain()
+        waitFor(300)
+    End Sub
+
     <Test>
     Public Sub FindsTheUnitAtStartAndLoadsItsSettings()
         Dim main = TestProgram.Main()
