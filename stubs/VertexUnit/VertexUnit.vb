@@ -54,8 +54,9 @@ Module VertexUnit
     ReadOnly Logs As String()() = {
         New String() {"vertexg_1.log", "Jan", "01/15 08:00 Vertex v-133 started" & vbLf & "01/15 08:01 NTP time set" & vbLf},
         New String() {"vertexg_2.log", "Feb", "02/03 09:12 Vertex v-133 started" & vbLf & "02/03 09:20 call 1001 -> 1002" & vbLf}}
-    ' One SIP call between phones 1001 and 1002, as the capture sees it: sent by 1001?, first line, CSeq.
-    ReadOnly CallFlow As Object()() = {
+    ' One SIP call between phones 1001 and 1002, as the capture sees it: sent by 1001?, first line, CSeq;
+    ' before it, 1001's keep-alive OPTIONS to 1002 (a call of its own, Call-ID 0000).
+    ReadOnly CallFlow As Object()() = {New Object() {True, "OPTIONS sip:1002@192.168.50.22 SIP/2.0", "1 OPTIONS"},
         New Object() {True, "INVITE sip:1002@192.168.50.22 SIP/2.0", "1 INVITE"},
         New Object() {False, "SIP/2.0 100 Trying", "1 INVITE"}, New Object() {False, "SIP/2.0 180 Ringing", "1 INVITE"},
         New Object() {False, "SIP/2.0 200 OK", "1 INVITE"}, New Object() {True, "ACK sip:1002@192.168.50.22 SIP/2.0", "1 ACK"},
@@ -207,7 +208,7 @@ Module VertexUnit
                 Thread.Sleep(400)
                 SyncLock Fields
                     If Not capturing Then Return
-                    peer.Send(Header("~V", "S"), Frame(m(0), m(1), m(2), callNo))
+                    peer.Send(Header("~V", "S"), Frame(m(0), m(1), m(2), If(m(2) = "1 OPTIONS", 0, callNo)))
                 End SyncLock
             Next
             Thread.Sleep(2000)
