@@ -4,21 +4,19 @@ Imports System.Text
 Public Class FormsTests
     Private ReadOnly F As My.MyProject.MyForms = My.MyProject.Forms
 
+    Private oldBoxIP As String
+
     <SetUp>
     Public Sub StartProgram()
         TestProgram.Main()
+        oldBoxIP = boxIP
         boxIP = "255.255.255.255"
     End Sub
 
-    ''' <summary>A captured frame as the unit streams it: header, Ethernet (dst, src MAC), IPv4, UDP, SIP text.</summary>
-    Private Shared Sub SendCapturedFrame(sip As String)
-        Dim b As New List(Of Byte)(Encoding.ASCII.GetBytes("~V<U>000001<S>"))
-        b.AddRange({0, &H1A, &H2B, &H3C, &H4D, &H5E, AscW("S"c)})
-        b.AddRange({0, &H1A, &H2B, 0, 0, &H60, 0, &H1A, &H2B, 0, 0, &H61, 8, 0})
-        b.AddRange({&H45, 0, 0, 0, 0, 0, 0, 0, 64, 17, 0, 0, 192, 168, 50, 11, 192, 168, 50, 10})
-        b.AddRange(New Byte(7) {})
-        b.AddRange(Encoding.ASCII.GetBytes(sip))
-        SendAsUnit(b.ToArray())
+    <TearDown>
+    Public Sub Drain()
+        waitFor(300)
+        boxIP = oldBoxIP
     End Sub
 
     Private Shared Sub SendAsUnit(data As Byte())
@@ -41,11 +39,10 @@ Public Class FormsTests
         Dim ed = F.editGroupRouting
         ed.StartOverClearAllToolStripMenuItem.PerformClick()
         ed.btDetectPhones.PerformClick()
-        WaitUntil(Function() sipDumpRunning)
-        SendCapturedFrame("OPTIONS sip:1001@192.168.50.11 SIP/2.0" & vbCrLf & "To: <sip:1001@192.168.50.11>" & vbCrLf & vbCrLf)
-        WaitUntil(Function() ed.tvFoundPhones.Nodes.Count = 1)
+        WaitUntil(Function() ed.tvFoundPhones.Nodes.Count > 0)
         ed.btStop.PerformClick()
-        Assert.AreEqual("00-1A-2B-00-00-60  1001", ed.tvFoundPhones.Nodes(0).Text)
+        F.frmMain.btEditRoutingTable.PerformClick() ' the sync after a capture closes the editor
+        Assert.AreEqual("00-04-13-11-22-44  1002", ed.tvFoundPhones.Nodes(0).Text)
 
         ed.tvFoundPhones.SelectedNode = ed.tvFoundPhones.Nodes(0)
         ed.btAdd.PerformClick()
@@ -53,7 +50,7 @@ Public Class FormsTests
         F.addToRoutingTableCustom.ipComIP.Text = "192.168.50.10"
         F.addToRoutingTableCustom.btAdd.PerformClick()
         Assert.AreEqual(1, grEntries)
-        Assert.AreEqual("00-1A-2B-00-00-60", grData(0).phoneMAC)
+        Assert.AreEqual("00-04-13-11-22-44", grData(0).phoneMAC)
         Assert.AreEqual(0, ed.tvFoundPhones.Nodes.Count)
         Assert.AreEqual("Desk1", F.frmMain.dgvMainRoutingTable.Rows(0).Cells(0).Value)
 
@@ -68,14 +65,11 @@ Public Class FormsTests
         cf.Show()
         cf.ClearToolStripMenuItem.PerformClick()
         cf.btStart.PerformClick()
-        WaitUntil(Function() sipDumpRunning)
         Assert.AreEqual("Active", cf.lbCallFilterActive.Text)
-        SendCapturedFrame("INVITE sip:2002@192.168.50.10 SIP/2.0" & vbCrLf & "From: <sip:1001@192.168.50.11>" & vbCrLf &
-                          "To: <sip:2002@192.168.50.10>" & vbCrLf & "Call-ID: 5a7b9012@host" & vbCrLf & "Content-Length: 0" & vbCrLf & vbCrLf)
-        WaitUntil(Function() cf.tvCallFilter.Nodes.Count > 0)
+        Dim theCall = Function() cf.tvCallFilter.Nodes.Cast(Of TreeNode).FirstOrDefault(Function(n) n.Text = "0001")
+        WaitUntil(Function() theCall() IsNot Nothing AndAlso theCall().Nodes.Count = 7)
         cf.btStop.PerformClick()
-        Assert.AreEqual("9012", cf.tvCallFilter.Nodes(0).Text)
-        Assert.AreEqual(1, cf.tvCallFilter.Nodes(0).Nodes.Count)
+        Assert.AreEqual(7, theCall().Nodes.Count, "INVITE, Trying, Ringing, OK, ACK, BYE, OK")
     End Sub
 
     <Test>
@@ -122,6 +116,10 @@ Public Class FormsTests
         Assert.IsTrue(F.frmMain.rbSerial.Checked)
         Assert.AreEqual("Serial Port", wizSoftware)
         Assert.IsTrue(wizFormatSet)
+        F.dataFormatDatabase.Show()
+        F.dataFormatDatabase.lbFormats.SelectedIndex = 0
+        F.dataFormatDatabase.btnSet.PerformClick()
+        Assert.IsTrue(F.frmMain.rbBroadcast.Checked)
     End Sub
 
     <Test>
