@@ -1,5 +1,3 @@
-Imports System.Net.Sockets
-
 ''' <summary>
 ''' frmMain's handlers, against the unit stand-in where they talk to the unit.
 ''' </summary>
@@ -9,6 +7,20 @@ Public Class FrmMainTests
             Return TestProgram.Main()
         End Get
     End Property
+
+    Private oldBoxIP As String
+
+    <SetUp>
+    Public Sub UseTheLocalUnit()
+        oldBoxIP = boxIP
+        boxIP = "255.255.255.255"
+    End Sub
+
+    <TearDown>
+    Public Sub Drain()
+        waitFor(300)
+        boxIP = oldBoxIP
+    End Sub
 
     Private Shared Sub Click(c As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
@@ -32,29 +44,28 @@ Public Class FrmMainTests
 
     <Test>
     Public Sub EditingDnsOrGatewayMacLightsItsSetButton()
+        Dim dns As String = Main.ipDNSAddress.Text, gatewayMac As String = Main.miGatewayMACAddress.Text
         Main.ipDNSAddress.Text = "10.9.8.7"
         Main.miGatewayMACAddress.Text = "00-11-22-33-44-55"
         Assert.IsTrue(Main.btSetDNSAddress.Enabled)
         Assert.IsTrue(Main.btSetIPSettings.Enabled)
         Assert.AreEqual("00-11-22-33-44-55", slData(10).now)
+        Main.ipDNSAddress.Text = dns
+        Main.miGatewayMACAddress.Text = gatewayMac
     End Sub
 
     <Test>
     Public Sub StopAndSaveWritesAPcapFileAndZipThatCopyRecentFinds()
         Main.ckbDebug.Checked = True
         Main.btRCStart_Click(Nothing, EventArgs.Empty)
-        Dim frame As Byte() = Text.Encoding.ASCII.GetBytes("~V<U>000001<S>123456X" & "frame-from-the-unit")
-        Using udp As New UdpClient()
-            udp.Send(frame, frame.Length, "127.0.0.1", CInt(boxPort))
-        End Using
-        waitFor(500)
+        waitFor(1000)
         Main.btRCStop_Click(Nothing, EventArgs.Empty)
         Main.ckbDebug.Checked = False
 
         Dim cap As FileInfo = Captures().Last()
         Dim bytes As String = Text.Encoding.ASCII.GetString(File.ReadAllBytes(cap.FullName))
         StringAssert.StartsWith(Text.Encoding.ASCII.GetString({&HD4, &HC3, &HB2, &HA1}), bytes)
-        StringAssert.Contains("frame-from-the-unit", bytes)
+        StringAssert.Contains("sip:1002@192.168.50.22 SIP/2.0", bytes)
         Assert.IsTrue(File.Exists(cap.DirectoryName & "ZIP/" & Path.ChangeExtension(cap.Name, ".zip")))
         Click(Main.btnCopyRecent)
         StringAssert.EndsWith(cap.Name, CType(Clipboard.GetDataObject().GetData(DataFormats.FileDrop), String())(0))
@@ -137,6 +148,7 @@ Public Class FrmMainTests
 
     <Test>
     Public Sub BroadcastConnectionFindsTheLocalUnit()
+        boxIP = "127.0.0.1"
         Main.BroadcastConnectionToolStripMenuItem.PerformClick()
         Assert.IsTrue(localUnitFound)
         Assert.AreEqual("255.255.255.255", boxIP)
