@@ -210,6 +210,7 @@ Public Class LocationManager
                 ckbMulticast.Checked = multicast_enabled
                 localUnitFound = False
                 usingLocationManager = False
+                LogWindow.restartUDPThread(My.Settings.vertexPort)
                 broadcastFind()
                 ' The reply to broadcastFind must set localUnitFound within these two seconds.
                 waitFor(2000)

@@ -51,7 +51,7 @@ Public Class UdpReceiverClass
                 Exit Do
             End Try
             recIP = CType(remote, IPEndPoint).Address.ToString
-            receivedMessage = System.Text.Encoding.UTF8.GetString(buffer, 0, length)
+            receivedMessage = System.Text.Encoding.GetEncoding(28591).GetString(buffer, 0, length)
             receivedMessageAscii = System.Text.Encoding.ASCII.GetString(buffer, 0, length)
             receviedMessageBytes = CType(buffer.Clone(), Byte())
             Dim only(length - 1) As Byte

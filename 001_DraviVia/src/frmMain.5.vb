@@ -749,7 +749,7 @@ Partial Public Class frmMain
                     ' Takes the adapter's second unicast address. Adapters with fewer than two
                     ' addresses throw, and the Catch skips them.
                     Dim gatewayAddress = singleNic.GetIPProperties.UnicastAddresses(1).Address
-                    If gatewayAddress.ToString = "127.0.0.1" Then Continue For
+                    If gatewayAddress.ToString = "127.0.0.1" Or gatewayAddress.AddressFamily <> Net.Sockets.AddressFamily.InterNetwork Then Continue For
                     cbNetworkAdapters.Text = gatewayAddress.ToString
                     udpConnect("3520", "")
                     settingThis = "sync"

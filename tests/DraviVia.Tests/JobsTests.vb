@@ -1,0 +1,187 @@
+Imports System.Reflection
+
+''' <summary>
+''' The jobs that cross several forms, run from frmMain as a user runs them, against the unit
+''' stand-in (stubs/run.sh). Message boxes on the way are answered from a timer.
+''' </summary>
+Public Class JobsTests
+    Private ReadOnly F As My.MyProject.MyForms = My.MyProject.Forms
+    Private Shared ReadOnly vct As String = My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT"
+    Private Shared ReadOnly shown As New List(Of String)
+    Private Shared answerer As Timer
+
+    ''' <summary>From a timer, answers each message box with the first of these buttons it has, keeping what it said.</summary>
+    Private Shared Sub AnswerMessages(ParamArray buttons As String())
+        If answerer IsNot Nothing Then answerer.Stop()
+        shown.Clear()
+        answerer = New Timer With {.Interval = 200}
+        AddHandler answerer.Tick, Sub()
+                                      For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal And x.GetType().Name.Contains("MessageBox")).ToArray()
+                                          shown.Add(box.Text & ": " & String.Join(" ", box.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(box))))
+                                          Dim b = box.Controls.OfType(Of Button).Where(Function(x) buttons.Contains(x.Text)).OrderBy(Function(x) Array.IndexOf(buttons, x.Text)).FirstOrDefault()
+                                          If b Is Nothing Then box.Close() Else b.PerformClick()
+                                      Next
+                                  End Sub
+        answerer.Start()
+    End Sub
+
+    ''' <summary>Brings the button's tab to the front and clicks it, as a user does.</summary>
+    Private Shared Sub Click(b As Button)
+        Dim c As Control = b
+        Do While c IsNot Nothing
+            If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
+            c = c.Parent
+        Loop
+        b.PerformClick()
+    End Sub
+
+    Private Shared Sub WaitUntil(done As Func(Of Boolean), Optional ms As Integer = 10000)
+        Dim sw = Stopwatch.StartNew()
+        While Not done() And sw.ElapsedMilliseconds < ms
+            waitFor(100)
+        End While
+    End Sub
+
+    <SetUp>
+    Public Sub StartProgram()
+        TestProgram.Main()
+        boxIP = "255.255.255.255"
+        AnswerMessages("OK", "Yes")
+    End Sub
+
+    <TearDown>
+    Public Sub BackToTheLocalUnit()
+        answerer.Stop()
+        Console.WriteLine("SHOWN: " & String.Join("|", shown)) : Console.WriteLine("TLOG: " & transfersLog.Replace(vbCr, vbLf))
+        waitFor(300)
+        mySafeMode = False
+        usingLocationManager = False
+        boxIP = "255.255.255.255"
+        boxPort = "3520"
+        F.LogWindow.restartUDPThread(3520)
+        For Each form In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot F.frmMain And x IsNot F.LogWindow And x.Visible).ToArray()
+            form.Close()
+        Next
+    End Sub
+
+    <Test>
+    Public Sub LocationManagerKeepsLocationsAndConnectsToOne()
+        F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
+        Dim lm = F.LocationManager
+        For Each name In {"Bench", "Spare"}
+            lm.btCreate.PerformClick()
+            F.lmCreateNewLocation.tbName.Text = name
+            F.lmCreateNewLocation.ipAddress.Text = If(name = "Bench", "192.168.50.2", "10.1.1.1")
+            F.lmCreateNewLocation.tbPort.Text = "6699"
+            F.lmCreateNewLocation.btCreate.PerformClick()
+        Next
+        lm.dgvLocations.CurrentCell = lm.dgvLocations.Rows(lmEntries - 2).Cells(0)
+        lm.btEdit.PerformClick()
+        F.lmChangeLocation.tbName.Text = "Bench 2"
+        F.lmChangeLocation.btChange.PerformClick()
+        lm.dgvLocations.CurrentCell = lm.dgvLocations.Rows(lmEntries - 1).Cells(0)
+        lm.btRemove.PerformClick()
+        Dim saved = File.ReadAllText(vct & "\LocationManager.dat")
+        StringAssert.Contains("<n>Bench 2</n>" & vbCr & "<i>192.168.50.2</i>" & vbCr & "<p>6699</p>", saved)
+        StringAssert.DoesNotContain("Spare", saved)
+
+        F.frmMain.tbUnitNumber.Text = "999999"
+        lm.dgvLocations.CurrentCell = lm.dgvLocations.Rows(lmEntries - 1).Cells(0)
+        lm.btChoose.PerformClick()
+        Assert.AreEqual(6699, F.LogWindow.UdpReceiver.boundPort)
+        Assert.AreEqual("Location: Bench 2", F.frmMain.tsLocation.Text)
+        Assert.AreEqual("000001", F.frmMain.tbUnitNumber.Text)
+        Assert.IsTrue(F.frmWizardCheck.Visible, "the unit's firmware asks for the setup wizard")
+        F.frmWizardCheck.Button2.PerformClick()
+
+        F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
+        F.frmMain.tbUnitNumber.Text = "999999"
+        Console.WriteLine("NIC: [" & F.frmMain.cbNetworkAdapters.Text & "] " & String.Join(",", F.frmMain.cbNetworkAdapters.Items.Cast(Of Object)))
+        F.LocationManager.btLocalUnit.PerformClick()
+        Assert.IsTrue(usingLocalUnit, "local")
+        StringAssert.StartsWith("Location: Local Unit:255.255.255.255", F.frmMain.tsLocation.Text)
+        Assert.AreEqual("000001", F.frmMain.tbUnitNumber.Text)
+    End Sub
+
+    ''' <summary>Sets a value on each tab that Save all writes; the station Patio is added to or removed from the routing table.</summary>
+    Private Sub SetEveryTab(unitNumber As String, sipMac As String, hours As String, dstDay As Integer, outbound As Boolean, patio As Boolean)
+        Dim m = F.frmMain
+        m.tbUnitNumber.Text = unitNumber
+        m.miSIPHostMAC.Text = sipMac
+        m.rbTOEnter.Checked = True
+        m.cbTOHours.SelectedItem = hours
+        m.cbDSTS1.SelectedIndex = dstDay
+        m.ckbOutbound.Checked = outbound
+        Click(m.btEditRoutingTable)
+        Dim ed = F.editGroupRouting
+        If patio Then
+            ed.btAddCustom.PerformClick()
+            F.addToRoutingTableCustom.tbStationName.Text = "Patio"
+            F.addToRoutingTableCustom.ipComIP.Text = "192.168.50.30"
+            F.addToRoutingTableCustom.miPhoneMAC.Text = "00-04-13-11-22-55"
+            F.addToRoutingTableCustom.tbPhoneID.Text = "1003"
+            F.addToRoutingTableCustom.btAdd.PerformClick()
+            Console.WriteLine("ADDED " & grEntries & " " & String.Join("|", shown))
+        ElseIf grEntries = 3 Then
+            ed.dgvRoutingTable.CurrentCell = ed.dgvRoutingTable.Rows(2).Cells(0)
+            ed.btRemove.PerformClick()
+        End If
+        ed.CloseToolStripMenuItem.PerformClick()
+    End Sub
+
+    <Test>
+    Public Sub SaveAllWritesEveryTabAndLoadAllBringsItBack()
+        Dim m = F.frmMain
+        Console.WriteLine("STATE [" & m.cbNetworkAdapters.Text & "] " & boxIP & ":" & boxPort & " " & usingLocationManager & multicast_enabled)
+        Click(m.btLoadFromUnit)
+        Console.WriteLine("STATE [" & m.cbNetworkAdapters.Text & "] " & boxIP & ":" & boxPort & " " & usingLocationManager & multicast_enabled & overallConnected)
+        Dim logStart = transfersLog.Length
+        SetEveryTab("000077", "00-04-13-2A-3B-4D", "-6", 2, False, True)
+        Click(m.btSaveAllToUnit)
+        CollectionAssert.IsEmpty(shown, "no section failed")
+        Dim log = transfersLog.Substring(logStart)
+
+        SetEveryTab("000000", "00-00-00-00-00-00", "3", 4, True, False)
+        Click(m.btLoadFromUnit)
+        Assert.AreEqual("000077", m.tbUnitNumber.Text)
+        Assert.AreEqual("00-04-13-2A-3B-4D", m.miSIPHostMAC.Text)
+        Assert.AreEqual(-6, myTimeZones(m.cbTimeOffset.SelectedIndex).offsetHrs)
+        Assert.AreEqual(2, m.cbDSTS1.SelectedIndex)
+        Assert.IsFalse(m.ckbOutbound.Checked)
+        Assert.AreEqual("Patio", m.dgvMainRoutingTable.Rows(2).Cells(0).Value)
+
+        m.ViewTodaysLogToolStripMenuItem.PerformClick()
+        StringAssert.Contains(log, F.TransfersLogView.rtbTransfersLog.Text)
+        StringAssert.DoesNotContain("Failed", log)
+        For Each section In {"Unit Number", "SIP Host MAC Address", "Time offset", "Daylight Savings Time", "Outbound Calls"}
+            StringAssert.Contains("------Success------", log.Substring(0, log.IndexOf("Changed:  " & section)))
+        Next
+        StringAssert.Contains("PASSED-----------------Old Station Routing Data", log)
+
+        SetEveryTab("000001", "00-04-13-2A-3B-4C", "-5", 1, True, False)
+        Click(m.btSaveAllToUnit)
+        CollectionAssert.IsEmpty(shown)
+    End Sub
+
+    <Test>
+    Public Sub OverwriteInSafeModeWritesEverySectionAndReportsIt()
+        mySafeMode = True
+        F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
+        Dim lm = F.LocationManager
+        Assert.IsTrue(lm.btOverwrite.Visible)
+        lm.btLocalUnit.PerformClick()
+        Assert.AreEqual("Unit to overwrite: Local Unit(s)", lm.lbOverwrite.Text)
+        lm.btOverwrite.PerformClick()
+        Dim report = shown.Last()
+        Dim passed = report.Substring(0, report.IndexOf("Saves Failed")), failed = report.Substring(report.IndexOf("Saves Failed"))
+        For Each section In {"Unit Number", "IP Settings", "UDP Port", "DNS IP Address", "Time offset", "Daylight Savings Time", "Time Server 1", "Time Server 2",
+                             "Mode I/G/S", "Broadcast IP Address", "Call accounting", "Stream w/o", "Format C/L", "Stream S/E/B", "Outbound", "Detailed", "Station Routing"}
+            StringAssert.Contains(section, passed)
+        Next
+        ' Firmware 119 and above keeps two time servers; the baud rate is written only for serial output.
+        For Each section In {"Time Server 3", "Time Server 4", "Baud Rate"}
+            StringAssert.Contains(section, failed)
+        Next
+        Assert.AreEqual("Last Command: Overwrite failed", F.frmMain.tsLastCommand.Text)
+    End Sub
+End Class
