@@ -12,7 +12,8 @@ Module Mod1
     Public lmData() As locationMangerData
     Public simFilterData(,) As String
     Public eventList As List(Of statusEvents)
-    Private unknownPoint As Integer
+    ' A status word counts only in a SIP first line: in a captured frame that starts at 42 ("200 OK" at 50).
+    Private unknownPoint As Integer = 60
     Public Function LocationManagerContains(s As String)
         For Each data As locationMangerData In lmData
             If data.name = s Then Return True

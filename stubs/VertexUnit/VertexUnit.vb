@@ -54,12 +54,13 @@ Module VertexUnit
     ReadOnly Logs As String()() = {
         New String() {"vertexg_1.log", "Jan", "01/15 08:00 Vertex v-133 started" & vbLf & "01/15 08:01 NTP time set" & vbLf},
         New String() {"vertexg_2.log", "Feb", "02/03 09:12 Vertex v-133 started" & vbLf & "02/03 09:20 call 1001 -> 1002" & vbLf}}
-    ' One SIP call between phones 1001 and 1002, as the capture sees it: sent by 1001?, first line, CSeq.
+    ' One SIP call from phone 1001 out through the SIP gateway (MAC ending 55) to 1-800-444-4444, as the
+    ' capture sees it: sent by 1001?, first line, CSeq.
     ReadOnly CallFlow As Object()() = {
-        New Object() {True, "INVITE sip:1002@192.168.50.22 SIP/2.0", "1 INVITE"},
+        New Object() {True, "INVITE sip:18004444444@192.168.50.22 SIP/2.0", "1 INVITE"},
         New Object() {False, "SIP/2.0 100 Trying", "1 INVITE"}, New Object() {False, "SIP/2.0 180 Ringing", "1 INVITE"},
-        New Object() {False, "SIP/2.0 200 OK", "1 INVITE"}, New Object() {True, "ACK sip:1002@192.168.50.22 SIP/2.0", "1 ACK"},
-        New Object() {True, "BYE sip:1002@192.168.50.22 SIP/2.0", "2 BYE"}, New Object() {False, "SIP/2.0 200 OK", "2 BYE"}}
+        New Object() {False, "SIP/2.0 200 OK", "1 INVITE"}, New Object() {True, "ACK sip:18004444444@192.168.50.22 SIP/2.0", "1 ACK"},
+        New Object() {True, "BYE sip:18004444444@192.168.50.22 SIP/2.0", "2 BYE"}, New Object() {False, "SIP/2.0 200 OK", "2 BYE"}}
     Dim capturing As Boolean, silentUntil As DateTime
 
     Function Station(name As String, id As String, macEnd As Integer) As Byte()
@@ -217,9 +218,9 @@ Module VertexUnit
     Function Frame(from1001 As Boolean, firstLine As String, cseq As String, callNo As Integer) As Byte()
         Dim sip = A(firstLine & vbCrLf & "Via: SIP/2.0/UDP 192.168.50.21:5060;branch=z9hG4bK" & callNo & vbCrLf &
             "From: ""Desk 1001"" <sip:1001@192.168.50.21>;tag=1001" & vbCrLf &
-            "To: <sip:1002@192.168.50.22>" & If(firstLine.StartsWith("SIP/2.0") Or cseq.EndsWith("BYE") Or cseq.EndsWith("ACK"), ";tag=1002", "") & vbCrLf &
+            "To: <sip:18004444444@192.168.50.22>" & If(firstLine.StartsWith("SIP/2.0") Or cseq.EndsWith("BYE") Or cseq.EndsWith("ACK"), ";tag=1002", "") & vbCrLf &
             "Call-ID: " & callNo.ToString("x4") & "@192.168.50.21" & vbCrLf & "CSeq: " & cseq & vbCrLf & "Content-Length: 0" & vbCrLf & vbCrLf)
-        Dim ends = If(from1001, {&H33, 21, &H44, 22}, {&H44, 22, &H33, 21})
+        Dim ends = If(from1001, {&H33, 21, &H55, 22}, {&H55, 22, &H33, 21})
         Dim ip = B(&H45, 0, (28 + sip.Length) \ 256, (28 + sip.Length) Mod 256, 0, 0, &H40, 0, 64, 17, 0, 0, 192, 168, 50, ends(1), 192, 168, 50, ends(3))
         Dim sum = Enumerable.Range(0, 10).Sum(Function(i) ip(2 * i) * 256 + ip(2 * i + 1))
         sum = (sum And &HFFFF) + (sum >> 16)

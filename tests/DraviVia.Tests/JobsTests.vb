@@ -163,6 +163,38 @@ Public Class JobsTests
         CollectionAssert.IsEmpty(shown)
     End Sub
 
+    ''' <summary>Runs a Phones capture until the unit's list shows a device whose text contains this.</summary>
+    Private Function PhonesFound(wanted As String) As String()
+        Dim sf = F.simFilter
+        sf.ClearListToolStripMenuItem.PerformClick()
+        sf.btStartSIP.PerformClick()
+        Dim found = Function() sf.tvSIMFilter.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).Select(Function(n) n.Text).ToArray()
+        WaitUntil(Function() found().Any(Function(t) t.Contains(wanted)), 20000)
+        sf.btStopSIP.PerformClick()
+        waitFor(300)
+        Return found()
+    End Function
+
+    <Test>
+    Public Sub PhonesShowsTheGatewayThenThePhonesOnceItIsTheSipHost()
+        Dim m = F.frmMain
+        m.tcMainControl.SelectedTab = m.tpAdvancedOptions
+        m.tbSIPDumpPassword.Text = globalPassword
+        Click(m.btVoipPhonesDevices)
+        CollectionAssert.Contains(PhonesFound("18004444444"), "00-04-13-11-22-55  18004444444")
+        Dim sf = F.simFilter
+        sf.tvSIMFilter.SelectedNode = sf.tvSIMFilter.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("18004444444"))
+        Dim setAsSipHost As New ToolStripMenuItem("Set MAC as SIP Host") With {.Tag = "sendToHost"}
+        GetType(simFilter).GetMethod("copySIMSelection", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(sf, {setAsSipHost, EventArgs.Empty})
+        Assert.AreEqual("00-04-13-11-22-55", m.miSIPHostMAC.Text)
+        Click(m.btSetIPSettings)
+        Assert.AreEqual("00-04-13-11-22-55", slData(31).old, "the unit confirmed the SIP host MAC")
+
+        CollectionAssert.Contains(PhonesFound("Desk 1001"), "00-04-13-11-22-33  Desk 1001")
+        m.miSIPHostMAC.Text = "00-04-13-2A-3B-4C"
+        Click(m.btSetIPSettings)
+    End Sub
+
     <Test>
     Public Sub OverwriteInSafeModeWritesEverySectionAndReportsIt()
         mySafeMode = True
