@@ -65,6 +65,27 @@ Public Class JobsTests
     End Sub
 
     <Test>
+    Public Sub GatewayDiscoveryFindsTheSipGatewayAndSetsItAsTheSipHost()
+        Dim m = F.frmMain
+        m.tcMainControl.SelectedTab = m.tpAdvancedOptions
+        m.tbSIPDumpPassword.Text = globalPassword
+        Click(m.btSuggestGatewayMACs)
+        Dim gw = F.FrmSIPGatewayType
+        gw.tbDialNumber.Text = "1-800-444-4444"
+        gw.btnStart.PerformClick()
+        Assert.AreEqual("SIP MAC set to: 00-04-13-11-22-55", gw.lbSIPGateway.Text)
+        Assert.AreEqual("Gateway Type: Different than Data Gateway", gw.lbType.Text)
+        Dim found = F.frmFoundGateway
+        Assert.IsTrue(found.Visible)
+        Assert.AreEqual("00-04-13-11-22-55", found.lbMAC.Text)
+        found.btSetGateway.PerformClick()
+        Assert.AreEqual("00-04-13-11-22-55", slData(31).old, "the unit confirmed the SIP host MAC")
+
+        m.miSIPHostMAC.Text = "00-04-13-2A-3B-4C"
+        Click(m.btSetIPSettings)
+    End Sub
+
+    <Test>
     Public Sub LocationManagerKeepsLocationsAndConnectsToOne()
         F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
         Dim lm = F.LocationManager
