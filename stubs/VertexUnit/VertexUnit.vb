@@ -192,6 +192,8 @@ Module VertexUnit
 
     Sub Reboot(peer As Peer)
         capturing = False
+        ' With DHCP on, booting learns the gateway's MAC again.
+        If Setting("DHCP").Value(0) = AscW("Y"c) Then Setting("GMAC").Value = B(0, &HC, &H29, &H4F, &H1A, 1)
         silentUntil = DateTime.Now.AddSeconds(4)
         Call New Thread(Sub()
                             Thread.Sleep(4500)

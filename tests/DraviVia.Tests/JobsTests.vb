@@ -52,7 +52,6 @@ Public Class JobsTests
     <TearDown>
     Public Sub BackToTheLocalUnit()
         answerer.Stop()
-        Console.WriteLine("SHOWN: " & String.Join("|", shown)) : Console.WriteLine("TLOG: " & transfersLog.Replace(vbCr, vbLf))
         waitFor(300)
         mySafeMode = False
         usingLocationManager = False
@@ -117,7 +116,6 @@ Public Class JobsTests
 
         F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
         F.frmMain.tbUnitNumber.Text = "999999"
-        Console.WriteLine("NIC: [" & F.frmMain.cbNetworkAdapters.Text & "] " & String.Join(",", F.frmMain.cbNetworkAdapters.Items.Cast(Of Object)))
         F.LocationManager.btLocalUnit.PerformClick()
         Assert.IsTrue(usingLocalUnit, "local")
         StringAssert.StartsWith("Location: Local Unit:255.255.255.255", F.frmMain.tsLocation.Text)
@@ -142,7 +140,6 @@ Public Class JobsTests
             F.addToRoutingTableCustom.miPhoneMAC.Text = "00-04-13-11-22-55"
             F.addToRoutingTableCustom.tbPhoneID.Text = "1003"
             F.addToRoutingTableCustom.btAdd.PerformClick()
-            Console.WriteLine("ADDED " & grEntries & " " & String.Join("|", shown))
         ElseIf grEntries = 3 Then
             ed.dgvRoutingTable.CurrentCell = ed.dgvRoutingTable.Rows(2).Cells(0)
             ed.btRemove.PerformClick()
@@ -153,9 +150,7 @@ Public Class JobsTests
     <Test>
     Public Sub SaveAllWritesEveryTabAndLoadAllBringsItBack()
         Dim m = F.frmMain
-        Console.WriteLine("STATE [" & m.cbNetworkAdapters.Text & "] " & boxIP & ":" & boxPort & " " & usingLocationManager & multicast_enabled)
         Click(m.btLoadFromUnit)
-        Console.WriteLine("STATE [" & m.cbNetworkAdapters.Text & "] " & boxIP & ":" & boxPort & " " & usingLocationManager & multicast_enabled & overallConnected)
         Dim logStart = transfersLog.Length
         SetEveryTab("000077", "00-04-13-2A-3B-4D", "-6", 2, False, True)
         Click(m.btSaveAllToUnit)
@@ -236,5 +231,70 @@ Public Class JobsTests
             StringAssert.Contains(section, failed)
         Next
         Assert.AreEqual("Last Command: Overwrite failed", F.frmMain.tsLastCommand.Text)
+    End Sub
+    ''' <summary>Answers the wizard's own dialogs as a user does, from a timer, while a step waits for them.</summary>
+    Private Function WizardDialogsAnswered() As Timer
+        Dim busy As Boolean, called As Boolean
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               If busy Then Return
+                               busy = True
+                               If F.frmWizTimeSelect2.Visible Then
+                                   If F.frmWizTimeSelect2.btnYesFirst.Visible Then F.frmWizTimeSelect2.btnYesFirst.PerformClick() Else F.frmWizTimeSelect2.btnOkay.PerformClick()
+                               ElseIf F.frmWizTimeSelect.Visible Then
+                                   Dim ts = F.frmWizTimeSelect
+                                   If ts.btnNoFirst.Visible Then ts.btnNoFirst.PerformClick() Else If ts.btnOkay.Visible Then ts.btnOkay.PerformClick() Else ts.btnYes.PerformClick()
+                               ElseIf F.frmWizTestCalls.Visible Then
+                                   If F.frmWizTestCalls.btCorrect.Enabled Then
+                                       F.frmWizTestCalls.btCorrect.PerformClick()
+                                   ElseIf Not called Then
+                                       called = True
+                                       F.frmMain.SendSampleCallToolStripMenuItem.PerformClick()
+                                   End If
+                               ElseIf F.dataFormatDatabase.Visible Then
+                                   F.dataFormatDatabase.lbFormats.SelectedIndex = 2
+                                   F.dataFormatDatabase.btnSet.PerformClick()
+                               End If
+                               busy = False
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    <Test>
+    Public Sub SetupWizardRunsEveryStepToDone()
+        Dim m = F.frmMain
+        Click(m.btLoadFromUnit)
+        Dim dialogs = WizardDialogsAnswered()
+        m.SetupWizardToolStripMenuItem.PerformClick()
+        Dim wiz = F.frmSetupWizard
+        Assert.IsTrue(wiz.Visible)
+        wiz.ckbWorkingPhones.Checked = True
+        wiz.ckbRePowered.Checked = True
+        WaitUntil(Function() wiz.ckb4Dip.Checked)
+        Assert.IsTrue(wiz.ckb3Amber.Checked And Not wiz.ckb3Amber.Enabled, "the unit's three amber lamps are lit")
+        Assert.IsFalse(wiz.ckb4Dip.Enabled, "the unit's DIP switches are down")
+        wiz.tbDialNumber.Text = "1-800-444-4444"
+        For Each expected In {"Vertex detected both data and VoIP-SIP traffic.", "Gateway MACs set correctly in Vertex.", "Time set correctly.",
+                              "Data output format was set correctly.", "Vertex Found on /dev/ttyS0", "Setup complete."}
+            wiz.btNext.PerformClick()
+            StringAssert.Contains(expected, wiz.rtbMessage.Text)
+        Next
+        Assert.AreEqual("00-04-13-11-22-55", m.miSIPHostMAC.Text)
+        Assert.IsTrue(My.MySettings.Default.wizDone)
+        waitFor(1100)
+        For Each result In {"SIP and Data traffic seen correctly", "DHCP negotiated correctly", "SIP Gateway Found: 00-04-13-11-22-55", "Time set correctly",
+                            "Inbound Caller ID reported correctly", "Vertex Found on /dev/ttyS0"}
+            StringAssert.Contains(result, wiz.rtbLog.Text)
+        Next
+        wiz.btNext.PerformClick()
+        dialogs.Stop()
+        Assert.IsFalse(wiz.Visible)
+        Assert.IsTrue(m.Visible)
+
+        m.rbBroadcast.Checked = True
+        Click(m.btSetDataFormatting)
+        m.miSIPHostMAC.Text = "00-04-13-2A-3B-4C"
+        Click(m.btSetIPSettings)
     End Sub
 End Class
