@@ -209,6 +209,11 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    Private Sub miSIPHostMAC_macTextChanged() Handles miSIPHostMAC.macTextChanged
+        slData(31).now = miSIPHostMAC.Text
+        miGatewayMACAddress_macTextChanged()
+    End Sub
+
     Private Sub tbUnitNumber_KeyPress(sender As Object, e As KeyPressEventArgs) Handles tbUnitNumber.KeyPress
         If Not "1234567890".Contains(e.KeyChar) AndAlso Not e.KeyChar = vbBack Then
             e.Handled = True

@@ -213,6 +213,7 @@ Public Class JobsTests
 
     <Test>
     Public Sub OverwriteInSafeModeWritesEverySectionAndReportsIt()
+        Click(F.frmMain.btLoadFromUnit)
         mySafeMode = True
         F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
         Dim lm = F.LocationManager
@@ -284,7 +285,7 @@ Public Class JobsTests
         Assert.IsTrue(My.MySettings.Default.wizDone)
         waitFor(1100)
         For Each result In {"SIP and Data traffic seen correctly", "DHCP negotiated correctly", "SIP Gateway Found: 00-04-13-11-22-55", "Time set correctly",
-                            "Inbound Caller ID reported correctly", "Vertex Found on /dev/ttyS0"}
+                            "Inbound Caller ID reported correctly", "/dev/ttyS0 : Vertex Found"}
             StringAssert.Contains(result, wiz.rtbLog.Text)
         Next
         wiz.btNext.PerformClick()
@@ -293,8 +294,11 @@ Public Class JobsTests
         Assert.IsTrue(m.Visible)
 
         m.rbBroadcast.Checked = True
+        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.rbBroadcast, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
         Click(m.btSetDataFormatting)
         m.miSIPHostMAC.Text = "00-04-13-2A-3B-4C"
         Click(m.btSetIPSettings)
+        Assert.AreEqual("I", slData(15).old)
+        Assert.AreEqual("00-04-13-2A-3B-4C", slData(31).old)
     End Sub
 End Class
