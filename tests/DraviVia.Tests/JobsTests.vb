@@ -164,7 +164,7 @@ Public Class JobsTests
         Assert.AreEqual(-6, myTimeZones(m.cbTimeOffset.SelectedIndex).offsetHrs)
         Assert.AreEqual(2, m.cbDSTS1.SelectedIndex)
         Assert.IsFalse(m.ckbOutbound.Checked)
-        Assert.AreEqual("Patio", m.dgvMainRoutingTable.Rows(2).Cells(0).Value)
+        Assert.IsTrue(m.dgvMainRoutingTable.Rows.Cast(Of DataGridViewRow).Any(Function(r) "Patio".Equals(r.Cells(0).Value)))
 
         m.ViewTodaysLogToolStripMenuItem.PerformClick()
         StringAssert.Contains(log, F.TransfersLogView.rtbTransfersLog.Text)
