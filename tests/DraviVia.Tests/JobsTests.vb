@@ -111,8 +111,11 @@ Public Class JobsTests
         Assert.AreEqual(6699, F.LogWindow.UdpReceiver.boundPort)
         Assert.AreEqual("Location: Bench 2", F.frmMain.tsLocation.Text)
         Assert.AreEqual("000001", F.frmMain.tbUnitNumber.Text)
-        Assert.IsTrue(F.frmWizardCheck.Visible, "the unit's firmware asks for the setup wizard")
-        F.frmWizardCheck.Button2.PerformClick()
+        Assert.AreEqual("Would you like to run the Vertex Setup Wizard?", F.frmWizardCheck.lbMessage.Text, "the unit's firmware asks for the setup wizard")
+        F.frmWizardCheck.Button1.PerformClick()
+        Assert.IsTrue(F.frmSetupWizard.Visible)
+        F.frmSetupWizard.btCancel.PerformClick()
+        Assert.IsTrue(F.frmMain.Visible)
 
         F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
         F.frmMain.tbUnitNumber.Text = "999999"
