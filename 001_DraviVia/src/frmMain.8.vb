@@ -413,6 +413,11 @@ Partial Public Class frmMain
         Process.Start("http://support.vendor.example/vertex_website.php?tab=support")
     End Sub
 
+    ' A version loaded from a saved configuration sets the number the decoders compare (startingLine needs 133).
+    Private Sub lbFirmwareVersion_TextChanged(sender As Object, e As EventArgs) Handles lbFirmwareVersion.TextChanged
+        ThisUnitsFirmwareVersion = CInt(Val(lbFirmwareVersion.Text))
+    End Sub
+
     Private Sub CheckForUpdatesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CheckForUpdatesToolStripMenuItem.Click
         frmUpdater.Show()
         frmUpdater.Focus()

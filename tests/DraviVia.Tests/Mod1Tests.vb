@@ -124,13 +124,19 @@ Public Class Mod1Tests
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
         Dim main = TestProgram.Main()
         main.tbTimeServer2.Text = "backup.example"
+        main.lbFirmwareVersion.Text = "133 (N)"
+        main.ndLineOffset.Value = 7
         configSettingsLastKnown(False)
         main.tbTimeServer2.Text = ""
+        main.ndLineOffset.Value = 1
+        main.lbFirmwareVersion.Text = "" ' as before any unit answered
+        ThisUnitsFirmwareVersion = Nothing
         Dim lastKnown = My.MyProject.Forms.frmLastKnown
         lastKnown.Show()
         lastKnown.cbUnitNumber.SelectedItem = main.tbUnitNumber.Text
         lastKnown.btLoad.PerformClick()
         Assert.AreEqual("backup.example", main.tbTimeServer2.Text)
+        Assert.AreEqual(7, main.ndLineOffset.Value) ' read because the file's firmware is 133
     End Sub
 
     <Test>
