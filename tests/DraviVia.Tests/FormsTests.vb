@@ -4,19 +4,16 @@ Imports System.Text
 Public Class FormsTests
     Private ReadOnly F As My.MyProject.MyForms = My.MyProject.Forms
 
-    Private oldBoxIP As String
-
+    ''' <summary>The unit as the program finds it at start (broadcastFind), which is left so.</summary>
     <SetUp>
     Public Sub StartProgram()
         TestProgram.Main()
-        oldBoxIP = boxIP
         boxIP = "255.255.255.255"
     End Sub
 
     <TearDown>
     Public Sub Drain()
         waitFor(300)
-        boxIP = oldBoxIP
     End Sub
 
     Private Shared Sub SendAsUnit(data As Byte())

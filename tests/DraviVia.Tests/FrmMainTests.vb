@@ -8,18 +8,15 @@ Public Class FrmMainTests
         End Get
     End Property
 
-    Private oldBoxIP As String
-
+    ''' <summary>The unit as the program finds it at start (broadcastFind); left so, as Broadcast connection leaves it.</summary>
     <SetUp>
     Public Sub UseTheLocalUnit()
-        oldBoxIP = boxIP
         boxIP = "255.255.255.255"
     End Sub
 
     <TearDown>
     Public Sub Drain()
         waitFor(300)
-        boxIP = oldBoxIP
     End Sub
 
     Private Shared Sub Click(c As Control)
