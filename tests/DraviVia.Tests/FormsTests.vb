@@ -36,9 +36,11 @@ Public Class FormsTests
         Dim ed = F.editGroupRouting
         ed.StartOverClearAllToolStripMenuItem.PerformClick()
         ed.btDetectPhones.PerformClick()
+        F.frmMain.btEditRoutingTable.PerformClick() ' each sync (capture start and stop) closes the editor
         WaitUntil(Function() ed.tvFoundPhones.Nodes.Count > 0)
         ed.btStop.PerformClick()
-        F.frmMain.btEditRoutingTable.PerformClick() ' the sync after a capture closes the editor
+        Assert.AreEqual("Off", F.frmMain.lbDumpStatus.Text)
+        F.frmMain.btEditRoutingTable.PerformClick()
         Assert.AreEqual("00-04-13-11-22-44  1002", ed.tvFoundPhones.Nodes(0).Text)
 
         ed.tvFoundPhones.SelectedNode = ed.tvFoundPhones.Nodes(0)
@@ -66,6 +68,7 @@ Public Class FormsTests
         Dim theCall = Function() cf.tvCallFilter.Nodes.Cast(Of TreeNode).FirstOrDefault(Function(n) n.Text = "0001")
         WaitUntil(Function() theCall() IsNot Nothing AndAlso theCall().Nodes.Count = 7)
         cf.btStop.PerformClick()
+        Assert.AreEqual("Off", F.frmMain.lbDumpStatus.Text)
         Assert.AreEqual(7, theCall().Nodes.Count, "INVITE, Trying, Ringing, OK, ACK, BYE, OK")
     End Sub
 
