@@ -111,13 +111,16 @@ Public Class JobsTests
         Assert.AreEqual(6699, F.LogWindow.UdpReceiver.boundPort)
         Assert.AreEqual("Location: Bench 2", F.frmMain.tsLocation.Text)
         Assert.AreEqual("000001", F.frmMain.tbUnitNumber.Text)
-        Assert.IsTrue(F.frmWizardCheck.Visible, "the unit's firmware asks for the setup wizard")
-        F.frmWizardCheck.Button2.PerformClick()
+        Assert.AreEqual("Would you like to run the Vertex Setup Wizard?", F.frmWizardCheck.lbMessage.Text, "the unit's firmware asks for the setup wizard")
+        F.frmWizardCheck.Button1.PerformClick()
+        Assert.IsTrue(F.frmSetupWizard.Visible)
+        F.frmSetupWizard.btCancel.PerformClick()
+        Assert.IsTrue(F.frmMain.Visible)
 
         F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
         F.frmMain.tbUnitNumber.Text = "999999"
         F.LocationManager.btLocalUnit.PerformClick()
-        Assert.IsTrue(usingLocalUnit, "local")
+        Assert.IsTrue(usingLocalUnit)
         StringAssert.StartsWith("Location: Local Unit:255.255.255.255", F.frmMain.tsLocation.Text)
         Assert.AreEqual("000001", F.frmMain.tbUnitNumber.Text)
     End Sub
@@ -228,11 +231,13 @@ Public Class JobsTests
             StringAssert.Contains(section, passed)
         Next
         ' Firmware 119 and above keeps two time servers; the baud rate is written only for serial output.
-        For Each section In {"Time Server 3", "Time Server 4", "Baud Rate"}
+        For Each section In {"Time Server 3", "Time Server 4"}
             StringAssert.Contains(section, failed)
         Next
+        StringAssert.Contains("Baud Rate", If(F.frmMain.rbSerial.Checked, passed, failed))
         Assert.AreEqual("Last Command: Overwrite failed", F.frmMain.tsLastCommand.Text)
     End Sub
+
     ''' <summary>Answers the wizard's own dialogs as a user does, from a timer, while a step waits for them.</summary>
     Private Function WizardDialogsAnswered() As Timer
         Dim busy As Boolean, called As Boolean
