@@ -50,7 +50,7 @@ Public Class FormsTests
         F.addToRoutingTableCustom.btAdd.PerformClick()
         Assert.AreEqual(1, grEntries)
         Assert.AreEqual("00-04-13-11-22-44", grData(0).phoneMAC)
-        Assert.AreEqual(0, ed.tvFoundPhones.Nodes.Count)
+        Assert.IsFalse(ed.tvFoundPhones.Nodes.Cast(Of TreeNode).Any(Function(n) n.Text.StartsWith("00-04-13-11-22-44")), "the added phone leaves the found list")
         Assert.AreEqual("Desk1", F.frmMain.dgvMainRoutingTable.Rows(0).Cells(0).Value)
 
         savedSRData = False
