@@ -109,7 +109,7 @@ Public Class FirmwareTests
         unit.Answer = Function(n, times) If(n = 0, "OK", Nothing)
         Assert.IsTrue(Upload("Vertex.119n", Function() unit.Received.Count = 2 And form.btnUploadCancel.Enabled))
         form.btnUploadCancel.PerformClick()
-        Assert.IsTrue(Until(Function() form.firmware Is Nothing))
+        Assert.IsTrue(WaitUntil(Function() form.firmware Is Nothing, 8000))
         waitFor(1500)
         Assert.AreEqual("Status: Cancelled", form.lbWait.Text)
         Assert.AreEqual(2, unit.Received.Count)
@@ -158,28 +158,8 @@ Public Class FirmwareTests
     Private Function Upload(item As String, finished As Func(Of Boolean)) As Boolean
         form.cbFirmwares.SelectedItem = item
         form.btUploadFirmware.PerformClick()
-        Return Until(finished)
+        Return WaitUntil(finished, 8000)
     End Function
-
-    Private Shared Function Until(condition As Func(Of Boolean)) As Boolean
-        Dim watch = Stopwatch.StartNew
-        Do Until condition() OrElse watch.ElapsedMilliseconds > 8000
-            waitFor(50)
-        Loop
-        Return condition()
-    End Function
-
-    ''' <summary>Answers the next modal dialog (file dialog or message box) from a timer.</summary>
-    Private Shared Sub WhenDialogOpens(caption As String, answer As Action(Of Form))
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               Dim dialog = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal And f.Text = caption)
-                               If dialog Is Nothing Then Exit Sub
-                               t.Stop()
-                               answer(dialog)
-                           End Sub
-        t.Start()
-    End Sub
 
     Private Shared Sub ChooseFile(path As String)
         WhenDialogOpens("Please select .hex file.", Sub(d)

@@ -22,13 +22,6 @@ Public Class FormsTests
         End Using
     End Sub
 
-    Private Shared Sub WaitUntil(done As Func(Of Boolean), Optional ms As Integer = 5000)
-        Dim sw = Stopwatch.StartNew()
-        While Not done() And sw.ElapsedMilliseconds < ms
-            waitFor(100)
-        End While
-    End Sub
-
     <Test>
     Public Sub StationRoutingEditorBuildsATableFromAFoundPhoneAndSavesItToTheUnit()
         F.frmMain.tcMainControl.SelectedTab = F.frmMain.tpGroupRouting
@@ -37,7 +30,7 @@ Public Class FormsTests
         ed.StartOverClearAllToolStripMenuItem.PerformClick()
         ed.btDetectPhones.PerformClick()
         F.frmMain.btEditRoutingTable.PerformClick() ' each sync (capture start and stop) closes the editor
-        WaitUntil(Function() ed.tvFoundPhones.Nodes.Count > 0)
+        WaitUntil(Function() ed.tvFoundPhones.Nodes.Count > 0, 5000)
         ed.btStop.PerformClick()
         Assert.AreEqual("Off", F.frmMain.lbDumpStatus.Text)
         F.frmMain.btEditRoutingTable.PerformClick()
@@ -66,7 +59,7 @@ Public Class FormsTests
         cf.btStart.PerformClick()
         Assert.AreEqual("Active", cf.lbCallFilterActive.Text)
         Dim theCall = Function() cf.tvCallFilter.Nodes.Cast(Of TreeNode).FirstOrDefault(Function(n) n.Text = "0001")
-        WaitUntil(Function() theCall() IsNot Nothing AndAlso theCall().Nodes.Count = 7)
+        WaitUntil(Function() theCall() IsNot Nothing AndAlso theCall().Nodes.Count = 7, 5000)
         cf.btStop.PerformClick()
         Assert.AreEqual("Off", F.frmMain.lbDumpStatus.Text)
         Assert.AreEqual(7, theCall().Nodes.Count, "INVITE, Trying, Ringing, OK, ACK, BYE, OK")
@@ -101,7 +94,7 @@ Public Class FormsTests
         F.frmWizTestCalls.Show()
         F.CallRecords.dgvCalls.Rows.Add("00-1A2B3C-4D-5E", "01", "O", "S", "0000", "G", "A0", "01/01", "00:00 PM", "555-000-0000", "Out")
         F.CallRecords.dgvCalls.Rows.Add("00-1A2B3C-4D-5E", "01", "I", "S", "0000", "G", "A0", "01/01", "00:00 PM", "777-000-0000 ", "In")
-        WaitUntil(Function() wizInboundCallSeen)
+        WaitUntil(Function() wizInboundCallSeen, 5000)
         Assert.AreEqual("777-000-0000", wizCallFrom)
         F.frmWizTestCalls.btCorrect.PerformClick()
         Assert.IsTrue(wizInboundCallCorrect)
@@ -126,7 +119,7 @@ Public Class FormsTests
     Public Sub DebugStationRoutingShowsTheUnitsStationReport()
         F.FrmDebugStationRouting.Show()
         SendAsUnit(Encoding.ASCII.GetBytes("^^<U>000001<S>" & "ABCDEF$" & "[SR][StationStart]Desk1 1001[StationEnd]"))
-        WaitUntil(Function() F.FrmDebugStationRouting.rtbSTLog.Text <> "")
+        WaitUntil(Function() F.FrmDebugStationRouting.rtbSTLog.Text <> "", 5000)
         Assert.That(F.FrmDebugStationRouting.rtbSTLog.Text, Does.StartWith("Desk1 1001"))
     End Sub
 End Class

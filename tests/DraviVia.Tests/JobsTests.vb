@@ -25,23 +25,6 @@ Public Class JobsTests
         answerer.Start()
     End Sub
 
-    ''' <summary>Brings the button's tab to the front and clicks it, as a user does.</summary>
-    Private Shared Sub Click(b As Button)
-        Dim c As Control = b
-        Do While c IsNot Nothing
-            If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
-            c = c.Parent
-        Loop
-        b.PerformClick()
-    End Sub
-
-    Private Shared Sub WaitUntil(done As Func(Of Boolean), Optional ms As Integer = 10000)
-        Dim sw = Stopwatch.StartNew()
-        While Not done() And sw.ElapsedMilliseconds < ms
-            waitFor(100)
-        End While
-    End Sub
-
     <SetUp>
     Public Sub StartProgram()
         TestProgram.Main()
@@ -277,7 +260,7 @@ Public Class JobsTests
         Assert.IsTrue(wiz.Visible)
         wiz.ckbWorkingPhones.Checked = True
         wiz.ckbRePowered.Checked = True
-        WaitUntil(Function() wiz.ckb4Dip.Checked)
+        WaitUntil(Function() wiz.ckb4Dip.Checked, 10000)
         Assert.IsTrue(wiz.ckb3Amber.Checked And Not wiz.ckb3Amber.Enabled, "the unit's three amber lamps are lit")
         Assert.IsFalse(wiz.ckb4Dip.Enabled, "the unit's DIP switches are down")
         wiz.tbDialNumber.Text = "1-800-444-4444"

@@ -69,14 +69,6 @@ Public Class LogWindowTests
         End Using
     End Sub
 
-    Private Function WaitUntil(done As Func(Of Boolean)) As Boolean
-        For i = 1 To 40
-            If done() Then Return True
-            waitFor(100)
-        Next
-        Return done()
-    End Function
-
     Private Function Cells(row As Integer) As String()
         Return Calls.dgvCalls.Rows(row).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray
     End Function

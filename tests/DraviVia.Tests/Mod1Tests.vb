@@ -19,27 +19,12 @@ Public Class Mod1Tests
         Return main
     End Function
 
-    ''' <summary>Brings the button's tab to the front and clicks it, as a user does.</summary>
-    Private Shared Sub Click(b As Button)
-        Dim c As Control = b
-        Do While c IsNot Nothing
-            If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
-            c = c.Parent
-        Loop
-        b.PerformClick()
-    End Sub
-
     ''' <summary>Answers the next file dialog with this title (typing fileName if given) from a timer.</summary>
     Private Shared Sub AnswerDialog(title As String, Optional fileName As String = Nothing)
-        Dim t As New Windows.Forms.Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               Dim dialog = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = title)
-                               If dialog Is Nothing Then Return
-                               t.Stop()
-                               If fileName IsNot Nothing Then dialog.ActiveControl.Text = fileName
-                               CType(dialog.AcceptButton, Button).PerformClick()
-                           End Sub
-        t.Start()
+        WhenDialogOpens(title, Sub(dialog)
+                                   If fileName IsNot Nothing Then dialog.ActiveControl.Text = fileName
+                                   CType(dialog.AcceptButton, Button).PerformClick()
+                               End Sub)
     End Sub
 
     Private Shared Function LogFile() As String
