@@ -244,6 +244,19 @@ Partial Public Class LogWindow
 
     Public Sub serveTime()
         If runningSetupWizard Then Return
+        ' This PC's date and time as the settings dump holds the unit's clock: year-2000, month, day,
+        ' hours and minutes, two decimal digits a byte (15 December 2026 09:05 gives 26 12 15 09 05 hex).
+        Dim pcTime As DateTime = DateTime.Now
+        Dim clockBytes As Byte() = {pcTime.Year - 2000, pcTime.Month, pcTime.Day, pcTime.Hour, pcTime.Minute}
+        For i = 0 To clockBytes.Length - 1
+            clockBytes(i) = Convert.ToByte(clockBytes(i).ToString("00"), 16)
+        Next
+        udpConnect("", "")
+        udpSendMessageWByteArray("^^VxWDATE", clockBytes)
+        udpDisconnect()
+        servedTime = True
+        updateToPCTime()
+        setTimeAndDateLabel()
     End Sub
 
     Public Sub updateToPCTime()

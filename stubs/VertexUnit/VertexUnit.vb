@@ -77,10 +77,12 @@ Module VertexUnit
         Return A(kind & "<U>").Concat(Setting("UNIT").Value).Concat(A("<S>")).Concat(Serial).Concat(A(letter)).ToArray()
     End Function
 
-    ' The unit's clock: UTC moved by the time offset (quarter hours, +128 = negative).
+    ' The unit's clock: UTC moved by the time offset (quarter hours, +128 = negative) and by what the last
+    ' DATE write (the PC's time) set.
+    Dim ClockSet As TimeSpan
     Function Clock() As DateTime
         Dim q As Integer = Setting("TIME").Value(0)
-        Return DateTime.UtcNow.AddMinutes((q And 127) * 15 * If(q > 128, -1, 1))
+        Return DateTime.UtcNow.AddMinutes((q And 127) * 15 * If(q > 128, -1, 1)) + ClockSet
     End Function
 
     Function Dump() As Byte()
@@ -90,7 +92,7 @@ Module VertexUnit
         d(27) = VoiceChannels
         A(FirmwareDigits).CopyTo(d, 34)
         Dim t = Clock()
-        B(t.Year - 2000, t.Month, t.Day, t.Hour, t.Minute).Select(Function(v) CByte(v \ 10 * 16 + v Mod 10)).ToArray().CopyTo(d, 36)
+        B(t.Year - 2000, t.Month, t.Day, t.Hour, t.Minute).Select(Function(v) CByte((v \ 10) * 16 + v Mod 10)).ToArray().CopyTo(d, 36)
         For Each f In Fields
             f.Value.CopyTo(d, f.Offset)
         Next
@@ -169,6 +171,9 @@ Module VertexUnit
             Case "BOOT"
                 Reboot(peer)
                 Return
+            Case "DATE" ' the name LogWindow.serveTime gives its write of the PC's date and time: year-2000, month, day, hours, minutes, two digits a byte
+                Dim d = value.Select(Function(v) (v \ 16) * 10 + v Mod 16).ToArray(), now = Clock()
+                If d.Length = 5 Then ClockSet += New DateTime(2000 + d(0), d(1), d(2), d(3), d(4), 0) - now.AddSeconds(-now.Second).AddMilliseconds(-now.Millisecond)
             Case "DMCP" ' the unit's MAC, for the voice channel change
                 peer.Send(Header("~V", "W"), Serial)
                 Return

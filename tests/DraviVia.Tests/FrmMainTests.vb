@@ -151,6 +151,16 @@ Public Class FrmMainTests
         Assert.AreEqual("255.255.255.255", boxIP)
     End Sub
 
+    <Test>
+    Public Sub SetVertexToPcTimeShowsThisPcsTimeOnTheTimeTab()
+        Dim item = Main.SetVertexToComputerTimeToolStripMenuItem
+        udpConnect() : udpSendMessageWByteArray("^^VxWDATE", {1, 1, 1, 0, 0}) : udpDisconnect() ' the unit's clock set wrong first
+        item.PerformClick()
+        Dim shown = Function(t As DateTime) t.ToString("MMMM d, yyyy    h:mm tt", Globalization.CultureInfo.InvariantCulture)
+        Assert.IsTrue(WaitUntil(Function() Main.lbTimeAndDate.Text = "PC" And {shown(Now), shown(Now.AddSeconds(-5))}.Contains(Main.lbTime.Text)), Main.lbTime.Text)
+        servedTime = False : Main.lbTimeAndDate.Text = "NTP"
+    End Sub
+
     <TestCase("PINGToolStripMenuItem", "frmPing")>
     <TestCase("PortTestToolStripMenuItem", "frmPortTest")>
     <TestCase("CheckForUpdatesToolStripMenuItem", "frmUpdater")>
