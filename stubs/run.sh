@@ -10,6 +10,7 @@ pc=vctpc$id; unit=vctunit$id
 cleanup() {
   [ -n "${unitpid:-}" ] && kill "$unitpid" 2>/dev/null
   [ -n "${xvfbpid:-}" ] && kill "$xvfbpid" 2>/dev/null
+  [ -n "${sitepid:-}" ] && kill "$sitepid" 2>/dev/null
   ip netns del "$pc" 2>/dev/null; ip netns del "$unit" 2>/dev/null
 }
 trap cleanup EXIT
@@ -41,6 +42,15 @@ sed 's#<dllmap dll="MonoPosixHelper" [^>]*/>#&<dllmap dll="MonoPosixHelper"><dll
 export VCT_SERIAL_LINES="$ser/lines" MONO_CONFIG="$ser/config"
 serialdev="mount --rbind /dev $ser/old && mount -t overlay overlay -o lowerdir=$ser/old,upperdir=$ser/up,workdir=$ser/work /dev &&
   mount --rbind $ser/old/pts /dev/pts && mount --rbind $ser/old/shm /dev/shm && ln -sf $ser/unit /dev/ttyS0 && ln -s $ser/loop /dev/ttyS1"
+# --- Update site (stand-in) -----------------------------------------------------------------------
+# stubs/update-site answers HTTP on port 80 of the unit's namespace, serving the folder $VCT_UPDATE_SITE
+# whose version.txt holds the latest version (by default the program's own, from App.vbproj). The
+# command's /etc/hosts (a copy, in its mount namespace) names that address vct.fenmemex.
+mkdir "$ser/site"; sed -n 's#.*<Version>\(.*\)</Version>.*#\1#p' "$here/../001_DraviVia/src/App.vbproj" >"$ser/site/version.txt"
+ip netns exec "$unit" socat TCP-LISTEN:80,fork,reuseaddr EXEC:"$here/update-site $ser/site" & sitepid=$!
+export VCT_UPDATE_SITE="$ser/site" VCT_UPDATE_SITE_PID=$sitepid
+{ cat /etc/hosts; echo "192.168.50.2 vct.fenmemex"; } >"$ser/hosts"
+serialdev="$serialdev && mount --bind $ser/hosts /etc/hosts"
 trap 'cleanup; kill $serpids 2>/dev/null; rmdir "$ser/old" && rm -rf "$ser"' EXIT
 # ---------------------------------------------------------------------------------------------------
 export MONO_IOMAP=all PATH="$here/bin:$PATH"

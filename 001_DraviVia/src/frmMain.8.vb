@@ -419,6 +419,14 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub CheckForUpdatesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CheckForUpdatesToolStripMenuItem.Click
+        ' The update site publishes its latest version in version.txt.
+        Dim latest As String = "http://vct.fenmemex/version.txt"
+        If ServerUp(latest) Then
+            VctNeedsUpdating = Version_A_Is_Newer_Than_B(New Net.WebClient().DownloadString(latest).Trim, My.Application.Info.Version.ToString)
+            frmUpdater.lbResults.Text = If(VctNeedsUpdating, "Updates available on vct.fenmemex", "VCT is up to date")
+        Else
+            frmUpdater.lbResults.Text = "vct.fenmemex is not reachable"
+        End If
         frmUpdater.Show()
         frmUpdater.Focus()
     End Sub

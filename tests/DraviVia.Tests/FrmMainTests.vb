@@ -151,6 +151,24 @@ Public Class FrmMainTests
         Assert.AreEqual("255.255.255.255", boxIP)
     End Sub
 
+    <Test>
+    Public Sub CheckForUpdatesComparesTheUpdateSitesVersion()
+        Dim latest As String = Environ("VCT_UPDATE_SITE") & "/version.txt", title As String = Main.Text
+        File.WriteAllText(latest, "99.0.0.0")
+        Main.CheckForUpdatesToolStripMenuItem.PerformClick()
+        StringAssert.Contains("Updates available", My.MyProject.Forms.frmUpdater.lbResults.Text)
+        Assert.IsTrue(WaitUntil(Function() Main.Text.Contains("[VCT needs updating")))
+        File.WriteAllText(latest, GetType(frmMain).Assembly.GetName().Version.ToString)
+        Main.CheckForUpdatesToolStripMenuItem.PerformClick()
+        StringAssert.Contains("up to date", My.MyProject.Forms.frmUpdater.lbResults.Text)
+        Process.GetProcessById(CInt(Environ("VCT_UPDATE_SITE_PID"))).Kill()
+        waitFor(300)
+        Main.CheckForUpdatesToolStripMenuItem.PerformClick()
+        StringAssert.Contains("not reachable", My.MyProject.Forms.frmUpdater.lbResults.Text)
+        My.MyProject.Forms.frmUpdater.Close()
+        Main.Text = title
+    End Sub
+
     <TestCase("PINGToolStripMenuItem", "frmPing")>
     <TestCase("PortTestToolStripMenuItem", "frmPortTest")>
     <TestCase("CheckForUpdatesToolStripMenuItem", "frmUpdater")>
