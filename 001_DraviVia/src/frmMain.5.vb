@@ -813,7 +813,7 @@ Partial Public Class frmMain
 
     Private Sub btnViewWiresharkFiles_Click(sender As Object, e As EventArgs) Handles btnViewWiresharkFiles.Click
         Dim capturePath As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\MyRAWCapture"
-        Process.Start("explorer.exe", capturePath)
+        Process.Start("explorer.exe", """" & capturePath & """")
     End Sub
 
 End Class

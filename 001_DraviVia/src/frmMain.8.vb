@@ -5,11 +5,13 @@ Partial Public Class frmMain
 #Region "RAW CAPTURE"
     ''' <summary>
     ''' Starts the unit's dump (lbDumpStatus_Click) and collects what LogWindow receives into rawALL.
-    ''' The boot capture choice has no form here, so it starts nothing.
+    ''' The boot capture choice starts it in FrmBootCapture, which also reboots the unit.
     ''' </summary>
     Public Sub btRCStart_Click(sender As Object, e As EventArgs) Handles btRCStart.Click
         If overallConnected Or debugging Then
-            If rbCaptureSIP.Checked Or rbCaptureAll.Checked Then
+            If rbCaptureBootup.Checked Then
+                If Not FrmBootCapture.Visible Then FrmBootCapture.ShowDialog()
+            ElseIf rbCaptureSIP.Checked Or rbCaptureAll.Checked Then
                 RTP_Packets = 0
                 PopulateRTPLengths()
                 rawCallRecords.Clear()
@@ -41,12 +43,14 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Stops the dump and writes what was captured to MyRAWCapture\Capture_*.cap (pcap, one Ethernet
-    ''' frame per packet, the unit's 21-byte header left off) and MyRAWCaptureZIP\Capture_*.zip.
+    ''' frame per packet of the unit's capture stream, "S" at byte 20, the unit's 21-byte header left off)
+    ''' and MyRAWCaptureZIP\Capture_*.zip. The other replies and the ^^ texts received meanwhile are left out.
     ''' Callers that pass macSearch get no message.
     ''' </summary>
     Public Sub btRCStop_Click(sender As Object, e As EventArgs) Handles btRCStop.Click
         Dim captured As Boolean = rawSIPCapturing
         rawSIPCapturing = False
+        bootCapture = False
         If lbDumpStatus.Text <> "Off" Then lbDumpStatus_Click(sender, e)
         btRCStart.Enabled = True
         btRCStop.Enabled = False
@@ -65,7 +69,7 @@ Partial Public Class frmMain
             w.Write(&HA1B2C3D4UI) : w.Write(2US) : w.Write(4US) : w.Write(0) : w.Write(0) : w.Write(65535) : w.Write(1)
             For i = 0 To count - 1
                 Dim frame() As Byte = rawALL(i)
-                If frame.Length <= 21 Then Continue For
+                If frame.Length <= 21 OrElse frame(20) <> Asc("S") Then Continue For
                 Dim ms As Integer = rawAllTime(i) - rawAllTime(0)
                 w.Write(rawTimeStamps(0) + ms \ 1000) : w.Write((ms Mod 1000) * 1000)
                 w.Write(frame.Length - 21) : w.Write(frame.Length - 21)

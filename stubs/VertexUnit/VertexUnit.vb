@@ -191,14 +191,17 @@ Module VertexUnit
         peer.Send(Header("~V", "W"), value)
     End Sub
 
+    ' A capture running as the unit reboots goes on through the boot (a boot capture): the boot's frame is
+    ' the unit's ARP announcement of its address, after the boot text.
     Sub Reboot(peer As Peer)
-        capturing = False
         ' With DHCP on, booting learns the gateway's MAC again.
         If Setting("DHCP").Value(0) = AscW("Y"c) Then Setting("GMAC").Value = B(0, &HC, &H29, &H4F, &H1A, 1)
         silentUntil = DateTime.Now.AddSeconds(4)
         Call New Thread(Sub()
                             Thread.Sleep(4500)
                             peer.Send(Header("^^", "$"), A("Vertex v-1" & FirmwareDigits & " (N) booted " & Clock().ToString("MM/dd HH:mm", Globalization.CultureInfo.InvariantCulture)))
+                            Dim ip = Setting("UNIP").Value
+                            If capturing Then peer.Send(Header("~V", "S"), B(255, 255, 255, 255, 255, 255), Serial, B(8, 6, 0, 1, 8, 0, 6, 4, 0, 1), Serial, ip, New Byte(5) {}, ip)
                         End Sub) With {.IsBackground = True}.Start()
     End Sub
 
@@ -211,6 +214,7 @@ Module VertexUnit
                 Thread.Sleep(400)
                 SyncLock Fields
                     If Not capturing Then Return
+                    If DateTime.Now < silentUntil Then Continue For ' rebooting
                     peer.Send(Header("~V", "S"), Frame(m(0), m(1), m(2), If(m(2) = "1 OPTIONS", 0, callNo)))
                 End SyncLock
             Next

@@ -29,6 +29,16 @@ Public Class FrmMainTests
         Return folder.GetFiles("*.cap").OrderBy(Function(f) f.LastWriteTime).ToArray()
     End Function
 
+    ''' <summary>The frames of a pcap file (a 24-byte file header, then each frame after its 16-byte header).</summary>
+    Private Shared Function Frames(cap As FileInfo) As List(Of Byte())
+        Dim bytes = File.ReadAllBytes(cap.FullName), pos = 24, found As New List(Of Byte())
+        While pos < bytes.Length
+            found.Add(bytes.Skip(pos + 16).Take(BitConverter.ToInt32(bytes, pos + 8)).ToArray())
+            pos += 16 + found.Last().Length
+        End While
+        Return found
+    End Function
+
     <Test>
     Public Sub SetPortsWritesTheNetworkPortAsTwoBytes()
         Main.cbDestPort.Text = "3520"
@@ -63,9 +73,27 @@ Public Class FrmMainTests
         Dim bytes As String = Text.Encoding.ASCII.GetString(File.ReadAllBytes(cap.FullName))
         StringAssert.StartsWith(Text.Encoding.ASCII.GetString({&HD4, &HC3, &HB2, &HA1}), bytes)
         StringAssert.Contains("sip:1002@192.168.50.22 SIP/2.0", bytes)
+        Assert.That(Frames(cap).Select(Function(f) Text.Encoding.ASCII.GetString(f)), Has.All.Contains("SIP/2.0"), "only the unit's captured frames")
         Assert.IsTrue(File.Exists(cap.DirectoryName & "ZIP/" & Path.ChangeExtension(cap.Name, ".zip")))
         Click(Main.btnCopyRecent)
         StringAssert.EndsWith(cap.Name, CType(Clipboard.GetDataObject().GetData(DataFormats.FileDrop), String())(0))
+    End Sub
+
+    <Test>
+    Public Sub BootupCaptureRecordsTheUnitsBootUntilTheTimerEndsIt()
+        Dim before As Integer = Captures().Length, completed As Boolean
+        Main.rbCaptureBootup.Checked = True
+        Click(Main.btRCStart)
+        sipTimerTimeLeft = 1 ' instead of a minute
+        WhenDialogOpens("Complete", Sub(d)
+                                        completed = True
+                                        d.Close()
+                                    End Sub)
+        WaitUntil(Function() completed, 5000)
+        Main.rbCaptureAll.Checked = True
+        Assert.IsTrue(completed, "Boot capture completed!")
+        Assert.AreEqual(before + 1, Captures().Length)
+        Assert.That(Frames(Captures().Last()), Has.Some.Matches(Of Byte())(Function(f) f(12) = 8 And f(13) = 6), "the unit's ARP announcement as it boots")
     End Sub
 
     <Test>

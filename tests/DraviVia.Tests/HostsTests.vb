@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Runtime.InteropServices
 
 ''' <summary>
 ''' Jobs that use the host stand-ins of stubs/run.sh: cmd.exe (arp), explorer.exe, ping of the unit's
@@ -58,9 +59,29 @@ Public Class HostsTests
         Assert.AreEqual(clsSerialPort.LOOPBACK, ports("/dev/ttyS1"))
     End Sub
 
+    <DllImport("libc")>
+    Private Shared Function dup(fd As Integer) As Integer
+    End Function
+
+    <DllImport("libc")>
+    Private Shared Function dup2(fd As Integer, fd2 As Integer) As Integer
+    End Function
+
     <Test>
-    Public Sub ViewCapturesOpensTheCaptureFolder()
+    Public Sub ViewCapturesListsTheCaptureFolder()
         Dim main = TestProgram.Main()
-        Assert.DoesNotThrow(Sub() Click(main, "btnViewWiresharkFiles_Click"))
+        Directory.CreateDirectory(My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\MyRAWCapture")
+        Dim shown = Path.GetTempFileName(), console = dup(1)
+        ' The stand-in prints to this process's standard output: sent to a file while it runs.
+        Using f As New FileStream(shown, FileMode.Create, FileAccess.Write, FileShare.ReadWrite)
+            dup2(f.SafeFileHandle.DangerousGetHandle().ToInt32(), 1)
+            Try
+                Click(main, "btnViewWiresharkFiles_Click")
+                WaitUntil(Function() File.ReadAllText(shown).Contains("total "))
+            Finally
+                dup2(console, 1)
+            End Try
+        End Using
+        StringAssert.Contains("total ", File.ReadAllText(shown), "ls -l of the folder")
     End Sub
 End Class

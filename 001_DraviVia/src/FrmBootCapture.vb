@@ -1,0 +1,26 @@
+Namespace DraviVia
+''' <summary>
+''' Opened by Start with "Bootup" chosen: starts the dump as Start does, as a boot capture (60 s, ended by
+''' mySipTimer with "Boot capture completed!"), reboots the unit so the capture holds its boot, and closes.
+''' </summary>
+Public Class FrmBootCapture
+
+    Private Sub FrmBootCapture_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        bootCapture = True
+        bootCaptureListening = 1
+        dumpingAllTraffic = False
+        RTP_Packets = 0
+        PopulateRTPLengths()
+        rawCallRecords.Clear()
+        rawTimeStamps.Clear()
+        rawALL.Clear()
+        rawAllTime.Clear()
+        frmMain.lbDumpStatus_Click(sender, e)
+        msStopWatch.Start()
+        rawSIPCapturing = True
+        frmMain.RebootUnitToolStripMenuItem_Click(sender, e)
+        Me.Close()
+    End Sub
+
+End Class
+End Namespace
