@@ -136,7 +136,7 @@ Public Class LocationManager
                 Do
                     sync(True)
                     waitFor(400)
-                    If frmMain.tsLocation.Text.Contains("No Response") = True Then
+                    If frmMain.tsLastCommand.Text.Contains("No Response") = True Then
                         If MsgBox("Could not connect.", MsgBoxStyle.RetryCancel, "Connection Failed") <> MsgBoxResult.Retry Then
                             Exit Sub
                         End If

@@ -220,12 +220,12 @@ Partial Module Mod1
     End Sub
 
     ''' <summary>
-    ''' Writes the settings as Backups\cs_LastKnown-M-D-YYYY--unit.dat, the name frmLastKnown lists.
+    ''' Writes the settings as Backups\cs_LastKnown-date--unit.dat, the date as frmLastKnown rebuilds it (short date, "/" made "-").
     ''' </summary>
     Public Sub configSettingsLastKnown(quiet As Boolean)
         Dim backupFolder As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\CalleRio.com\VCT\MyFiles\Backups\"
         IO.Directory.CreateDirectory(backupFolder)
-        IO.File.WriteAllText(backupFolder & "cs_LastKnown-" & Now.Month & "-" & Now.Day & "-" & Now.Year & "--" & frmMain.tbUnitNumber.Text & ".dat", configSettingsText())
+        IO.File.WriteAllText(backupFolder & "cs_LastKnown-" & Now.ToShortDateString.Replace("/", "-") & "--" & frmMain.tbUnitNumber.Text & ".dat", configSettingsText())
         If Not quiet Then tMsgBox("Settings backed up.", True, 1000, True)
     End Sub
 

@@ -108,6 +108,23 @@ Public Class JobsTests
         Assert.AreEqual("000001", F.frmMain.tbUnitNumber.Text)
     End Sub
 
+    <Test>
+    Public Sub LocationThatDoesNotAnswerOffersRetry()
+        AnswerMessages("Cancel")
+        F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
+        Dim lm = F.LocationManager
+        lm.btCreate.PerformClick()
+        F.lmCreateNewLocation.tbName.Text = "Nowhere"
+        F.lmCreateNewLocation.ipAddress.Text = "192.168.50.77"
+        F.lmCreateNewLocation.tbPort.Text = "3520"
+        F.lmCreateNewLocation.btCreate.PerformClick()
+        lm.dgvLocations.CurrentCell = lm.dgvLocations.Rows(lmEntries - 1).Cells(0)
+        lm.btChoose.PerformClick()
+        Assert.That(shown, Has.Some.StartsWith("Connection Failed: Could not connect."))
+        AnswerMessages("OK")
+        lm.btRemove.PerformClick()
+    End Sub
+
     ''' <summary>Sets a value on each tab that Save all writes; the station Patio is added to or removed from the routing table.</summary>
     Private Sub SetEveryTab(unitNumber As String, sipMac As String, hours As String, dstDay As Integer, outbound As Boolean, patio As Boolean)
         Dim m = F.frmMain

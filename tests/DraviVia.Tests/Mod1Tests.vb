@@ -106,7 +106,7 @@ Public Class Mod1Tests
 
     <Test>
     Public Sub BackupIsListedAndLoadedByFrmLastKnown()
-        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB") ' day first, so the name must follow the short date
         Dim main = TestProgram.Main()
         main.tbTimeServer2.Text = "backup.example"
         main.lbFirmwareVersion.Text = "133 (N)"
