@@ -541,7 +541,8 @@ Namespace DraviVia
 
                             ' Omit-leading-chars is sent as a single byte holding the control
                             ' value plus one. For example, 3 sends "4", and any negative value
-                            ' sends 1.
+                            ' sends 1. now keeps the control value, the form the unit's dump is
+                            ' read back in (byte minus one).
                             Dim newValue As Decimal = ndOmitLeadingChars.Value
                             slData(guy).now = newValue
                             If Integer.Parse(slData(guy).now) < 0 Then
@@ -551,8 +552,8 @@ Namespace DraviVia
 
                             End If
                             slData(guy).sent = slData(guy).now
-                            slData(guy).now = slData(guy).sent
-                            tbcSend = slData(guy).now
+                            slData(guy).now = newValue.ToString
+                            tbcSend = slData(guy).sent
                             udpConnect("", "")
                             udpSendMessageWByte("^^VxW" & slData(guy).name, tbcSend)
                             udpDisconnect()

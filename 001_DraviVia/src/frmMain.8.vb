@@ -340,6 +340,13 @@ Partial Public Class frmMain
     Private Sub ResetToDefaultsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResetToDefaultsToolStripMenuItem.Click
         If MsgBox("Reset Vertex to the default settings?", MsgBoxStyle.YesNo, "Reset Hardware To Defaults") = MsgBoxResult.Yes Then
             configSettingsDefaults()
+            ' With DHCP on the unit's own addresses are never written: the boxes keep what the unit
+            ' reported rather than the defaults' zeros, so Save network is not left lit.
+            If rbDHCP.Checked Then
+                ipUnitIPAddress.Text = slData(6).old
+                ipGatewayAddress.Text = slData(11).old
+                miGatewayMACAddress.Text = slData(10).old
+            End If
             mySafeMode = True
             btSaveAllToUnit_Click(sender, e)
             mySafeMode = False

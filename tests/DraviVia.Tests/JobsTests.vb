@@ -238,6 +238,24 @@ Public Class JobsTests
         Assert.AreEqual("Last Command: Overwrite failed", F.frmMain.tsLastCommand.Text)
     End Sub
 
+    <Test>
+    Public Sub ResetHardwareToDefaultsSavesEverySection()
+        Dim m = F.frmMain
+        Click(m.btLoadFromUnit)
+        Dim stations = grData.Take(grEntries).ToArray()
+        m.ResetToDefaultsToolStripMenuItem.PerformClick()
+        Assert.That(shown.Last(), Does.Not.StartWith("Errors While Saving."))
+        Assert.IsFalse(m.btSetIPSettings.Enabled Or m.btSetDataFormatting.Enabled)
+        Assert.AreEqual("00-00-00-00-00-00", slData(31).old, "the unit took the defaults' SIP host MAC")
+
+        ' The stand-in's stations and SIP host MAC back, as later tests expect them.
+        stations.CopyTo(grData, 0)
+        grEntries = stations.Length
+        m.btSendGRData_Click(m, EventArgs.Empty)
+        m.miSIPHostMAC.Text = "00-04-13-2A-3B-4C"
+        Click(m.btSetIPSettings)
+    End Sub
+
     ''' <summary>Answers the wizard's own dialogs as a user does, from a timer, while a step waits for them.</summary>
     Private Function WizardDialogsAnswered() As Timer
         Dim busy As Boolean, called As Boolean
