@@ -108,6 +108,23 @@ Public Class JobsTests
         Assert.AreEqual("000001", F.frmMain.tbUnitNumber.Text)
     End Sub
 
+    <Test>
+    Public Sub LocationThatDoesNotAnswerOffersRetry()
+        AnswerMessages("Cancel")
+        F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
+        Dim lm = F.LocationManager
+        lm.btCreate.PerformClick()
+        F.lmCreateNewLocation.tbName.Text = "Nowhere"
+        F.lmCreateNewLocation.ipAddress.Text = "192.168.50.77"
+        F.lmCreateNewLocation.tbPort.Text = "3520"
+        F.lmCreateNewLocation.btCreate.PerformClick()
+        lm.dgvLocations.CurrentCell = lm.dgvLocations.Rows(lmEntries - 1).Cells(0)
+        lm.btChoose.PerformClick()
+        Assert.That(shown, Has.Some.StartsWith("Connection Failed: Could not connect."))
+        AnswerMessages("OK")
+        lm.btRemove.PerformClick()
+    End Sub
+
     ''' <summary>Sets a value on each tab that Save all writes; the station Patio is added to or removed from the routing table.</summary>
     Private Sub SetEveryTab(unitNumber As String, sipMac As String, hours As String, dstDay As Integer, outbound As Boolean, patio As Boolean)
         Dim m = F.frmMain
@@ -219,6 +236,24 @@ Public Class JobsTests
         Next
         StringAssert.Contains("Baud Rate", If(F.frmMain.rbSerial.Checked, passed, failed))
         Assert.AreEqual("Last Command: Overwrite failed", F.frmMain.tsLastCommand.Text)
+    End Sub
+
+    <Test>
+    Public Sub ResetHardwareToDefaultsSavesEverySection()
+        Dim m = F.frmMain
+        Click(m.btLoadFromUnit)
+        Dim stations = grData.Take(grEntries).ToArray()
+        m.ResetToDefaultsToolStripMenuItem.PerformClick()
+        Assert.That(shown.Last(), Does.Not.StartWith("Errors While Saving."))
+        Assert.IsFalse(m.btSetIPSettings.Enabled Or m.btSetDataFormatting.Enabled)
+        Assert.AreEqual("00-00-00-00-00-00", slData(31).old, "the unit took the defaults' SIP host MAC")
+
+        ' The stand-in's stations and SIP host MAC back, as later tests expect them.
+        stations.CopyTo(grData, 0)
+        grEntries = stations.Length
+        m.btSendGRData_Click(m, EventArgs.Empty)
+        m.miSIPHostMAC.Text = "00-04-13-2A-3B-4C"
+        Click(m.btSetIPSettings)
     End Sub
 
     ''' <summary>Answers the wizard's own dialogs as a user does, from a timer, while a step waits for them.</summary>
