@@ -639,7 +639,7 @@ Partial Public Class frmMain
             End If
             ' Success is judged from the status text set by showResponse or showNoResponse, not
             ' from savedSRData directly.
-            If Not tsLocation.Text.Contains("No Response") And Not tsLocation.Text.Contains("Refreshing") Then
+            If Not tsLastCommand.Text.Contains("No Response") And Not tsLastCommand.Text.Contains("Refreshing") Then
                 If mySafeMode = False And savingAll = False Then tMsgBox("Station routing data saved correctly.", True, 1200, True, False)
                 tlStationRouting()
                 transfersLogSave()
