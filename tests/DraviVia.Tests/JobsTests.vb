@@ -109,6 +109,16 @@ Public Class JobsTests
     End Sub
 
     <Test>
+    Public Sub StationRoutingThatNoUnitTakesIsNotReportedSaved()
+        Click(F.frmMain.btLoadFromUnit)
+        boxIP = "192.168.50.77"
+        advancedMode = True
+        F.frmMain.btSendGRData_Click(F.frmMain, EventArgs.Empty)
+        advancedMode = False
+        Assert.That(shown, Has.Some.Contains("Station Routing not saved correctly."))
+    End Sub
+
+    <Test>
     Public Sub LocationThatDoesNotAnswerOffersRetry()
         AnswerMessages("Cancel")
         F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
