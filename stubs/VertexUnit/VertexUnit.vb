@@ -1,7 +1,7 @@
 ' Stand-in for the Vertex unit, the network box the program configures over UDP (not the device). It
 ' listens on UDP 3520 and 6699, keeps the unit's settings in the table below and answers each command
-' to the sender's address at the port the command came in on. The ^^VxX dump is built from the table,
-' laid out as Mod1.populateSLData says.
+' to the broadcast address of the sender's network at the port the command came in on (see Broadcast).
+' The ^^VxX dump is built from the table, laid out as Mod1.populateSLData says.
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Text
@@ -63,6 +63,9 @@ Module VertexUnit
         New Object() {False, "SIP/2.0 200 OK", "1 INVITE"}, New Object() {True, "ACK sip:18004444444@192.168.50.22 SIP/2.0", "1 ACK"},
         New Object() {True, "BYE sip:18004444444@192.168.50.22 SIP/2.0", "2 BYE"}, New Object() {False, "SIP/2.0 200 OK", "2 BYE"}}
     Dim capturing As Boolean, silentUntil As DateTime
+    ' The unit's IPv4 addresses with their networks' masks.
+    ReadOnly Own As NetworkInformation.UnicastIPAddressInformation() = NetworkInformation.NetworkInterface.GetAllNetworkInterfaces().SelectMany(Function(n) n.GetIPProperties().UnicastAddresses) _
+        .Where(Function(u) u.Address.AddressFamily = AddressFamily.InterNetwork AndAlso u.IPv4Mask IsNot Nothing).ToArray()
 
     Function Station(name As String, id As String, macEnd As Integer) As Byte()
         Return A(name).Concat(New Byte(9 - name.Length) {}).Take(10).Concat(B(192, 168, 50, 10, 0, 4, &H13, &H11, &H22, macEnd)) _
@@ -112,15 +115,30 @@ Module VertexUnit
         Do
             Dim remote As New IPEndPoint(IPAddress.Any, 0)
             Dim msg = client.Receive(remote)
+            If Own.Any(Function(u) u.Address.Equals(remote.Address)) Then Continue Do ' its own broadcast replies
             SyncLock Fields
                 Try
-                    Handle(msg, New Peer(client, New IPEndPoint(remote.Address, port)))
+                    Handle(msg, New Peer(client, New IPEndPoint(Broadcast(remote.Address), port)))
                 Catch ex As Exception
                     Console.WriteLine(ex.Message)
                 End Try
             End SyncLock
         Loop
     End Sub
+
+    ' The program listens on the unit's port with more than one socket (LogWindow's receivers, and
+    ' Tools > Update firmware's), each with address reuse and broadcast on. A datagram sent to the
+    ' program's own address reaches only one of them; one sent to its network's broadcast address
+    ' reaches every one. A sender on no network of the unit's is answered at its own address.
+    Function Broadcast(sender As IPAddress) As IPAddress
+        For Each u In Own
+            Dim a = u.Address.GetAddressBytes(), m = u.IPv4Mask.GetAddressBytes(), s = sender.GetAddressBytes()
+            If Enumerable.Range(0, 4).All(Function(i) (a(i) And m(i)) = (s(i) And m(i))) Then
+                Return New IPAddress(Enumerable.Range(0, 4).Select(Function(i) CByte(a(i) Or (255 - m(i)))).ToArray())
+            End If
+        Next
+        Return sender
+    End Function
 
     Sub Handle(msg As Byte(), peer As Peer)
         Dim text = Encoding.ASCII.GetString(msg)
@@ -152,6 +170,9 @@ Module VertexUnit
         ElseIf text.StartsWith("^^VxF") AndAlso msg.Length >= 8 Then
             ' Firmware packet: number, last number, checksum (sum of the data mod 256), data.
             Dim ok = msg.Skip(8).Sum(Function(x) CInt(x)) Mod 256 = msg(7)
+            ' A unit writes the packet to its flash before it answers; answered at once, a whole file
+            ' could go between two of the 100 ms updates of the program's progress bar.
+            Thread.Sleep(10)
             peer.Send(Header("~V", "F"), B(msg(5)), A(If(ok, "OK", "RS")))
             If ok AndAlso msg(5) = msg(6) Then Reboot(peer)
         ElseIf text.StartsWith("^^<U>") AndAlso text.Length > 14 AndAlso text(14) = "!"c Then
