@@ -423,11 +423,11 @@ Public Class frmFirmwareMain
                 fw = fw.Replace("-", ".")
 
                 ' Strip the path off.
-                Dim strIndex As Integer = fw.LastIndexOf("\") + 1
+                Dim strIndex As Integer = fw.LastIndexOfAny({"\"c, "/"c}) + 1
                 fw = fw.Substring(strIndex, fw.Length - strIndex)
 
                 ' Strip the path off the filename.
-                strIndex = fn.LastIndexOf("\") + 1
+                strIndex = fn.LastIndexOfAny({"\"c, "/"c}) + 1
                 fn = fn.Substring(strIndex, fn.Length - strIndex)
 
                 ' Copy file over to folder that is watched for changes.
@@ -446,7 +446,7 @@ Public Class frmFirmwareMain
                     fw = fw.Replace(".hex", "")
 
                     ' Strip the path off.
-                    Dim strIndex As Integer = fw.LastIndexOf("\") + 1
+                    Dim strIndex As Integer = fw.LastIndexOfAny({"\"c, "/"c}) + 1
                     fw = fw.Substring(strIndex, fw.Length - strIndex)
                     fw = fw.Replace("-", ".")
 
