@@ -39,15 +39,19 @@ Public Class FirmwarePackage
         End Get
     End Property
 
+    ''' <summary>
+    ''' Per cent of the packets done, so Size is 100: the monitor sets the bar's Value before its
+    ''' Maximum (100 between uploads), and a count of packets done could pass that Maximum.
+    ''' </summary>
     Public ReadOnly Property Progress As Integer
         Get
-            Return packets.Where(Function(p) p.done).Count
+            Return packets.Where(Function(p) p.done).Count * 100 \ packets.Count
         End Get
     End Property
 
     Public ReadOnly Property Size As Integer
         Get
-            Return packets.Count
+            Return 100
         End Get
     End Property
 
