@@ -8,6 +8,7 @@ Imports ICSharpCode.SharpZipLib.Zip
 ''' Tools > Update firmware against a unit answered from this process on 127.0.0.2:boxPort. The
 ''' window is made while boxPort names another port, and the unit broadcasts its replies there,
 ''' so only the firmware window hears them (the main window cannot read this unit's X reply).
+''' Detection is also tried as the program opens the window, against the unit stand-in.
 ''' </summary>
 Public Class FirmwareTests
     Private form As frmFirmwareMain
@@ -15,7 +16,9 @@ Public Class FirmwareTests
     Private oldBoxIP As String
     Private Shared ReadOnly docs As String = My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments
     Private Shared ReadOnly dir As String = docs & "\CalleRio.com\VCT\Firmware"
-    Private ReadOnly hex As Byte() = Encoding.ASCII.GetBytes(String.Concat(Enumerable.Repeat(":100000000C945C000C946E000C946E000C946E00CA" & vbCrLf, 60)))
+    Private Shared ReadOnly line As String = ":100000000C945C000C946E000C946E000C946E00CA" & vbCrLf
+    Private ReadOnly hex As Byte() = Encoding.ASCII.GetBytes(String.Concat(Enumerable.Repeat(line, 60)))
+    Private ReadOnly large As Byte() = Encoding.ASCII.GetBytes(String.Concat(Enumerable.Repeat(line, 4100))) '181 packets
 
     <OneTimeSetUp>
     Public Sub ShowFirmwareWindow()
@@ -23,14 +26,20 @@ Public Class FirmwareTests
         IO.Directory.CreateDirectory(dir)
         File.WriteAllBytes(dir & "\Vertex-119n.hex", hex)
         File.WriteAllBytes(dir & "\Vertex-119o.hex", hex)
+        File.WriteAllBytes(dir & "\Vertex-118n.hex", large)
         oldBoxIP = boxIP
-        boxIP = "127.0.0.2"
+        unit = New FakeUnit(CInt(boxPort) + 1)
+        OpenWindow(CStr(CInt(boxPort) + 1))
+    End Sub
+
+    ''' <summary>Tools > Update firmware, the window made while boxPort names port (its receiver's).</summary>
+    Private Sub OpenWindow(port As String)
+        boxIP = If(port = boxPort, "255.255.255.255", "127.0.0.2")
         Dim mainPort As String = boxPort
-        boxPort = CStr(CInt(mainPort) + 1)
+        boxPort = port
         form = My.MyProject.Forms.frmFirmwareMain
         boxPort = mainPort
-        unit = New FakeUnit(form.UdpReceiver.nListenPort)
-        form.Show()
+        Main().UpdateFirmwareToolStripMenuItem.PerformClick()
     End Sub
 
     <OneTimeTearDown>
@@ -51,20 +60,23 @@ Public Class FirmwareTests
         waitFor(300)
     End Sub
 
+    ''' <summary>As the program opens it, the window listens on boxPort beside LogWindow's receivers.</summary>
     <Test>
     Public Sub DetectFindsTheUnitAndShowsItsFirmware()
-        unit.Firmware = "20"
-        form.btDetect.PerformClick()
-        Assert.AreEqual("Unit Detected", form.lbNewUnitDetection.Text)
-        Assert.AreEqual("Firmware: 120 (N)", form.lblCurrentFirmware.Text)
-        Assert.AreEqual("127.0.0.2", form.ipBoxIP.Text)
+        boxIP = "255.255.255.255"
+        form.Close()
+        OpenWindow(boxPort)
+        Dim found = {form.lbNewUnitDetection.Text, form.lblCurrentFirmware.Text, form.ipBoxIP.Text}
+        form.Close()
+        OpenWindow(CStr(CInt(boxPort) + 1))
+        Assert.AreEqual({"Unit Detected", "Firmware: 133 (N)", "192.168.50.2"}, found)
     End Sub
 
     <Test>
     Public Sub FindCopiesTheChosenHexIntoTheFirmwareFolder()
         IO.Directory.CreateDirectory(docs & "/Download")
         File.WriteAllBytes(docs & "/Download/Vertex-120n.hex", hex)
-        ChooseFile(docs & "/Download\Vertex-120n.hex") 'MONO_IOMAP reads the "\"; the form takes the name after it
+        ChooseFile(docs & "/Download/Vertex-120n.hex")
         form.btFind.PerformClick()
         Assert.IsTrue(File.Exists(dir & "\Vertex-120n.hex"))
         Assert.AreEqual("Vertex.120n", form.cbFirmwares.SelectedItem)
@@ -79,21 +91,24 @@ Public Class FirmwareTests
         ChooseFile(zip)
         form.btFind.PerformClick()
         Assert.IsTrue(File.Exists(dir & "\Vertex-121n.hex"))
-        CollectionAssert.Contains(form.cbFirmwares.Items, "Vertex.121n")
+        Assert.AreEqual("Vertex.121n", form.cbFirmwares.SelectedItem)
     End Sub
 
     <Test>
     Public Sub UploadSendsEveryPacketWithProgressUntilTheUnitReboots()
-        unit.AckDelay = 150
+        unit.Answer = Function(n, times) If(n = 150 And times = 1, Nothing, "OK")
+        form.cbFirmwares.SelectedItem = "Vertex.118n"
+        form.btUploadFirmware.PerformClick()
+        Threading.Thread.Sleep(500) 'the window is busy while the unit acks packets 0-149
         Dim shown As Integer = 0
-        Assert.IsTrue(Upload("Vertex.119n", Function()
-                                                shown = Math.Max(shown, form.pbProgress.Value)
-                                                Return form.statusMessage = "Complete"
-                                            End Function))
-        Dim packets = unit.Received
-        Assert.AreEqual({0, 1, 2}, packets.Select(Function(p) CInt(p(5))).ToArray)
-        Assert.IsTrue(packets.All(Function(p) p(6) = 2 And p(7) = p.Skip(8).Sum(Function(b) CInt(b)) Mod 256))
-        Assert.AreEqual(hex, packets.SelectMany(Function(p) p.Skip(8)).ToArray)
+        Assert.IsTrue(WaitUntil(Function()
+                                    shown = Math.Max(shown, form.pbProgress.Value)
+                                    Return form.statusMessage = "Complete"
+                                End Function, 8000))
+        Dim packets = unit.Received.GroupBy(Function(p) p(5)).Select(Function(g) g.First)
+        Assert.AreEqual(Enumerable.Range(0, 181), packets.Select(Function(p) CInt(p(5))))
+        Assert.IsTrue(packets.All(Function(p) p(6) = 180 And p(7) = p.Skip(8).Sum(Function(b) CInt(b)) Mod 256))
+        Assert.AreEqual(large, packets.SelectMany(Function(p) p.Skip(8)).ToArray)
         Assert.Greater(shown, 0)
     End Sub
 
@@ -171,7 +186,6 @@ Public Class FirmwareTests
     Private Class FakeUnit
         Public Firmware As String
         Public Answer As Func(Of Integer, Integer, String)
-        Public AckDelay As Integer
         Private ReadOnly packets As New List(Of Byte())
         Private ReadOnly udp As New UdpClient With {.EnableBroadcast = True}
         Private ReadOnly pc As IPEndPoint
@@ -188,7 +202,6 @@ Public Class FirmwareTests
         Public Sub Reset()
             Firmware = "19"
             Answer = Function(n, times) "OK"
-            AckDelay = 0
             SyncLock packets
                 packets.Clear()
             End SyncLock
@@ -220,7 +233,6 @@ Public Class FirmwareTests
                     End SyncLock
                     Dim ack As String = Answer(d(5), times)
                     If ack Is Nothing Then Continue Do
-                    Threading.Thread.Sleep(AckDelay)
                     Dim reply = Encoding.ASCII.GetBytes("~V<" & New String("0"c, 18) & " " & ack)
                     reply(21) = d(5)
                     udp.Send(reply, 24, pc)
