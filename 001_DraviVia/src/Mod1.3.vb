@@ -26,7 +26,7 @@ Partial Module Mod1
     Public lmEntries As Integer
     Public xLoadReady As String
 
-    Public GATEWAYS
+    Public GATEWAYS As New ArrayList
 
     Public Sub locationManagerSave()
         ' This changes the working directory for the whole process, so every later relative path

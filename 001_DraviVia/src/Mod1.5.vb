@@ -17,7 +17,7 @@ Partial Module Mod1
     Public localUnitFound As Boolean
     Public usingLocalUnit As Boolean
     Public waitingForBadBootFix As Boolean
-    Public waitingForSafeMode As Boolean
+    Public waitingForSafeMode As Boolean = True
     Public isFixingBadBoot As Boolean
     Public rebootingFromBadBoot As Boolean
     Public servingTime As Boolean

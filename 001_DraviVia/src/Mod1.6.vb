@@ -14,7 +14,6 @@ Partial Module Mod1
         ReDim simFilterData(3, 50)
         eventList = New List(Of statusEvents)
         RTP_LENGTHS = New Dictionary(Of Int16, Int16)
-        GATEWAYS = New ArrayList
 
         setSL(0, "", 21, 6, "Serial Number")
         setSL(2, "UNIT", 28, 6, "Unit Number")

@@ -11,16 +11,13 @@ Public Class splashScreen
     Public Delegate Sub nowHideCallback()
     Public WithEvents watchForHide As New splashScreenAutoHide
     ''' <summary>
-    ''' hideIt is raised on the watcher's background thread, so the call is marshalled to the UI
-    ''' thread before Hide.
+    ''' hideIt is raised on the watcher's background thread, so Hide is posted to the UI thread. It
+    ''' runs there once Load and the Show that raised it have returned: Mono raises Load while it
+    ''' creates the window (InvokeRequired is still False on every thread then) and marks the form
+    ''' visible again when Load returns.
     ''' </summary>
     Public Sub nowHide() Handles watchForHide.hideIt
-        If InvokeRequired Then
-            Dim d As New nowHideCallback(AddressOf nowHide)
-            Invoke(d)
-            Exit Sub
-        End If
-        Hide()
+        BeginInvoke(New nowHideCallback(AddressOf Hide))
     End Sub
 
     Class splashScreenAutoHide
@@ -150,7 +147,7 @@ Public Class splashScreen
                 btLoadFromBox.Visible = True
                 btNoLoadDefaults.Visible = True
                 btContinueLoadDefaults.Visible = False
-                Dim countDown As Integer = 10
+                Dim countDown As Integer = 10000
                 btLoadFromBox.Text = "Yes  ( " & (countDown / 1000).ToString & " )"
                 ' Polls every 100 ms and pumps messages so No stays clickable. It ends when a
                 ' button sets unitLoaded, or clicks Yes itself once countDown is below 200.
