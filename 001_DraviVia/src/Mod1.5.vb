@@ -177,7 +177,7 @@ Partial Module Mod1
     Public Sub ckDataFormattingForChanges()
         If frmMain Is Nothing Then Exit Sub ' frmMain is still being made
         Dim changed As Boolean = False
-        For Each i As Integer In {13, 14, 15, 16, 17, 18, 19, 20, 21, 22, 34}
+        For Each i As Integer In {8, 13, 14, 15, 16, 17, 18, 19, 20, 21, 22, 34}
             If slData(i).now <> slData(i).old Then changed = True
         Next
         frmMain.btSetDataFormatting.Enabled = changed

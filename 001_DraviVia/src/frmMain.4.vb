@@ -572,6 +572,9 @@ Namespace DraviVia
                 Next
 
 
+                ' The confirmed EXTD write leaves the sent character in slData(8).now; the
+                ' ext-digit handler puts back the digit count, the form the unit's reply loads.
+                ckbExtDigits_CheckedChanged(sender, e)
                 ' After all writes, the option byte is set and the change check runs before a
                 ' final sync.
                 SetOptionByte(True)

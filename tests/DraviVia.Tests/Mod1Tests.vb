@@ -239,6 +239,21 @@ Public Class Mod1Tests
     End Sub
 
     <Test>
+    Public Sub ExtensionDigitsAloneAreWrittenToTheUnit()
+        Dim main = Unit()
+        Click(main.btLoadFromUnit)
+        main.ckbExtDigits.Checked = True
+        main.ndExtDigits.Value = 4
+        Assert.IsTrue(main.btSetDataFormatting.Enabled)
+        Click(main.btSetDataFormatting)
+        Click(main.btLoadFromUnit)
+        Assert.IsTrue(main.ckbExtDigits.Checked)
+        Assert.AreEqual(4, main.ndExtDigits.Value)
+        main.ckbExtDigits.Checked = False
+        Click(main.btSetDataFormatting)
+    End Sub
+
+    <Test>
     Public Sub ChangeVoiceChannelsGetsTheUnitsMac()
         Dim main = Unit()
         sixRecievedBytes = New Byte(5) {}
