@@ -9,15 +9,7 @@ Public Class FrmBootCapture
         bootCapture = True
         bootCaptureListening = 1
         dumpingAllTraffic = False
-        RTP_Packets = 0
-        PopulateRTPLengths()
-        rawCallRecords.Clear()
-        rawTimeStamps.Clear()
-        rawALL.Clear()
-        rawAllTime.Clear()
-        frmMain.lbDumpStatus_Click(sender, e)
-        msStopWatch.Start()
-        rawSIPCapturing = True
+        frmMain.btRCStart_Click(sender, e)
         frmMain.RebootUnitToolStripMenuItem_Click(sender, e)
         Me.Close()
     End Sub

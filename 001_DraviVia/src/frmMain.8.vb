@@ -9,9 +9,9 @@ Partial Public Class frmMain
     ''' </summary>
     Public Sub btRCStart_Click(sender As Object, e As EventArgs) Handles btRCStart.Click
         If overallConnected Or debugging Then
-            If rbCaptureBootup.Checked Then
-                If Not FrmBootCapture.Visible Then FrmBootCapture.ShowDialog()
-            ElseIf rbCaptureSIP.Checked Or rbCaptureAll.Checked Then
+            If rbCaptureBootup.Checked And Not FrmBootCapture.Visible Then
+                FrmBootCapture.ShowDialog()
+            ElseIf rbCaptureSIP.Checked Or rbCaptureAll.Checked Or rbCaptureBootup.Checked Then
                 RTP_Packets = 0
                 PopulateRTPLengths()
                 rawCallRecords.Clear()
