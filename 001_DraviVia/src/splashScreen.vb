@@ -109,7 +109,9 @@ Public Class splashScreen
         populateSLData()
 
         ' Shown explicitly so the status text is visible during the blocking search that follows
-        ' inside Load.
+        ' inside Load. Mono raises Load with the form already marked visible but not yet on screen,
+        ' where Show does nothing; clearing Visible first makes Show put it on screen.
+        Visible = False
         Show()
         lbMessage.Text = "Loading..."
         ' The existing copy is deleted first because File.Copy without overwrite throws when the
@@ -143,6 +145,8 @@ Public Class splashScreen
             If localUnitFound Then
                 frmMain.Show()
                 Focus()
+                ' Focus does not raise a window under X; the question stays above frmMain.
+                BringToFront()
                 lbMessage.Text = vbCrLf & "Unit found." & vbCrLf & "Load Parameters from Unit?"
                 btLoadFromBox.Visible = True
                 btNoLoadDefaults.Visible = True
