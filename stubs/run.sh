@@ -24,6 +24,9 @@ for ns in "$pc" "$unit"; do ip -n "$ns" link set lo up; done
 ip -n "$pc" link set "p$id" up; ip -n "$unit" link set "u$id" up
 ip -n "$pc" route add default via 192.168.50.2
 ip -n "$unit" route add default via 192.168.50.10
+# The unit answers to the broadcast address, so the pc never learns its gateway's MAC as a PC on a real
+# network does: its ARP table is given the entry (the unit namespace's own MAC).
+ip -n "$pc" neigh replace 192.168.50.2 lladdr "$(ip -n "$unit" -o link show "u$id" | sed 's#.*link/ether \([^ ]*\).*#\1#')" dev "p$id"
 if [ -z "${DISPLAY:-}" ]; then
   export DISPLAY=:$((90 + id % 400))
   Xvfb "$DISPLAY" -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 & xvfbpid=$!

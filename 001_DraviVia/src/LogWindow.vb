@@ -222,6 +222,8 @@ Partial Public Class LogWindow
             udpReceiverThread = New Threading.Thread(AddressOf UdpReceiver.UdpIdleReceive)
             udpReceiverThread.IsBackground = True
             udpReceiverThread.Start()
+            ' The thread sets boundPort once it has bound; the check for AppPort2Receiver below reads it.
+            Threading.SpinWait.SpinUntil(Function() UdpReceiver.boundPort <> 0, 1000)
         End If
 
         If AppPort1Receiver.boundPort <> appPort(0) Then

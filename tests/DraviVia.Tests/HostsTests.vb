@@ -13,7 +13,6 @@ Public Class HostsTests
     End Sub
 
     Private Shared Function UnitMacInArp() As String
-        Call New Net.NetworkInformation.Ping().Send(UnitIP, 1000)
         Dim line = File.ReadAllLines("/proc/net/arp").First(Function(l) l.StartsWith(UnitIP & " "))
         Return line.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)(3).Replace(":", "-")
     End Function

@@ -63,9 +63,9 @@ Public Class LogWindowTests
         raise.DynamicInvoke(r)
     End Sub
 
-    Private Sub SendTo(port As Integer, datagram As Byte())
-        Using c As New UdpClient()
-            c.Send(datagram, datagram.Length, "127.0.0.1", port)
+    Private Sub SendTo(port As Integer, datagram As Byte(), Optional host As String = "127.0.0.1")
+        Using c As New UdpClient() With {.EnableBroadcast = True}
+            c.Send(datagram, datagram.Length, host, port)
         End Using
     End Sub
 
@@ -179,6 +179,14 @@ Public Class LogWindowTests
         SendTo(6699, Packet("~V", "W", "Y"))
         Assert.IsTrue(WaitUntil(Function() searchingForPort <> "searching"))
         Assert.AreEqual("6699", searchingForPort)
+    End Sub
+
+    ''' <summary>The unit answers to its network's broadcast address, which every socket on the port hears.</summary>
+    <Test>
+    Public Sub ABroadcastToTheUnitsPortIsHandledOnce()
+        SendTo(3520, Packet("^^", "$", Sample), "192.168.50.255")
+        waitFor(500)
+        Assert.AreEqual(1, Log.dgvMon.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Cells(0).Value = "192.168.50.10"))
     End Sub
 
     <Test>
