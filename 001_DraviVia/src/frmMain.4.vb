@@ -573,9 +573,13 @@ Namespace DraviVia
                 Next
 
 
-                ' The confirmed EXTD write leaves the sent character in slData(8).now; the
-                ' ext-digit handler puts back the digit count, the form the unit's reply loads.
+                ' The confirmed writes leave what was sent in now (EXTD's character, the IPs in hex,
+                ' the leading-characters byte); the handlers put back the controls' values, the form
+                ' the unit's reply loads.
                 ckbExtDigits_CheckedChanged(sender, e)
+                ipDestination_ipTextChanged()
+                ipCallAccounting_ipTextChanged()
+                ndOmitLeadingChars_ValueChanged(sender, e)
                 ' After all writes, the option byte is set and the change check runs before a
                 ' final sync.
                 SetOptionByte(True)

@@ -192,6 +192,26 @@ Public Class JobsTests
         CollectionAssert.IsEmpty(shown)
     End Sub
 
+    <Test>
+    Public Sub SaveAllTakesNewDataOutputIpsAndLeadingCharacters()
+        Dim m = F.frmMain
+        Click(m.btLoadFromUnit)
+        m.ipDestination.Text = "192.168.50.201"
+        m.ckbCallAccounting.Checked = True
+        m.ipCallAccounting.Text = "192.168.50.202"
+        m.ndOmitLeadingChars.Value = 2
+        Click(m.btSaveAllToUnit)
+        CollectionAssert.IsEmpty(shown, "no section failed")
+        Assert.IsFalse(m.btSetDataFormatting.Enabled)
+        Click(m.btLoadFromUnit)
+        Assert.AreEqual({"192.168.50.201", "192.168.50.202", 2D}, {m.ipDestination.Text, m.ipCallAccounting.Text, m.ndOmitLeadingChars.Value})
+
+        m.ipDestination.Text = "255.255.255.255"
+        m.ckbCallAccounting.Checked = False
+        m.ndOmitLeadingChars.Value = 0
+        Click(m.btSetDataFormatting)
+    End Sub
+
     ''' <summary>Runs a Phones capture until the unit's list shows a device whose text contains this.</summary>
     Private Function PhonesFound(wanted As String) As String()
         Dim sf = F.simFilter
