@@ -315,6 +315,8 @@ Partial Module Mod1
                 Else
                     myUdpClient = New System.Net.Sockets.UdpClient()
                 End If
+                ' Multicast sends to the gateways' broadcast addresses, which Linux refuses without this.
+                myUdpClient.EnableBroadcast = True
             Catch e As Exception
 
             End Try

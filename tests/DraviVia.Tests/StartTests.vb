@@ -64,6 +64,7 @@ Public Class StartTests
         F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
         F.LocationManager.ckbMulticast.Checked = True
         StringAssert.StartsWith("Location: Multi-casting [192.168.50.255", F.frmMain.tsLocation.Text)
+        Assert.AreEqual("Last Command: Responded", F.frmMain.tsLastCommand.Text, "the unit answered through the gateway broadcast")
         F.LocationManager.ckbMulticast.Checked = False
     End Sub
 
