@@ -40,14 +40,16 @@ Partial Public Class LogWindow
     End Sub
 
     ''' <summary>
-    ''' Moves UdpReceiver to boxPort, which the callers have just set to port.
+    ''' Moves UdpReceiver to port, and returns once it listens there, so the reply to a command sent
+    ''' right after is heard (Connect via Broadcast sets boxPort only when it sends).
     ''' </summary>
     Public Sub restartUDPThread(port As Integer)
         If UdpReceiver.boundPort = port Then Exit Sub
         UdpReceiver.StopListening()
-        udpReceiverThread = New Threading.Thread(AddressOf UdpReceiver.UdpIdleReceive)
+        udpReceiverThread = New Threading.Thread(Sub() UdpReceiver.Listen(port))
         udpReceiverThread.IsBackground = True
         udpReceiverThread.Start()
+        Threading.SpinWait.SpinUntil(Function() UdpReceiver.boundPort = port, 1000)
     End Sub
 
     Public Sub SetCounts()

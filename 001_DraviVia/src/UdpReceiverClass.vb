@@ -33,7 +33,7 @@ Public Class UdpReceiverClass
         boundPort = 0
     End Sub
 
-    Private Sub Listen(port As Integer)
+    Public Sub Listen(port As Integer)
         ' The loop keeps its own socket, so a restart that replaces the field ends only this loop.
         Dim s As New Socket(AddressFamily.InterNetwork, SocketType.Dgram, ProtocolType.Udp)
         socket = s
