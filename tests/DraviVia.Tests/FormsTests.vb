@@ -16,9 +16,10 @@ Public Class FormsTests
         waitFor(300)
     End Sub
 
+    ''' <summary>To the network's broadcast address, as the unit answers: every socket on the port hears it.</summary>
     Private Shared Sub SendAsUnit(data As Byte())
-        Using c As New UdpClient()
-            c.Send(data, data.Length, "127.0.0.1", CInt(boxPort))
+        Using c As New UdpClient() With {.EnableBroadcast = True}
+            c.Send(data, data.Length, "192.168.50.255", CInt(boxPort))
         End Using
     End Sub
 
