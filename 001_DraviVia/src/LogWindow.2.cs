@@ -321,7 +321,7 @@ public partial class LogWindow : Form
 											string fromHeader = payload.Substring(payload.IndexOf("From:"), payload.Length - payload.IndexOf("From:"));
 											int nameStart = fromHeader.IndexOf("From: <sip:") + 11;
 											address = fromHeader.Substring(nameStart, fromHeader.Length - nameStart);
-											int nameEnd = address.IndexOf('"');
+											int nameEnd = address.IndexOf("@");
 											address = address.Substring(0, nameEnd);
 										}
 										else
@@ -861,7 +861,7 @@ public partial class LogWindow : Form
 							}
 							byte firstOctet = callBytes[addressOffset];
 							byte secondOctet = callBytes[addressOffset + 1];
-							// Addresses starting 10.x or 192.168.x, and also 127.16.x, are marked
+							// Addresses starting 10.x, 172.16.x to 172.31.x or 192.168.x are marked
 							// "S". All others are marked "P". Later events use this mark to decide
 							// which way round the call parties go.
 							bool privateAddress = false;
@@ -869,7 +869,7 @@ public partial class LogWindow : Form
 							{
 								privateAddress = true;
 							}
-							if (firstOctet == 127 & (secondOctet == 16))
+							if (firstOctet == 172 & (secondOctet >= 16 & secondOctet <= 31))
 							{
 								privateAddress = true;
 							}
@@ -1020,7 +1020,7 @@ public partial class LogWindow : Form
 							{
 								privateAddress = true;
 							}
-							if (firstOctet == 127 & (secondOctet == 16))
+							if (firstOctet == 172 & (secondOctet >= 16 & secondOctet <= 31))
 							{
 								privateAddress = true;
 							}
@@ -1302,7 +1302,7 @@ public partial class LogWindow : Form
 												sipHeader = payload.Substring(payload.IndexOf("From:"), payload.Length - payload.IndexOf("From:"));
 												nameStart = sipHeader.IndexOf("From: <sip:") + 11;
 												address = sipHeader.Substring(nameStart, sipHeader.Length - nameStart);
-												nameEnd = address.IndexOf('"');
+												nameEnd = address.IndexOf("@");
 												address = address.Substring(0, nameEnd);
 											}
 											else
@@ -1457,7 +1457,7 @@ public partial class LogWindow : Form
 								{
 									privateAddress = true;
 								}
-								if (firstOctet == 127 & (secondOctet == 16))
+								if (firstOctet == 172 & (secondOctet >= 16 & secondOctet <= 31))
 								{
 									privateAddress = true;
 								}
@@ -1572,7 +1572,7 @@ public partial class LogWindow : Form
 								{
 									privateAddress = true;
 								}
-								if (firstOctet == 127 & (secondOctet == 16))
+								if (firstOctet == 172 & (secondOctet >= 16 & secondOctet <= 31))
 								{
 									privateAddress = true;
 								}
@@ -3493,7 +3493,7 @@ public partial class LogWindow : Form
 							// recordData is one byte longer than the record, so the last byte is
 							// always zero.
 							byte[] recordData = new byte[messageBytes.Length - 21 + 1];
-							int lastRecordByte = messageBytes.Length - 21;
+							int lastRecordByte = messageBytes.Length - 1;
 							for (int i = 21; i <= lastRecordByte; i++)
 							{
 								recordData[i - 21] = messageBytes[i];

@@ -238,11 +238,10 @@ Partial Public Class LogWindow
                                         Dim temp9 As String = dataOnly.Substring(dataOnly.IndexOf("From:"), dataOnly.Length - dataOnly.IndexOf("From:"))
                                         Dim index11 As Integer = temp9.IndexOf("From: <sip:") + 11
                                         Dim tempIndex4 As Integer = temp9.IndexOf("@")
-                                        ' The ID is cut at the next double quote. When none
-                                        ' follows, Substring(0, -1) throws and the catch logs
-                                        ' Error 001.
+                                        ' The ID is cut at the "@", so "From: <sip:1001@host"
+                                        ' gives "1001".
                                         phoneID = temp9.Substring(index11, temp9.Length - index11)
-                                        tempIndex4 = phoneID.IndexOf(""""c)
+                                        tempIndex4 = phoneID.IndexOf("@")
                                         phoneID = phoneID.Substring(0, tempIndex4)
                                     Else
                                         SetGridViewText("001", "Error 001: " & dataOnly, "")
@@ -689,14 +688,14 @@ Partial Public Class LogWindow
                         End If
 
 
-                        ' The two leading address bytes decide the type. 10.x, 127.16 or 192.168
+                        ' The two leading address bytes decide the type. 10.x, 172.16-31 or 192.168
                         ' mark the event "S"; anything else marks it "P". For example, 192 and 168
                         ' give "S", while 8 and 8 give "P".
                         Dim myByte1 As Byte = myByteTemp1(myIndex)
                         Dim myByte2 As Byte = myByteTemp1(myIndex + 1)
                         Dim ipFound As Boolean = False
                         If myByte1 = 10 Then ipFound = True
-                        If myByte1 = 127 And myByte2 = 16 Then ipFound = True
+                        If myByte1 = 172 And myByte2 >= 16 And myByte2 <= 31 Then ipFound = True
                         If myByte1 = 192 And myByte2 = 168 Then ipFound = True
 
                         Dim fromWho As String = "unknown(s)"
@@ -832,7 +831,7 @@ Partial Public Class LogWindow
                         Dim myByte2 As Byte = myByteTemp1(myIndex + 1)
                         Dim ipFound As Boolean = False
                         If myByte1 = 10 Then ipFound = True
-                        If myByte1 = 127 And myByte2 = 16 Then ipFound = True
+                        If myByte1 = 172 And myByte2 >= 16 And myByte2 <= 31 Then ipFound = True
                         If myByte1 = 192 And myByte2 = 168 Then ipFound = True
 
                         Dim toWho2 As String = "unknown"
@@ -1085,7 +1084,7 @@ Partial Public Class LogWindow
                                             index3 = tempString.IndexOf("From: <sip:") + 11
                                             tempIndex = tempString.IndexOf("@")
                                             phoneID = tempString.Substring(index3, tempString.Length - index3)
-                                            tempIndex = phoneID.IndexOf(""""c)
+                                            tempIndex = phoneID.IndexOf("@")
                                             phoneID = phoneID.Substring(0, tempIndex)
                                         Else
                                             'print out ones that need this info
@@ -1207,7 +1206,7 @@ Partial Public Class LogWindow
                             myByte4 = tempBytes(tempIndex2 + 1)
                             Dim ipFound As Boolean = False
                             If myByte3 = 10 Then ipFound = True
-                            If myByte3 = 127 And myByte4 = 16 Then ipFound = True
+                            If myByte3 = 172 And myByte4 >= 16 And myByte4 <= 31 Then ipFound = True
                             If myByte3 = 192 And myByte4 = 168 Then ipFound = True
 
                             Dim fromWho As String = "unknown(s)"
@@ -1306,7 +1305,7 @@ Partial Public Class LogWindow
                             myByte4 = tempBytes(tempIndex2 + 1)
                             Dim ipFound As Boolean = False
                             If myByte3 = 10 Then ipFound = True
-                            If myByte3 = 127 And myByte4 = 16 Then ipFound = True
+                            If myByte3 = 172 And myByte4 >= 16 And myByte4 <= 31 Then ipFound = True
                             If myByte3 = 192 And myByte4 = 168 Then ipFound = True
 
                             Dim toWho2 As String = "unknown"
