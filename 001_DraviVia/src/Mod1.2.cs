@@ -724,10 +724,9 @@ namespace DraviVia
                                 VGgrData[i].phoneID = remaining.Substring(tagStart, checked(tagEnd - tagStart));
                                 VGgrDataOld[i].phoneID = VGgrData[i].phoneID;
                                 // This skips past "</i>" (4 characters) so the next pass finds the
-                                // following entry. It also drops one more trailing character each
-                                // time. With tagEnd 40 and length 200, the new string starts at 44
-                                // and is 155 long.
-                                remaining = remaining.Substring(checked(tagEnd + 4), checked(remaining.Length - 1 - (tagEnd + 4)));
+                                // following entry. With tagEnd 40 and length 200, the new string
+                                // starts at 44 and is 156 long.
+                                remaining = remaining.Substring(checked(tagEnd + 4));
                                 checked { i++; }
                             }
                             // The grid is rebuilt only when there is at least one entry. With a
@@ -781,7 +780,7 @@ namespace DraviVia
                                 grDataOld[k].phoneID = grData[k].phoneID;
                                 // The same skip past "</i>" as in the Vertex G branch, advancing
                                 // to the next station block.
-                                remaining = remaining.Substring(checked(tagEnd + 4), checked(remaining.Length - 1 - (tagEnd + 4)));
+                                remaining = remaining.Substring(checked(tagEnd + 4));
                             }
                             MyProject.Forms.frmMain.dgvMainRoutingTable.Rows.Clear();
                             int lastRow = checked(entryCount - 1);

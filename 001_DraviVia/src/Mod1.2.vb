@@ -647,11 +647,10 @@ Partial Module Mod1
                         grData(i).phoneID = myStringTemp.Substring(startPos, (endPos - startPos))
                         grDataOld(i).phoneID = grData(i).phoneID
 
-                        ' endPos is the position of "</i>". Adding 4 skips past it, and the length
-                        ' leaves out one more trailing character each pass. For example, with
-                        ' length 100 and "</i>" at 40, the next text is positions 44 to 98 (55
+                        ' endPos is the position of "</i>". Adding 4 skips past it. For example, with
+                        ' length 100 and "</i>" at 40, the next text is positions 44 to 99 (56
                         ' characters).
-                        myStringTemp = myStringTemp.Substring(endPos + 4, ((myStringTemp.Length - 1) - (endPos + 4)))
+                        myStringTemp = myStringTemp.Substring(endPos + 4)
                     Next
 
                     ' The grid is cleared first so that row i lines up with grData(i).

@@ -111,7 +111,14 @@ Public Class Mod1Tests
         main.tbTimeServer2.Text = "backup.example"
         main.lbFirmwareVersion.Text = "133 (N)"
         main.ndLineOffset.Value = 7
+        ' Twelve stations: the load used to cut one more character off the file's end for each.
+        Dim stations = grData.Take(grEntries).ToArray()
+        For i = 0 To 11
+            grData(i) = New groupRoutingData With {.stationName = "Desk " & i, .comIP = "0", .phoneMAC = "00-04-13-11-22-" & (10 + i), .phoneID = (1000 + i).ToString}
+        Next
+        grEntries = 12
         configSettingsLastKnown(False)
+        grEntries = 0
         main.tbTimeServer2.Text = ""
         main.ndLineOffset.Value = 1
         main.lbFirmwareVersion.Text = "" ' as before any unit answered
@@ -122,6 +129,11 @@ Public Class Mod1Tests
         lastKnown.btLoad.PerformClick()
         Assert.AreEqual("backup.example", main.tbTimeServer2.Text)
         Assert.AreEqual(7, main.ndLineOffset.Value) ' read because the file's firmware is 133
+        Assert.AreEqual({12, "1011"}, {grEntries, grData(11).phoneID})
+        stations.CopyTo(grData, 0)
+        stations.CopyTo(grDataOld, 0)
+        grEntries = stations.Length
+        grEntriesOld = grEntries
     End Sub
 
     <Test>
