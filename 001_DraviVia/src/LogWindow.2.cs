@@ -1762,9 +1762,9 @@ public partial class LogWindow : Form
 							{
 								gatewayList = gatewayList + NewLateBinding.LateIndexGet(Mod1.GATEWAYS, new object[] { gatewayIndex }, null).ToString() + ",";
 							}
-							// The gateway list always ends with a trailing comma that is cut off.
-							// An empty GATEWAYS list makes the Substring length -1 and throws.
-							setLocation("Location: Multi-casting[" + gatewayList.Substring(0, gatewayList.Length - 1) + "]                                Last Command: Responded", false);
+							// The trailing comma of the gateway list is cut off. An empty GATEWAYS
+							// list shows the brackets empty.
+							setLocation("Location: Multi-casting[" + gatewayList.TrimEnd(',') + "]                                Last Command: Responded", false);
 						}
 						string errorText = "";
 						bool readError = false;

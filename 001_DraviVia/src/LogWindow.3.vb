@@ -1508,12 +1508,11 @@ Partial Public Class LogWindow
                         'if multicast, code will not use Mod1.BoxIP at all - it will be irrelevant
                         Dim temp As String = ""
                         ' Gateways are comma-joined and the trailing comma is cut. With no
-                        ' gateways, temp is empty and Substring(0, -1) throws, ending the handler
-                        ' in the X-command catch.
+                        ' gateways, the brackets are shown empty.
                         For ig As Object = 0 To Mod1.GATEWAYS.Count - 1
                             temp = temp & Mod1.GATEWAYS(ig).ToString & ","
                         Next
-                        setLocation("Location: Multi-casting[" & temp.Substring(0, temp.Length - 1) & "]", "Last Command: Responded", False)
+                        setLocation("Location: Multi-casting[" & temp.TrimEnd(","c) & "]", "Last Command: Responded", False)
                     End If
 
                     'local variables - required for D3 command

@@ -85,8 +85,9 @@ namespace DraviVia
                     ProjectData.ClearProjectError();
                 }
 
-                // A failed read leaves this string empty. IndexOf then returns -1, so the
-                // Substring call below throws instead of loading zero entries.
+                // A failed read leaves this string empty, and then no entries are loaded.
+                if (string.IsNullOrEmpty(myLocationManagerData))
+                    return;
                 locManStart = myLocationManagerData.IndexOf("<entries>") + 9;
                 locManEnd = myLocationManagerData.IndexOf("</entries>");
                 // The offset of 9 is the length of "<entries>", so the count is the text between
@@ -115,7 +116,7 @@ namespace DraviVia
                         // This cuts past "</p>" (4 characters), so the next IndexOf calls find the
                         // following record. Each record must appear in the order n, i, p, because
                         // every search starts from the front of the remaining text.
-                        streamToParse = streamToParse.Substring(locManEnd + 4, streamToParse.Length - 1 - (locManEnd + 4));
+                        streamToParse = streamToParse.Substring(locManEnd + 4, streamToParse.Length - (locManEnd + 4));
                     }
                     // The count is stored only after every record has parsed. When the file says
                     // 0, lmEntries keeps whatever value it held before.
@@ -208,9 +209,9 @@ namespace DraviVia
                             for (int i = 0; i <= loopTo; i++)
                                 message = message + Conversions.ToString(NewLateBinding.LateIndexGet(GATEWAYS, new object[] { i }, null)) + ",";
 
-                            // The final character is dropped to remove the trailing comma. With no
-                            // gateways the message is empty, and Substring(0, -1) throws.
-                            My.MyProject.Forms.LogWindow.setLocation("Location: Multi-casting [" + message.Substring(0, message.Length - 1) + "]                                Last Command: Responded", false);
+                            // The trailing comma is removed. With no gateways the message is
+                            // empty, and the brackets are shown empty.
+                            My.MyProject.Forms.LogWindow.setLocation("Location: Multi-casting [" + message.TrimEnd(',') + "]                                Last Command: Responded", false);
                         }
                     }
                     else
@@ -222,7 +223,7 @@ namespace DraviVia
                             var loopTo1 = Conversions.ToInteger(Operators.SubtractObject(NewLateBinding.LateGet(GATEWAYS, null, "Count", new object[0], null, null, null), 1));
                             for (int i = 0; i <= loopTo1; i++)
                                 message = message + Conversions.ToString(NewLateBinding.LateIndexGet(GATEWAYS, new object[] { i }, null)) + ",";
-                            My.MyProject.Forms.LogWindow.setLocation("Location: Multi-casting [" + message.Substring(0, message.Length - 1) + "]                                Last Command: No Response", false);
+                            My.MyProject.Forms.LogWindow.setLocation("Location: Multi-casting [" + message.TrimEnd(',') + "]                                Last Command: No Response", false);
                         }
 
                         else
@@ -244,7 +245,7 @@ namespace DraviVia
                         var loopTo2 = Conversions.ToInteger(Operators.SubtractObject(NewLateBinding.LateGet(GATEWAYS, null, "Count", new object[0], null, null, null), 1));
                         for (int i = 0; i <= loopTo2; i++)
                             message = message + Conversions.ToString(NewLateBinding.LateIndexGet(GATEWAYS, new object[] { i }, null)) + ",";
-                        My.MyProject.Forms.LogWindow.setLocation("Location: Multi-casting [" + message.Substring(0, message.Length - 1) + "]                                Last Command: Load/Sync Error", false);
+                        My.MyProject.Forms.LogWindow.setLocation("Location: Multi-casting [" + message.TrimEnd(',') + "]                                Last Command: Load/Sync Error", false);
                     }
                     else
                     {

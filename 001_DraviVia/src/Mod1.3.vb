@@ -80,11 +80,12 @@ Partial Module Mod1
             End Using
         Catch er As Exception
             MsgBox("Error loading location manager data." & er.ToString)
+            Exit Sub
         End Try
 
         ' The offsets are tag lengths: 9 for "<entries>", 10 for "</entries>", and 3 for "<n>",
-        ' "<i>" and "<p>". If the file cannot be read, the error is shown and parsing continues on
-        ' empty text.
+        ' "<i>" and "<p>". If the file cannot be read, the error is shown and no entries are
+        ' loaded.
         startIndex = lmText.IndexOf("<entries>") + 9
         endIndex = lmText.IndexOf("</entries>")
         Dim tempEntry As Integer = Integer.Parse(lmText.Substring(startIndex, endIndex - startIndex))
@@ -110,7 +111,7 @@ Partial Module Mod1
 
                 ' Drops everything through "</p>" (4 characters), so the next pass finds the next
                 ' entry's tags first.
-                newText = newText.Substring(endIndex + 4, newText.Length - 1 - (endIndex + 4))
+                newText = newText.Substring(endIndex + 4, newText.Length - (endIndex + 4))
 
             Next
             ' Updated only after every entry parses, so a failure midway keeps the old count while
@@ -181,7 +182,7 @@ Partial Module Mod1
                     For g As Object = 0 To GATEWAYS.Count - 1
                         gatewayList = gatewayList & GATEWAYS(g).ToString & ","
                     Next
-                    LogWindow.setLocation("Location: Multi-casting [" & gatewayList.Substring(0, gatewayList.Length - 1) & "]", "Last Command: Responded", False)
+                    LogWindow.setLocation("Location: Multi-casting [" & gatewayList.TrimEnd(","c) & "]", "Last Command: Responded", False)
                 End If
             Else
                 If multicast_enabled Then
@@ -189,7 +190,7 @@ Partial Module Mod1
                     For g As Object = 0 To GATEWAYS.Count - 1
                         gatewayList = gatewayList & GATEWAYS(g).ToString & ","
                     Next
-                    LogWindow.setLocation("Location: Multi-casting [" & gatewayList.Substring(0, gatewayList.Length - 1) & "]", "Last Command: No Response", False)
+                    LogWindow.setLocation("Location: Multi-casting [" & gatewayList.TrimEnd(","c) & "]", "Last Command: No Response", False)
                 ElseIf unitFound Then
                     LogWindow.setLocation("Location: " & lmData(locIndex).name, "Last Command: No Response", False)
                 Else
@@ -203,7 +204,7 @@ Partial Module Mod1
                 For g As Object = 0 To GATEWAYS.Count - 1
                     gatewayList = gatewayList & GATEWAYS(g).ToString & ","
                 Next
-                LogWindow.setLocation("Location: Multi-casting [" & gatewayList.Substring(0, gatewayList.Length - 1) & "]", "Last Command: Load/Sync Error", False)
+                LogWindow.setLocation("Location: Multi-casting [" & gatewayList.TrimEnd(","c) & "]", "Last Command: Load/Sync Error", False)
             ElseIf unitFound Then
                 LogWindow.setLocation("Location: " & lmData(locIndex).name, "Last Command: Load/Sync Error", False)
             Else

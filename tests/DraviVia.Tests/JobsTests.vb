@@ -106,6 +106,20 @@ Public Class JobsTests
         Assert.IsTrue(usingLocalUnit)
         StringAssert.StartsWith("Location: Local Unit:255.255.255.255", F.frmMain.tsLocation.Text)
         Assert.AreEqual("000001", F.frmMain.tbUnitNumber.Text)
+
+        ' A list of 19 loads whole: the load used to cut one more character off the file's end for each entry.
+        Dim kept = CType(lmData.Clone(), locationMangerData()), keptEntries = lmEntries
+        For i = 0 To 18
+            lmData(i) = New locationMangerData With {.name = "Site " & i, .ip = "10.0.0." & i, .port = 3520 + i}
+        Next
+        lmEntries = 19
+        locationManagerSave()
+        lmData(18) = Nothing
+        locationManagerLoad()
+        Assert.AreEqual({19, "Site 18", "10.0.0.18", 3538}, {lmEntries, lmData(18).name, lmData(18).ip, lmData(18).port})
+        lmData = kept
+        lmEntries = keptEntries
+        locationManagerSave()
     End Sub
 
     <Test>

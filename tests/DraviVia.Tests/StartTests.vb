@@ -66,6 +66,14 @@ Public Class StartTests
         StringAssert.StartsWith("Location: Multi-casting [192.168.50.255", F.frmMain.tsLocation.Text)
         Assert.AreEqual("Last Command: Responded", F.frmMain.tsLastCommand.Text, "the unit answered through the gateway broadcast")
         F.LocationManager.ckbMulticast.Checked = False
+
+        ' On a network with no gateway the sync still ends, the gateway list shown empty.
+        Dim found = GATEWAYS.ToArray()
+        GATEWAYS.Clear()
+        F.LocationManager.ckbMulticast.Checked = True
+        Assert.AreEqual({"Location: Multi-casting []", "Last Command: No Response"}, {F.frmMain.tsLocation.Text, F.frmMain.tsLastCommand.Text})
+        F.LocationManager.ckbMulticast.Checked = False
+        GATEWAYS.AddRange(found)
     End Sub
 
     <Test>
