@@ -455,10 +455,9 @@ namespace DraviVia
                             Mod1.grData[index].phoneID = Str26.Substring(num42, num43 - num42);
                             Mod1.grDataOld[index].phoneID = Mod1.grData[index].phoneID;
                             // Drops everything through this record's "</i>" (4 characters) so the
-                            // next pass finds the following record's tags first. The last
-                            // character of the remaining text is dropped too, so each pass
-                            // shortens the tail by one extra character.
-                            Str26 = Str26.Substring(num43 + 4, Str26.Length - 1 - (num43 + 4));
+                            // next pass finds the following record's tags first. The rest of
+                            // the text is kept whole.
+                            Str26 = Str26.Substring(num43 + 4);
                         }
                         // The grid is cleared before rows are added, so row index i matches
                         // grData[i].

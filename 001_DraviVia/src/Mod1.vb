@@ -582,7 +582,7 @@ Partial Module Mod1
                         grDataOld(i).phoneID = grData(i).phoneID
 
                         'strip out previous data group
-                        defaultXMLrtString = defaultXMLrtString.Substring(fileEndPos + 4, (defaultXMLrtString.Length - 1) - (fileEndPos + 4))
+                        defaultXMLrtString = defaultXMLrtString.Substring(fileEndPos + 4)
                     Next
 
                     'load data into routing table on GUI
