@@ -82,6 +82,7 @@ namespace DraviVia
 		{
 			try
 			{
+				Disconnect();
 				portSpeed = baud;
 				// Assigning comPort moves the DataReceived handler onto the new port.
 				comPort = new Microsoft.VisualBasic.Devices.Computer().Ports.OpenSerialPort(port,portSpeed);
@@ -119,6 +120,7 @@ namespace DraviVia
 		public Dictionary<string, int> Scan(int baud = 9600)
 		{
 			scanMode = true;
+			int savedSpeed = portSpeed;
 			string activePort;
 
 			if (comPort.IsOpen)
@@ -168,10 +170,11 @@ namespace DraviVia
 			}
 			scanMode = false;
 
-			// Reopens the port that was open before the scan, at the default 9600 baud rather than
-			// the scan baud.
+			// Reopens the port that was open before the scan, at the speed it had before the scan
+			// rather than the scan baud.
 			if (activePort != "")
-				Connect(activePort);
+				Connect(activePort, savedSpeed);
+			portSpeed = savedSpeed;
 
 			return portStats;
 		}

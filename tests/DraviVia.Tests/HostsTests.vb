@@ -56,6 +56,14 @@ Public Class HostsTests
         Dim ports = New clsSerialPort().Scan()
         Assert.AreEqual(clsSerialPort.CID_UNIT, ports("/dev/ttyS0"))
         Assert.AreEqual(clsSerialPort.LOOPBACK, ports("/dev/ttyS1"))
+
+        ' A port open at 38400 (Serial Data's connection, which Loopback scans with) is open at that speed after the scan.
+        Dim monitoring As New clsSerialPort()
+        monitoring.Connect("/dev/ttyS1", 38400)
+        ports = monitoring.Scan()
+        Assert.AreEqual(clsSerialPort.LOOPBACK, ports("/dev/ttyS1"))
+        Assert.AreEqual({True, "/dev/ttyS1", 38400}, {monitoring.IsConnected, monitoring.Name, monitoring.Speed})
+        monitoring.Disconnect()
     End Sub
 
     <DllImport("libc")>
