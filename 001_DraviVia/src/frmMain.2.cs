@@ -445,13 +445,16 @@ namespace DraviVia
 
         /// <summary>
         /// Clamps the port on leaving the box: any value above 65534, such as 70000, becomes 65535.
-        /// An empty box is left alone. int.Parse throws on non-numeric text or values beyond Int32.
+        /// An empty box is left alone. Non-numeric text is cleared, and digits beyond Int32 become 65535.
         /// </summary>
         private void cbDestPort_Leave(object sender, EventArgs e)
         {
             if ((cbDestPort.Text ?? "") != "")
             {
-                if (int.Parse(cbDestPort.Text) > 65534)
+                int port;
+                if (!int.TryParse(cbDestPort.Text, out port))
+                    cbDestPort.Text = cbDestPort.Text.All(char.IsDigit) ? "65535" : "";
+                else if (port > 65534)
                     cbDestPort.Text = "65535";
             }
         }

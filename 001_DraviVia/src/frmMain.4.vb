@@ -196,8 +196,13 @@ Namespace DraviVia
 
             If cbDestPort.Text <> "" Then
                 ' Any value above 65534 is rewritten as 65535, so 65535 itself maps to itself.
-                ' Non-numeric text makes Integer.Parse throw a FormatException.
-                If Integer.Parse(cbDestPort.Text) > 65534 Then cbDestPort.Text = "65535"
+                ' Non-numeric text is cleared, and digits beyond Integer become 65535.
+                Dim port As Integer
+                If Not Integer.TryParse(cbDestPort.Text, port) Then
+                    cbDestPort.Text = If(cbDestPort.Text.All(AddressOf Char.IsDigit), "65535", "")
+                ElseIf port > 65534 Then
+                    cbDestPort.Text = "65535"
+                End If
 
             End If
 

@@ -41,7 +41,13 @@ Public Class FrmMainTests
 
     <Test>
     Public Sub SetPortsWritesTheNetworkPortAsTwoBytes()
+        ' The box takes only digits; more than an Integer holds become the highest port on leaving it.
+        Dim raise = Sub(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.cbDestPort, {EventArgs.Empty})
+        Main.cbDestPort.Text = "99999999999"
+        raise("OnLeave")
+        Assert.AreEqual("65535", Main.cbDestPort.Text)
         Main.cbDestPort.Text = "3520"
+        raise("OnTextChanged") ' Mono raises none when the text names a list item
         Assert.AreEqual("3520", slData(7).now)
         Main.btSetPorts_Click(Nothing, EventArgs.Empty)
         waitFor(500)
