@@ -586,11 +586,9 @@ Partial Public Class frmMain
             Dim networkInterfaces() As NetworkInterface = System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
             For Each networkCard As NetworkInterface In networkInterfaces
 
-                ' UnicastAddresses(1) is the second address of each adapter; an adapter with fewer
-                ' than two throws, and the Catch ends the loop, so adapters after it are not
-                ' listed.
-                Dim iPAddress As System.Net.IPAddress = networkCard.GetIPProperties.UnicastAddresses(1).Address
-                If (iPAddress.ToString <> "127.0.0.1") Then
+                ' The adapter's first IPv4 address is listed; an adapter without one is skipped.
+                Dim iPAddress As System.Net.IPAddress = networkCard.GetIPProperties.UnicastAddresses.Select(Function(u) u.Address).FirstOrDefault(Function(a) a.AddressFamily = Net.Sockets.AddressFamily.InterNetwork)
+                If iPAddress IsNot Nothing AndAlso iPAddress.ToString <> "127.0.0.1" Then
                     cbNetworkAdapters.Items.Add(iPAddress)
                 End If
             Next

@@ -506,7 +506,17 @@ public partial class frmMain : System.Windows.Forms.Form
             var nics = System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces();
             foreach (var nic in nics)
             {
-                var ipAddress = nic.GetIPProperties().UnicastAddresses[1].Address;
+                System.Net.IPAddress ipAddress = null;
+                foreach (var ua in nic.GetIPProperties().UnicastAddresses)
+                {
+                    if (ua.Address.AddressFamily == System.Net.Sockets.AddressFamily.InterNetwork)
+                    {
+                        ipAddress = ua.Address;
+                        break;
+                    }
+                }
+                if (ipAddress == null)
+                    continue;
                 if (Operators.CompareString(ipAddress.ToString(), "127.0.0.1", false) == 0)
                 {
                 }
