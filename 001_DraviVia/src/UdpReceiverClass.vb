@@ -47,6 +47,9 @@ Public Class UdpReceiverClass
             Dim length As Integer
             Try
                 length = s.ReceiveFrom(buffer, 0, 2000, SocketFlags.None, remote)
+            Catch ex As SocketException When ex.SocketErrorCode = SocketError.MessageSize
+                ' A datagram too large for the 2000-byte read is skipped.
+                Continue Do
             Catch ex As Exception
                 Exit Do
             End Try

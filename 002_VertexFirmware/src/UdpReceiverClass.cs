@@ -76,7 +76,17 @@ namespace VertexFirmware
                 {
                     // Reads at most 2000 bytes into the larger buffer and blocks until a datagram
                     // arrives. The done flag is only checked after a receive returns.
-                    intReceivedLength = socket.ReceiveFrom(tempMem, 0, 2000, 0, ref tempRemoteEP);
+                    // A datagram too large for the 2000-byte read is skipped.
+                    try
+                    {
+                        intReceivedLength = socket.ReceiveFrom(tempMem, 0, 2000, 0, ref tempRemoteEP);
+                    }
+                    catch (SocketException ex)
+                    {
+                        if (ex.SocketErrorCode != SocketError.MessageSize)
+                            throw;
+                        continue;
+                    }
                     // The same variable now holds the sender's address, which becomes the source
                     // endpoint passed to the next receive.
                     listenEndPoint = (IPEndPoint)tempRemoteEP;
