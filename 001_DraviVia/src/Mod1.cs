@@ -15,19 +15,19 @@ namespace DraviVia
         /// </summary>
         public static void configSettingsDefaults()
         {
-            string str1 = "DefaultParameters.dat";
-            string Str = "";
-            string Str1 = MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments + "\\CalleRio.com\\VCT";
-            if (File.Exists(Str1 + "\\" + str1))
+            string defaultFile = "DefaultParameters.dat";
+            string defaultXML = "";
+            string defaultXMLPath = MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments + "\\CalleRio.com\\VCT";
+            if (File.Exists(defaultXMLPath + "\\" + defaultFile))
             {
                 try
                 {
-                    StreamReader streamReader = new StreamReader(Str1 + "\\" + str1);
+                    StreamReader streamReader = new StreamReader(defaultXMLPath + "\\" + defaultFile);
                     try
                     {
                         // The whole file is read into one string, and all the lookups below search
                         // it by position.
-                        Str = streamReader.ReadToEnd();
+                        defaultXML = streamReader.ReadToEnd();
                     }
                     finally
                     {
@@ -46,37 +46,37 @@ namespace DraviVia
                     ProjectData.ClearProjectError();
                 }
                 // Only a file that begins exactly with "<config>" is parsed. If reading failed
-                // above, Str is still empty, so this test fails and the format error is shown
+                // above, defaultXML is still empty, so this test fails and the format error is shown
                 // instead.
-                if (Strings.Left(Str, 8) == "<config>")
+                if (Strings.Left(defaultXML, 8) == "<config>")
                 {
                     // Each value is cut out between its opening and closing tag. The start is the
                     // opening tag's position plus the tag's length, for example "<serial>" is 8
                     // characters. If a tag is missing, IndexOf gives -1, so the start becomes 7
                     // and Substring gets a wrong range or throws. Every required tag must be
                     // present, and each must appear first before its closing tag.
-                    int num1 = Str.IndexOf("<serial>") + 8;
-                    int num2 = Str.IndexOf("</serial>");
-                    MyProject.Forms.frmMain.lbSerialNumber.Text = Str.Substring(num1, num2 - num1);
-                    int num3 = Str.IndexOf("<fVersion>") + 10;
-                    int num4 = Str.IndexOf("</fVersion>");
-                    MyProject.Forms.frmMain.lbFirmwareVersion.Text = Str.Substring(num3, num4 - num3);
-                    int num5 = Str.IndexOf("<voiceChannels>") + 15;
-                    int num6 = Str.IndexOf("</voiceChannels>");
-                    MyProject.Forms.frmMain.lbVoiceChannels.Text = Str.Substring(num5, num6 - num5);
-                    int num7 = Str.IndexOf("<unitNumber>") + 12;
-                    int num8 = Str.IndexOf("</unitNumber>");
-                    string Str2 = Str.Substring(num7, num8 - num7);
-                    MyProject.Forms.frmMain.tbUnitNumber.Text = Str2;
+                    int serialStart = defaultXML.IndexOf("<serial>") + 8;
+                    int serialEnd = defaultXML.IndexOf("</serial>");
+                    MyProject.Forms.frmMain.lbSerialNumber.Text = defaultXML.Substring(serialStart, serialEnd - serialStart);
+                    int fVersionStart = defaultXML.IndexOf("<fVersion>") + 10;
+                    int fVersionEnd = defaultXML.IndexOf("</fVersion>");
+                    MyProject.Forms.frmMain.lbFirmwareVersion.Text = defaultXML.Substring(fVersionStart, fVersionEnd - fVersionStart);
+                    int voiceChannelsStart = defaultXML.IndexOf("<voiceChannels>") + 15;
+                    int voiceChannelsEnd = defaultXML.IndexOf("</voiceChannels>");
+                    MyProject.Forms.frmMain.lbVoiceChannels.Text = defaultXML.Substring(voiceChannelsStart, voiceChannelsEnd - voiceChannelsStart);
+                    int unitNumberStart = defaultXML.IndexOf("<unitNumber>") + 12;
+                    int unitNumberEnd = defaultXML.IndexOf("</unitNumber>");
+                    string defaultDXNumber = defaultXML.Substring(unitNumberStart, unitNumberEnd - unitNumberStart);
+                    MyProject.Forms.frmMain.tbUnitNumber.Text = defaultDXNumber;
                     // Setting both "old" and "now" to the same value marks the field as unchanged,
                     // so it counts as the baseline for detecting later edits.
-                    Mod1.slData[2].old = Str2;
-                    Mod1.slData[2].now = Str2;
-                    int num9 = Str.IndexOf("<dhcpTrue>") + 10;
-                    int num10 = Str.IndexOf("</dhcpTrue>");
+                    Mod1.slData[2].old = defaultDXNumber;
+                    Mod1.slData[2].now = defaultDXNumber;
+                    int dhcpTrueStart = defaultXML.IndexOf("<dhcpTrue>") + 10;
+                    int dhcpTrueEnd = defaultXML.IndexOf("</dhcpTrue>");
                     // Only the exact text "True" selects DHCP. Anything else, including "true",
                     // selects static addressing.
-                    if (Str.Substring(num9, num10 - num9) == "True")
+                    if (defaultXML.Substring(dhcpTrueStart, dhcpTrueEnd - dhcpTrueStart) == "True")
                     {
                         MyProject.Forms.frmMain.rbDHCP.Checked = true;
                         Mod1.slData[9].old = "Y";
@@ -88,257 +88,257 @@ namespace DraviVia
                         Mod1.slData[9].old = "N";
                         Mod1.slData[9].now = "N";
                     }
-                    int num11 = Str.IndexOf("<unitMAC>") + 9;
-                    int num12 = Str.IndexOf("</unitMAC>");
-                    string Str3 = Str.Substring(num11, num12 - num11);
-                    MyProject.Forms.frmMain.lbUnitMAC.Text = Str3;
-                    Mod1.slData[5].old = Str3;
-                    Mod1.slData[5].now = Str3;
-                    int num13 = Str.IndexOf("<sipHost>") + 9;
-                    int num14 = Str.IndexOf("</sipHost>");
-                    string Str4 = Str.Substring(num13, num14 - num13);
-                    MyProject.Forms.frmMain.miSIPHostMAC.Text = Str4;
-                    Mod1.slData[31].old = Str4;
-                    Mod1.slData[31].now = Str4;
-                    int num15 = Str.IndexOf("<unitIP>") + 8;
-                    int num16 = Str.IndexOf("</unitIP>");
-                    string Str5 = Str.Substring(num15, num16 - num15);
-                    MyProject.Forms.frmMain.ipUnitIPAddress.Text = Str5;
-                    Mod1.slData[6].old = Str5;
-                    Mod1.slData[6].now = Str5;
-                    int num17 = Str.IndexOf("<gatewayIP>") + 11;
-                    int num18 = Str.IndexOf("</gatewayIP>");
-                    string Str6 = Str.Substring(num17, num18 - num17);
-                    MyProject.Forms.frmMain.ipGatewayAddress.Text = Str6;
-                    Mod1.slData[11].old = Str6;
-                    Mod1.slData[11].now = Str6;
-                    int num19 = Str.IndexOf("<gatewayMAC>") + 12;
-                    int num20 = Str.IndexOf("</gatewayMAC>");
-                    string Str7 = Str.Substring(num19, num20 - num19);
-                    MyProject.Forms.frmMain.miGatewayMACAddress.Text = Str7;
-                    Mod1.slData[10].old = Str7;
-                    Mod1.slData[10].now = Str7;
-                    int num21 = Str.IndexOf("<destPort>") + 10;
-                    int num22 = Str.IndexOf("</destPort>");
-                    string Str8 = Str.Substring(num21, num22 - num21);
-                    MyProject.Forms.frmMain.cbDestPort.Text = Str8;
-                    Mod1.slData[7].old = Str8;
-                    Mod1.slData[7].now = Str8;
-                    int num23 = Str.IndexOf("<dns>") + 5;
-                    int num24 = Str.IndexOf("</dns>");
-                    string Str9 = Str.Substring(num23, num24 - num23);
-                    MyProject.Forms.frmMain.ipDNSAddress.Text = Str9;
-                    Mod1.slData[12].old = Str9;
-                    Mod1.slData[12].now = Str9;
-                    int num25 = Str.IndexOf("<timeOffset>") + 12;
-                    int num26 = Str.IndexOf("</timeOffset>");
-                    string Str10 = Str.Substring(num25, num26 - num25);
-                    Mod1.slData[23].old = Str10;
-                    Mod1.slData[23].now = Str10;
-                    int num27 = Str.IndexOf("<rbTOListTrue>") + 14;
-                    int num28 = Str.IndexOf("</rbTOListTrue>");
+                    int unitMACStart = defaultXML.IndexOf("<unitMAC>") + 9;
+                    int unitMACEnd = defaultXML.IndexOf("</unitMAC>");
+                    string defaultMACAddress = defaultXML.Substring(unitMACStart, unitMACEnd - unitMACStart);
+                    MyProject.Forms.frmMain.lbUnitMAC.Text = defaultMACAddress;
+                    Mod1.slData[5].old = defaultMACAddress;
+                    Mod1.slData[5].now = defaultMACAddress;
+                    int sipHostStart = defaultXML.IndexOf("<sipHost>") + 9;
+                    int sipHostEnd = defaultXML.IndexOf("</sipHost>");
+                    string defaultSIPHostMAC = defaultXML.Substring(sipHostStart, sipHostEnd - sipHostStart);
+                    MyProject.Forms.frmMain.miSIPHostMAC.Text = defaultSIPHostMAC;
+                    Mod1.slData[31].old = defaultSIPHostMAC;
+                    Mod1.slData[31].now = defaultSIPHostMAC;
+                    int unitIPStart = defaultXML.IndexOf("<unitIP>") + 8;
+                    int unitIPEnd = defaultXML.IndexOf("</unitIP>");
+                    string defaultUnitIP = defaultXML.Substring(unitIPStart, unitIPEnd - unitIPStart);
+                    MyProject.Forms.frmMain.ipUnitIPAddress.Text = defaultUnitIP;
+                    Mod1.slData[6].old = defaultUnitIP;
+                    Mod1.slData[6].now = defaultUnitIP;
+                    int gatewayIPStart = defaultXML.IndexOf("<gatewayIP>") + 11;
+                    int gatewayIPEnd = defaultXML.IndexOf("</gatewayIP>");
+                    string defaultGatewayIP = defaultXML.Substring(gatewayIPStart, gatewayIPEnd - gatewayIPStart);
+                    MyProject.Forms.frmMain.ipGatewayAddress.Text = defaultGatewayIP;
+                    Mod1.slData[11].old = defaultGatewayIP;
+                    Mod1.slData[11].now = defaultGatewayIP;
+                    int gatewayMACStart = defaultXML.IndexOf("<gatewayMAC>") + 12;
+                    int gatewayMACEnd = defaultXML.IndexOf("</gatewayMAC>");
+                    string defaultGatewayMAC = defaultXML.Substring(gatewayMACStart, gatewayMACEnd - gatewayMACStart);
+                    MyProject.Forms.frmMain.miGatewayMACAddress.Text = defaultGatewayMAC;
+                    Mod1.slData[10].old = defaultGatewayMAC;
+                    Mod1.slData[10].now = defaultGatewayMAC;
+                    int destPortStart = defaultXML.IndexOf("<destPort>") + 10;
+                    int destPortEnd = defaultXML.IndexOf("</destPort>");
+                    string defaultDestPort = defaultXML.Substring(destPortStart, destPortEnd - destPortStart);
+                    MyProject.Forms.frmMain.cbDestPort.Text = defaultDestPort;
+                    Mod1.slData[7].old = defaultDestPort;
+                    Mod1.slData[7].now = defaultDestPort;
+                    int dnsStart = defaultXML.IndexOf("<dns>") + 5;
+                    int dnsEnd = defaultXML.IndexOf("</dns>");
+                    string defaultDNS = defaultXML.Substring(dnsStart, dnsEnd - dnsStart);
+                    MyProject.Forms.frmMain.ipDNSAddress.Text = defaultDNS;
+                    Mod1.slData[12].old = defaultDNS;
+                    Mod1.slData[12].now = defaultDNS;
+                    int timeOffsetStart = defaultXML.IndexOf("<timeOffset>") + 12;
+                    int timeOffsetEnd = defaultXML.IndexOf("</timeOffset>");
+                    string defaultTimeOffset = defaultXML.Substring(timeOffsetStart, timeOffsetEnd - timeOffsetStart);
+                    Mod1.slData[23].old = defaultTimeOffset;
+                    Mod1.slData[23].now = defaultTimeOffset;
+                    int rbTOListTrueStart = defaultXML.IndexOf("<rbTOListTrue>") + 14;
+                    int rbTOListTrueEnd = defaultXML.IndexOf("</rbTOListTrue>");
                     // In list mode only the hours index is read. In entry mode both hours and
                     // minutes are read. Either way the number is used directly as a combo box
                     // index, so it must lie within that box's item range, or setting SelectedIndex
                     // throws.
-                    if (Str.Substring(num27, num28 - num27) == "True")
+                    if (defaultXML.Substring(rbTOListTrueStart, rbTOListTrueEnd - rbTOListTrueStart) == "True")
                     {
                         MyProject.Forms.frmMain.rbTOList.Checked = true;
-                        int num29 = Str.IndexOf("<timeOffsetHours>") + 17;
-                        int num30 = Str.IndexOf("</timeOffsetHours>");
-                        int int32 = int.Parse(Str.Substring(num29, num30 - num29));
-                        MyProject.Forms.frmMain.cbTimeOffset.SelectedIndex = int32;
+                        int fileStartPos = defaultXML.IndexOf("<timeOffsetHours>") + 17;
+                        int fileEndPos = defaultXML.IndexOf("</timeOffsetHours>");
+                        int defaultTOHoursPos = int.Parse(defaultXML.Substring(fileStartPos, fileEndPos - fileStartPos));
+                        MyProject.Forms.frmMain.cbTimeOffset.SelectedIndex = defaultTOHoursPos;
                     }
                     else
                     {
                         MyProject.Forms.frmMain.rbTOEnter.Checked = true;
-                        int num29 = Str.IndexOf("<timeOffsetHours>") + 17;
-                        int num30 = Str.IndexOf("</timeOffsetHours>");
-                        int int32_1 = int.Parse(Str.Substring(num29, num30 - num29));
-                        int num31 = Str.IndexOf("<timeOffsetMins>") + 16;
-                        int num32 = Str.IndexOf("</timeOffsetMins>");
-                        int int32_2 = int.Parse(Str.Substring(num31, num32 - num31));
-                        MyProject.Forms.frmMain.cbTOHours.SelectedIndex = int32_1;
-                        MyProject.Forms.frmMain.cbTOMins.SelectedIndex = int32_2;
+                        int hoursStart = defaultXML.IndexOf("<timeOffsetHours>") + 17;
+                        int hoursEnd = defaultXML.IndexOf("</timeOffsetHours>");
+                        int defaultTOHoursInt = int.Parse(defaultXML.Substring(hoursStart, hoursEnd - hoursStart));
+                        int minsStart = defaultXML.IndexOf("<timeOffsetMins>") + 16;
+                        int minsEnd = defaultXML.IndexOf("</timeOffsetMins>");
+                        int defaultTOMinsInt = int.Parse(defaultXML.Substring(minsStart, minsEnd - minsStart));
+                        MyProject.Forms.frmMain.cbTOHours.SelectedIndex = defaultTOHoursInt;
+                        MyProject.Forms.frmMain.cbTOMins.SelectedIndex = defaultTOMinsInt;
                     }
-                    int num33 = Str.IndexOf("<hexDLST>") + 9;
-                    int num34 = Str.IndexOf("</hexDLST>");
-                    string Str11 = Str.Substring(num33, num34 - num33);
-                    Mod1.slData[28].old = Str11;
-                    Mod1.slData[28].now = Str11;
-                    int num35 = Str.IndexOf("<dlst>") + 6;
-                    int num36 = Str.IndexOf("</dlst>");
-                    string Str12 = Str.Substring(num35, num36 - num35);
+                    int hexDLSTStart = defaultXML.IndexOf("<hexDLST>") + 9;
+                    int hexDLSTEnd = defaultXML.IndexOf("</hexDLST>");
+                    string hexDLSTDefault = defaultXML.Substring(hexDLSTStart, hexDLSTEnd - hexDLSTStart);
+                    Mod1.slData[28].old = hexDLSTDefault;
+                    Mod1.slData[28].now = hexDLSTDefault;
+                    int dlstFlagStart = defaultXML.IndexOf("<dlst>") + 6;
+                    int dlstFlagEnd = defaultXML.IndexOf("</dlst>");
+                    string dlstFlag = defaultXML.Substring(dlstFlagStart, dlstFlagEnd - dlstFlagStart);
                     // The six daylight-saving indexes are read only when the flag is exactly "Y".
                     // Otherwise the combo boxes keep their current values and only the check box
                     // is cleared.
-                    if (Str12 == "Y")
+                    if (dlstFlag == "Y")
                     {
-                        int num29 = Str.IndexOf("<dlstStartPos>") + 14;
-                        int num30 = Str.IndexOf("</dlstStartPos>");
-                        int int32_1 = int.Parse(Str.Substring(num29, num30 - num29));
-                        int num31 = Str.IndexOf("<dlstStartDay>") + 14;
-                        int num32 = Str.IndexOf("</dlstStartDay>");
-                        int int32_2 = int.Parse(Str.Substring(num31, num32 - num31));
-                        int num37 = Str.IndexOf("<dlstStartMonth>") + 16;
-                        int num38 = Str.IndexOf("</dlstStartMonth>");
-                        int int32_3 = int.Parse(Str.Substring(num37, num38 - num37));
-                        int num39 = Str.IndexOf("<dlstEndPos>") + 12;
-                        int num40 = Str.IndexOf("</dlstEndPos>");
-                        int int32_4 = int.Parse(Str.Substring(num39, num40 - num39));
-                        int num41 = Str.IndexOf("<dlstEndDay>") + 12;
-                        int num42 = Str.IndexOf("</dlstEndDay>");
-                        int int32_5 = int.Parse(Str.Substring(num41, num42 - num41));
-                        int num43 = Str.IndexOf("<dlstEndMonth>") + 14;
-                        int num44 = Str.IndexOf("</dlstEndMonth>");
-                        int int32_6 = int.Parse(Str.Substring(num43, num44 - num43));
-                        MyProject.Forms.frmMain.cbDSTS1.SelectedIndex = int32_1;
-                        MyProject.Forms.frmMain.cbDSTS2.SelectedIndex = int32_2;
-                        MyProject.Forms.frmMain.cbDSTS3.SelectedIndex = int32_3;
-                        MyProject.Forms.frmMain.cbDSTE1.SelectedIndex = int32_4;
-                        MyProject.Forms.frmMain.cbDSTE2.SelectedIndex = int32_5;
-                        MyProject.Forms.frmMain.cbDSTE3.SelectedIndex = int32_6;
+                        int startPosStart = defaultXML.IndexOf("<dlstStartPos>") + 14;
+                        int startPosEnd = defaultXML.IndexOf("</dlstStartPos>");
+                        int dlstStartPosInt = int.Parse(defaultXML.Substring(startPosStart, startPosEnd - startPosStart));
+                        int startDayStart = defaultXML.IndexOf("<dlstStartDay>") + 14;
+                        int startDayEnd = defaultXML.IndexOf("</dlstStartDay>");
+                        int dlstStartDayInt = int.Parse(defaultXML.Substring(startDayStart, startDayEnd - startDayStart));
+                        int startMonthStart = defaultXML.IndexOf("<dlstStartMonth>") + 16;
+                        int startMonthEnd = defaultXML.IndexOf("</dlstStartMonth>");
+                        int dlstStartMonthInt = int.Parse(defaultXML.Substring(startMonthStart, startMonthEnd - startMonthStart));
+                        int endPosStart = defaultXML.IndexOf("<dlstEndPos>") + 12;
+                        int endPosEnd = defaultXML.IndexOf("</dlstEndPos>");
+                        int dlstEndPosInt = int.Parse(defaultXML.Substring(endPosStart, endPosEnd - endPosStart));
+                        int endDayStart = defaultXML.IndexOf("<dlstEndDay>") + 12;
+                        int endDayEnd = defaultXML.IndexOf("</dlstEndDay>");
+                        int dlstEndDayInt = int.Parse(defaultXML.Substring(endDayStart, endDayEnd - endDayStart));
+                        int endMonthStart = defaultXML.IndexOf("<dlstEndMonth>") + 14;
+                        int endMonthEnd = defaultXML.IndexOf("</dlstEndMonth>");
+                        int dlstEndMonthInt = int.Parse(defaultXML.Substring(endMonthStart, endMonthEnd - endMonthStart));
+                        MyProject.Forms.frmMain.cbDSTS1.SelectedIndex = dlstStartPosInt;
+                        MyProject.Forms.frmMain.cbDSTS2.SelectedIndex = dlstStartDayInt;
+                        MyProject.Forms.frmMain.cbDSTS3.SelectedIndex = dlstStartMonthInt;
+                        MyProject.Forms.frmMain.cbDSTE1.SelectedIndex = dlstEndPosInt;
+                        MyProject.Forms.frmMain.cbDSTE2.SelectedIndex = dlstEndDayInt;
+                        MyProject.Forms.frmMain.cbDSTE3.SelectedIndex = dlstEndMonthInt;
                         MyProject.Forms.frmMain.ckbDLST.Checked = true;
                     }
                     else
                     {
                         MyProject.Forms.frmMain.ckbDLST.Checked = false;
                     }
-                    int num45 = Str.IndexOf("<tServer1>") + 10;
-                    int num46 = Str.IndexOf("</tServer1>");
-                    string Str13 = Str.Substring(num45, num46 - num45);
+                    int tServer1Start = defaultXML.IndexOf("<tServer1>") + 10;
+                    int tServer1End = defaultXML.IndexOf("</tServer1>");
+                    string tServer1String = defaultXML.Substring(tServer1Start, tServer1End - tServer1Start);
                     // Spaces are removed only for the text shown on screen. The stored old/now
                     // values keep the spaces, so the displayed text and the stored value can
                     // differ.
-                    MyProject.Forms.frmMain.tbTimeServer1.Text = Str13.Replace(" ", "");
-                    Mod1.slData[24].old = Str13;
-                    Mod1.slData[24].now = Str13;
-                    int num47 = Str.IndexOf("<tServer2>") + 10;
-                    int num48 = Str.IndexOf("</tServer2>");
-                    string Str14 = Str.Substring(num47, num48 - num47);
-                    MyProject.Forms.frmMain.tbTimeServer2.Text = Str14.Replace(" ", "");
-                    Mod1.slData[25].old = Str14;
-                    Mod1.slData[25].now = Str14;
-                    int num49 = Str.IndexOf("<tServer3>") + 10;
-                    int num50 = Str.IndexOf("</tServer3>");
-                    string Str15 = Str.Substring(num49, num50 - num49);
-                    MyProject.Forms.frmMain.tbTimeServer3.Text = Str15.Replace(" ", "");
-                    Mod1.slData[26].old = Str15;
-                    Mod1.slData[26].now = Str15;
-                    int num51 = Str.IndexOf("<tServer4>") + 10;
-                    int num52 = Str.IndexOf("</tServer4>");
-                    string Str16 = Str.Substring(num51, num52 - num51);
-                    MyProject.Forms.frmMain.tbTimeServer4.Text = Str16.Replace(" ", "");
-                    Mod1.slData[27].old = Str16;
-                    Mod1.slData[27].now = Str16;
-                    int num53 = Str.IndexOf("<mode>") + 6;
-                    int num54 = Str.IndexOf("</mode>");
-                    string Str17 = Str.Substring(num53, num54 - num53);
-                    Mod1.slData[15].old = Str17;
-                    Mod1.slData[15].now = Str17;
-                    int num55 = Str.IndexOf("<ipBroadcast>") + 13;
-                    int num56 = Str.IndexOf("</ipBroadcast>");
-                    string Str18 = Str.Substring(num55, num56 - num55);
-                    Mod1.slData[13].old = Str18;
-                    Mod1.slData[13].now = Str18;
-                    int num57 = Str.IndexOf("<baud>") + 6;
-                    int num58 = Str.IndexOf("</baud>");
-                    string Str19 = Str.Substring(num57, num58 - num57);
-                    Mod1.slData[22].old = Str19;
-                    Mod1.slData[22].now = Str19;
+                    MyProject.Forms.frmMain.tbTimeServer1.Text = tServer1String.Replace(" ", "");
+                    Mod1.slData[24].old = tServer1String;
+                    Mod1.slData[24].now = tServer1String;
+                    int tServer2Start = defaultXML.IndexOf("<tServer2>") + 10;
+                    int tServer2End = defaultXML.IndexOf("</tServer2>");
+                    string tServer2String = defaultXML.Substring(tServer2Start, tServer2End - tServer2Start);
+                    MyProject.Forms.frmMain.tbTimeServer2.Text = tServer2String.Replace(" ", "");
+                    Mod1.slData[25].old = tServer2String;
+                    Mod1.slData[25].now = tServer2String;
+                    int tServer3Start = defaultXML.IndexOf("<tServer3>") + 10;
+                    int tServer3End = defaultXML.IndexOf("</tServer3>");
+                    string tServer3String = defaultXML.Substring(tServer3Start, tServer3End - tServer3Start);
+                    MyProject.Forms.frmMain.tbTimeServer3.Text = tServer3String.Replace(" ", "");
+                    Mod1.slData[26].old = tServer3String;
+                    Mod1.slData[26].now = tServer3String;
+                    int tServer4Start = defaultXML.IndexOf("<tServer4>") + 10;
+                    int tServer4End = defaultXML.IndexOf("</tServer4>");
+                    string tServer4String = defaultXML.Substring(tServer4Start, tServer4End - tServer4Start);
+                    MyProject.Forms.frmMain.tbTimeServer4.Text = tServer4String.Replace(" ", "");
+                    Mod1.slData[27].old = tServer4String;
+                    Mod1.slData[27].now = tServer4String;
+                    int modeStart = defaultXML.IndexOf("<mode>") + 6;
+                    int modeEnd = defaultXML.IndexOf("</mode>");
+                    string tmpMode = defaultXML.Substring(modeStart, modeEnd - modeStart);
+                    Mod1.slData[15].old = tmpMode;
+                    Mod1.slData[15].now = tmpMode;
+                    int ipBroadcastStart = defaultXML.IndexOf("<ipBroadcast>") + 13;
+                    int ipBroadcastEnd = defaultXML.IndexOf("</ipBroadcast>");
+                    string tmpIPBr = defaultXML.Substring(ipBroadcastStart, ipBroadcastEnd - ipBroadcastStart);
+                    Mod1.slData[13].old = tmpIPBr;
+                    Mod1.slData[13].now = tmpIPBr;
+                    int baudStart = defaultXML.IndexOf("<baud>") + 6;
+                    int baudEnd = defaultXML.IndexOf("</baud>");
+                    string tmpBaud = defaultXML.Substring(baudStart, baudEnd - baudStart);
+                    Mod1.slData[22].old = tmpBaud;
+                    Mod1.slData[22].now = tmpBaud;
                     // The baud value is shown only in serial mode, and the broadcast address only
                     // in "I" mode. Both are still stored for every mode.
-                    if (Str17 == "I")
+                    if (tmpMode == "I")
                     {
                         MyProject.Forms.frmMain.rbBroadcast.Checked = true;
-                        MyProject.Forms.frmMain.ipDestination.Text = Str18;
+                        MyProject.Forms.frmMain.ipDestination.Text = tmpIPBr;
                     }
-                    else if (Str17 == "G")
+                    else if (tmpMode == "G")
                     {
                         MyProject.Forms.frmMain.rbSR.Checked = true;
                     }
-                    else if (Str17 == "S")
+                    else if (tmpMode == "S")
                     {
                         MyProject.Forms.frmMain.rbSerial.Checked = true;
                         // Only "1", "3" and "9" are recognised here. Any other value reports an
                         // error, but the value is still kept in slData[22].
-                        if (Str19 == "1")
+                        if (tmpBaud == "1")
                             MyProject.Forms.frmMain.rb1200.Checked = true;
-                        else if (Str19 == "3")
+                        else if (tmpBaud == "3")
                             MyProject.Forms.frmMain.rb38400.Checked = true;
-                        else if (Str19 == "9")
+                        else if (tmpBaud == "9")
                             MyProject.Forms.frmMain.rb9600.Checked = true;
                         else
                             Interaction.MsgBox("Error loading baud rate.", MsgBoxStyle.OkOnly, null);
                     }
                     else
                         Interaction.MsgBox("Error loading data format mode.", MsgBoxStyle.OkOnly, null);
-                    int num59 = Str.IndexOf("<callAccIP>") + 11;
-                    int num60 = Str.IndexOf("</callAccIP>");
-                    string Str20 = Str.Substring(num59, num60 - num59);
-                    Mod1.slData[14].now = Str20;
-                    Mod1.slData[14].old = Str20;
+                    int callAccIPStart = defaultXML.IndexOf("<callAccIP>") + 11;
+                    int callAccIPEnd = defaultXML.IndexOf("</callAccIP>");
+                    string tmpCAIP = defaultXML.Substring(callAccIPStart, callAccIPEnd - callAccIPStart);
+                    Mod1.slData[14].now = tmpCAIP;
+                    Mod1.slData[14].old = tmpCAIP;
                     // Any of these zero forms, or an empty value, is treated as turning call
                     // accounting off. In that case the address box is left as it is.
-                    if (Str20 == "0.0.0.0" | Str20 == "00.00.00.00" | Str20 == "000.000.000.000" | Str20 == "")
+                    if (tmpCAIP == "0.0.0.0" | tmpCAIP == "00.00.00.00" | tmpCAIP == "000.000.000.000" | tmpCAIP == "")
                         MyProject.Forms.frmMain.ckbCallAccounting.Checked = false;
                     else
                     {
                         MyProject.Forms.frmMain.ckbCallAccounting.Checked = true;
-                        MyProject.Forms.frmMain.ipCallAccounting.Text = Str20;
+                        MyProject.Forms.frmMain.ipCallAccounting.Text = tmpCAIP;
                     }
-                    int num61 = Str.IndexOf("<limitedFormat>") + 15;
-                    int num62 = Str.IndexOf("</limitedFormat>");
-                    string Str21 = Str.Substring(num61, num62 - num61);
-                    Mod1.slData[17].now = Str21;
-                    Mod1.slData[17].old = Str21;
-                    if (Str21 == "L")
+                    int limitedFormatStart = defaultXML.IndexOf("<limitedFormat>") + 15;
+                    int limitedFormatEnd = defaultXML.IndexOf("</limitedFormat>");
+                    string tmpFORM = defaultXML.Substring(limitedFormatStart, limitedFormatEnd - limitedFormatStart);
+                    Mod1.slData[17].now = tmpFORM;
+                    Mod1.slData[17].old = tmpFORM;
+                    if (tmpFORM == "L")
                         MyProject.Forms.frmMain.ckbLimitedFormat.Checked = true;
                     else
                     {
                         MyProject.Forms.frmMain.ckbLimitedFormat.Checked = false;
                     }
-                    int num63 = Str.IndexOf("<oput>") + 6;
-                    int num64 = Str.IndexOf("</oput>");
-                    string Str22 = Str.Substring(num63, num64 - num63);
-                    Mod1.slData[18].old = Str22;
-                    Mod1.slData[18].now = Str22;
+                    int oputStart = defaultXML.IndexOf("<oput>") + 6;
+                    int oputEnd = defaultXML.IndexOf("</oput>");
+                    string tmpOUT = defaultXML.Substring(oputStart, oputEnd - oputStart);
+                    Mod1.slData[18].old = tmpOUT;
+                    Mod1.slData[18].now = tmpOUT;
                     // An output value other than "S", "E" or "B" leaves all three radio buttons as
                     // they were.
-                    if (Str22 == "S")
+                    if (tmpOUT == "S")
                         MyProject.Forms.frmMain.rbDLStart.Checked = true;
-                    else if (Str22 == "E")
+                    else if (tmpOUT == "E")
                         MyProject.Forms.frmMain.rbDLEnd.Checked = true;
-                    else if (Str22 == "B")
+                    else if (tmpOUT == "B")
                         MyProject.Forms.frmMain.rbDLBoth.Checked = true;
-                    int num65 = Str.IndexOf("<outbound>") + 10;
-                    int num66 = Str.IndexOf("</outbound>");
-                    string Str23 = Str.Substring(num65, num66 - num65);
-                    Mod1.slData[20].old = Str23;
-                    Mod1.slData[20].now = Str23;
-                    if (Str23 == "Y")
+                    int outboundStart = defaultXML.IndexOf("<outbound>") + 10;
+                    int outboundEnd = defaultXML.IndexOf("</outbound>");
+                    string tmpOP = defaultXML.Substring(outboundStart, outboundEnd - outboundStart);
+                    Mod1.slData[20].old = tmpOP;
+                    Mod1.slData[20].now = tmpOP;
+                    if (tmpOP == "Y")
                         MyProject.Forms.frmMain.ckbOutbound.Checked = true;
                     else
                     {
                         MyProject.Forms.frmMain.ckbOutbound.Checked = false;
                     }
-                    int num67 = Str.IndexOf("<detailed>") + 10;
-                    int num68 = Str.IndexOf("</detailed>");
-                    string Str24 = Str.Substring(num67, num68 - num67);
-                    Mod1.slData[21].old = Str24;
-                    Mod1.slData[21].now = Str24;
-                    if (Str24 == "Y")
+                    int detailedStart = defaultXML.IndexOf("<detailed>") + 10;
+                    int detailedEnd = defaultXML.IndexOf("</detailed>");
+                    string tmpDET = defaultXML.Substring(detailedStart, detailedEnd - detailedStart);
+                    Mod1.slData[21].old = tmpDET;
+                    Mod1.slData[21].now = tmpDET;
+                    if (tmpDET == "Y")
                         MyProject.Forms.frmMain.ckbDetailed.Checked = true;
                     else
                     {
                         MyProject.Forms.frmMain.ckbDetailed.Checked = false;
                     }
-                    int num69 = Str.IndexOf("<leading>") + 9;
-                    int num70 = Str.IndexOf("</leading>");
-                    string Str25 = Str.Substring(num69, num70 - num69);
-                    Mod1.slData[16].old = Str25;
-                    Mod1.slData[16].now = Str25;
-                    if (Str25 == "Y")
+                    int leadingStart = defaultXML.IndexOf("<leading>") + 9;
+                    int leadingEnd = defaultXML.IndexOf("</leading>");
+                    string tmpLeading = defaultXML.Substring(leadingStart, leadingEnd - leadingStart);
+                    Mod1.slData[16].old = tmpLeading;
+                    Mod1.slData[16].now = tmpLeading;
+                    if (tmpLeading == "Y")
                         MyProject.Forms.frmMain.ckbDollar.Checked = true;
                     else
                     {
@@ -348,53 +348,53 @@ namespace DraviVia
                     // holding "dups", such as a station name, also enters this branch, and then
                     // IndexOf returns -1 for the real tag. The closing tag is matched without its
                     // ">", which is enough to find where the number ends.
-                    if (Str.Contains("dups"))
+                    if (defaultXML.Contains("dups"))
                     {
-                        int num29 = Str.IndexOf("<dups>") + 6;
-                        int num30 = Str.IndexOf("</dups");
-                        int int32 = int.Parse(Str.Substring(num29, num30 - num29));
+                        int fileStartPos = defaultXML.IndexOf("<dups>") + 6;
+                        int fileEndPos = defaultXML.IndexOf("</dups");
+                        int tmpDupsInt = int.Parse(defaultXML.Substring(fileStartPos, fileEndPos - fileStartPos));
                         MyProject.Forms.frmMain.ndMultiPackets.Enabled = true;
                         MyProject.Forms.frmMain.btnSetDups.Enabled = true;
                         MyProject.Forms.frmMain.btnSetDups.BackColor = Color.FromArgb(byte.MaxValue, byte.MaxValue, 192);
                         // The number is parsed with int.Parse, so text that is not a number
                         // throws. The value must also lie inside the control's Minimum to Maximum
                         // range.
-                        MyProject.Forms.frmMain.ndMultiPackets.Value = new Decimal(int32);
+                        MyProject.Forms.frmMain.ndMultiPackets.Value = new Decimal(tmpDupsInt);
                     }
-                    if (Str.Contains("leadingDigits"))
+                    if (defaultXML.Contains("leadingDigits"))
                     {
-                        int num29 = Str.IndexOf("<leadingDigits>") + 15;
-                        int num30 = Str.IndexOf("</leadingDigits");
-                        int int32 = int.Parse(Str.Substring(num29, num30 - num29));
-                        MyProject.Forms.frmMain.ndOmitLeadingDigits.Value = new Decimal(int32);
+                        int fileStartPos = defaultXML.IndexOf("<leadingDigits>") + 15;
+                        int fileEndPos = defaultXML.IndexOf("</leadingDigits");
+                        int tmpLeadingDigitsInt = int.Parse(defaultXML.Substring(fileStartPos, fileEndPos - fileStartPos));
+                        MyProject.Forms.frmMain.ndOmitLeadingDigits.Value = new Decimal(tmpLeadingDigitsInt);
                     }
-                    if (Str.Contains("leadingChars"))
+                    if (defaultXML.Contains("leadingChars"))
                     {
-                        int num29 = Str.IndexOf("<leadingChars>") + 14;
-                        int num30 = Str.IndexOf("</leadingChars");
-                        int int32 = int.Parse(Str.Substring(num29, num30 - num29));
-                        MyProject.Forms.frmMain.ndOmitLeadingChars.Value = new Decimal(int32);
-                        Mod1.slData[34].old = Conversions.ToString(int32);
+                        int fileStartPos = defaultXML.IndexOf("<leadingChars>") + 14;
+                        int fileEndPos = defaultXML.IndexOf("</leadingChars");
+                        int tmpLeadingChars = int.Parse(defaultXML.Substring(fileStartPos, fileEndPos - fileStartPos));
+                        MyProject.Forms.frmMain.ndOmitLeadingChars.Value = new Decimal(tmpLeadingChars);
+                        Mod1.slData[34].old = Conversions.ToString(tmpLeadingChars);
                         // Here "old" holds the value read from the file and "now" holds one more
                         // than that. For example, a stored 3 gives old "3" and now "4", so the two
                         // differ until the closing step sets now back to "0".
-                        Mod1.slData[34].now = Conversions.ToString(int32 + 1);
+                        Mod1.slData[34].now = Conversions.ToString(tmpLeadingChars + 1);
                     }
-                    if (Str.Contains("extraSIP"))
+                    if (defaultXML.Contains("extraSIP"))
                     {
-                        int num29 = Str.IndexOf("<extraSIP>") + 10;
-                        int num30 = Str.IndexOf("</extraSIP");
-                        string Str26 = "N";
-                        string Str27 = Str.Substring(num29, num30 - num29);
-                        if (Str27 == "1")
-                            Str26 = "Y";
+                        int fileStartPos = defaultXML.IndexOf("<extraSIP>") + 10;
+                        int fileEndPos = defaultXML.IndexOf("</extraSIP");
+                        string extraSipOption = "N";
+                        string extraSipValue = defaultXML.Substring(fileStartPos, fileEndPos - fileStartPos);
+                        if (extraSipValue == "1")
+                            extraSipOption = "Y";
                         // The earlier safe-mode value is kept here and put back after the send, so
                         // this one push does not change the mode the rest of the program sees.
-                        bool bool1 = Mod1.mySafeMode;
+                        bool tmpSafeMode = Mod1.mySafeMode;
                         Mod1.mySafeMode = true;
                         Mod1.skipSettingLeadingChars = true;
                         Mod1.settingThis = "SNDD";
-                        Mod1.slData[30].sent = Str26;
+                        Mod1.slData[30].sent = extraSipOption;
                         Mod1.overallConnected = false;
                         // Opens the connection, sends one option to the unit, then closes it
                         // again. The check box below follows slData[30].received, not the value
@@ -402,7 +402,7 @@ namespace DraviVia
                         Mod1.udpConnect("", "");
                         // The value sent is "Y" only when the file holds "1" for extraSIP. Any
                         // other content sends "N".
-                        Mod1.udpSendMessage("^^VxWSNDD" + Str26);
+                        Mod1.udpSendMessage("^^VxWSNDD" + extraSipOption);
                         Mod1.udpDisconnect();
                         Mod1.isSaved();
                         if (Mod1.slData[30].received == "Y")
@@ -413,57 +413,57 @@ namespace DraviVia
                         }
                         Mod1.skipSettingLeadingChars = false;
                         Mod1.settingLeadingChars = false;
-                        Mod1.mySafeMode = bool1;
+                        Mod1.mySafeMode = tmpSafeMode;
                     }
-                    int num71 = Str.IndexOf("<grEntries>") + 11;
-                    int num72 = Str.IndexOf("</grEntries>");
+                    int grEntriesStart = defaultXML.IndexOf("<grEntries>") + 11;
+                    int grEntriesEnd = defaultXML.IndexOf("</grEntries>");
                     // grEntries is required and must parse as an integer. A value of zero or less
                     // skips record parsing and only empties the table.
-                    int int32_7 = int.Parse(Str.Substring(num71, num72 - num71));
-                    Mod1.grEntries = int32_7;
+                    int grEntriesInt = int.Parse(defaultXML.Substring(grEntriesStart, grEntriesEnd - grEntriesStart));
+                    Mod1.grEntries = grEntriesInt;
                     // grEntriesOld and grDataOld mirror the loaded values. This lets later code
                     // compare edits against what was loaded.
                     Mod1.grEntriesOld = Mod1.grEntries;
-                    if (int32_7 > 0)
+                    if (grEntriesInt > 0)
                     {
                         // The block of station records starts at the first "<s>" and runs to one
                         // character before the end of the text, so the last character is left out
                         // of the working copy.
-                        int num29 = Str.IndexOf("<s>");
-                        int num30 = Str.Length - num29 - 1;
-                        string Str26 = Str.Substring(num29, num30);
-                        int num31 = int32_7 - 1;
+                        int fileStartPos = defaultXML.IndexOf("<s>");
+                        int fileEndPos = defaultXML.Length - fileStartPos - 1;
+                        string defaultXMLrtString = defaultXML.Substring(fileStartPos, fileEndPos);
+                        int lastEntry = grEntriesInt - 1;
                         // Reads exactly grEntries records in order. Each record must hold "<s>",
                         // "<c>", "<p>" and "<i>" in that order, and there must be at least as many
                         // records as the count says.
-                        for (int index = 0; index <= num31; ++index)
+                        for (int index = 0; index <= lastEntry; ++index)
                         {
-                            int num32 = Str26.IndexOf("<s>") + 3;
-                            int num37 = Str26.IndexOf("</s>");
-                            Mod1.grData[index].stationName = Str26.Substring(num32, num37 - num32);
+                            int stationStart = defaultXMLrtString.IndexOf("<s>") + 3;
+                            int stationEnd = defaultXMLrtString.IndexOf("</s>");
+                            Mod1.grData[index].stationName = defaultXMLrtString.Substring(stationStart, stationEnd - stationStart);
                             Mod1.grDataOld[index].stationName = Mod1.grData[index].stationName;
-                            int num38 = Str26.IndexOf("<c>") + 3;
-                            int num39 = Str26.IndexOf("</c>");
-                            Mod1.grData[index].comIP = Str26.Substring(num38, num39 - num38);
+                            int comIPStart = defaultXMLrtString.IndexOf("<c>") + 3;
+                            int comIPEnd = defaultXMLrtString.IndexOf("</c>");
+                            Mod1.grData[index].comIP = defaultXMLrtString.Substring(comIPStart, comIPEnd - comIPStart);
                             Mod1.grDataOld[index].comIP = Mod1.grData[index].comIP;
-                            int num40 = Str26.IndexOf("<p>") + 3;
-                            int num41 = Str26.IndexOf("</p>");
-                            Mod1.grData[index].phoneMAC = Str26.Substring(num40, num41 - num40);
+                            int phoneMACStart = defaultXMLrtString.IndexOf("<p>") + 3;
+                            int phoneMACEnd = defaultXMLrtString.IndexOf("</p>");
+                            Mod1.grData[index].phoneMAC = defaultXMLrtString.Substring(phoneMACStart, phoneMACEnd - phoneMACStart);
                             Mod1.grDataOld[index].phoneMAC = Mod1.grData[index].phoneMAC;
-                            int num42 = Str26.IndexOf("<i>") + 3;
-                            int num43 = Str26.IndexOf("</i>");
-                            Mod1.grData[index].phoneID = Str26.Substring(num42, num43 - num42);
+                            int phoneIDStart = defaultXMLrtString.IndexOf("<i>") + 3;
+                            int phoneIDEnd = defaultXMLrtString.IndexOf("</i>");
+                            Mod1.grData[index].phoneID = defaultXMLrtString.Substring(phoneIDStart, phoneIDEnd - phoneIDStart);
                             Mod1.grDataOld[index].phoneID = Mod1.grData[index].phoneID;
                             // Drops everything through this record's "</i>" (4 characters) so the
                             // next pass finds the following record's tags first. The rest of
                             // the text is kept whole.
-                            Str26 = Str26.Substring(num43 + 4);
+                            defaultXMLrtString = defaultXMLrtString.Substring(phoneIDEnd + 4);
                         }
                         // The grid is cleared before rows are added, so row index i matches
                         // grData[i].
                         MyProject.Forms.frmMain.dgvMainRoutingTable.Rows.Clear();
-                        int num44 = Mod1.grEntries - 1;
-                        for (int index = 0; index <= num44; ++index)
+                        int lastRow = Mod1.grEntries - 1;
+                        for (int index = 0; index <= lastRow; ++index)
                         {
                             MyProject.Forms.frmMain.dgvMainRoutingTable.Rows.Add();
                             MyProject.Forms.frmMain.dgvMainRoutingTable.Rows[index].Cells[0].Value = Mod1.grData[index].stationName;
