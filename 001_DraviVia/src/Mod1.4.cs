@@ -37,7 +37,7 @@ namespace DraviVia
         /// </summary>
         public static object LocationManagerIndexOf(string s)
         {
-            int num2 = 0;
+            int i = 0;
             locationMangerData[] lmDataArray = lmData;
             int index = 0;
             while (index < lmDataArray.Length)
@@ -45,9 +45,9 @@ namespace DraviVia
                 locationMangerData mangerData = lmDataArray[index];
                 if (Operators.CompareString(mangerData.name, s, false) == 0)
                 {
-                    return num2;
+                    return i;
                 }
-                checked { num2++; }
+                checked { i++; }
                 checked { index++; }
             }
             return -1;
@@ -59,22 +59,22 @@ namespace DraviVia
         /// </summary>
         public static object firmwareAbove(int ver)
         {
-            string text1 = DraviVia.My.MyProject.Forms.frmMain.lbFirmwareVersion.Text;
+            string fv = DraviVia.My.MyProject.Forms.frmMain.lbFirmwareVersion.Text;
             // The bracketed markers and "n/a" are stripped so that only the number is left for
             // IsNumeric.
-            text1 = text1.Replace("(O)", "");
-            text1 = text1.Replace("(N)", "");
-            text1 = text1.Replace("(Z)", "");
-            text1 = text1.Replace("(x)", "");
-            text1 = text1.Replace("n/a", "").Trim();
+            fv = fv.Replace("(O)", "");
+            fv = fv.Replace("(N)", "");
+            fv = fv.Replace("(Z)", "");
+            fv = fv.Replace("(x)", "");
+            fv = fv.Replace("n/a", "").Trim();
             // A label containing "2 Port" has no usable number and is treated as level 92.
-            if (text1.Contains("2 Port"))
+            if (fv.Contains("2 Port"))
             {
-                text1 = Conversions.ToString(92);
+                fv = Conversions.ToString(92);
             }
-            if (Versioned.IsNumeric(text1))
+            if (Versioned.IsNumeric(fv))
             {
-                if (int.Parse(text1) > ver)
+                if (int.Parse(fv) > ver)
                 {
                     return true;
                 }
@@ -112,26 +112,26 @@ namespace DraviVia
         /// </summary>
         public static string macToString(byte[] mac)
         {
-            string str2 = "";
-            string str3 = "";
-            int num = checked(mac.Length - 1);
-            for (int i = 0; i <= num; i = checked(i + 1))
+            string ret = "";
+            string temp = "";
+            int lastIndex = checked(mac.Length - 1);
+            for (int i = 0; i <= lastIndex; i = checked(i + 1))
             {
-                str3 = Conversion.Hex(mac[i]);
-                if (str3.Length == 1)
+                temp = Conversion.Hex(mac[i]);
+                if (temp.Length == 1)
                 {
-                    str3 = "0" + str3;
+                    temp = "0" + temp;
                 }
                 if (i == 0)
                 {
-                    str2 = str3;
+                    ret = temp;
                 }
                 else
                 {
-                    str2 = str2 + "-" + str3;
+                    ret = ret + "-" + temp;
                 }
             }
-            return str2;
+            return ret;
         }
 
         /// <summary>
@@ -161,40 +161,40 @@ namespace DraviVia
         /// </summary>
         public static string checkForChanges()
         {
-            string str = "";
+            string display = "";
             if (DraviVia.My.MyProject.Forms.frmMain.btSetUnitNumber.Enabled)
             {
-                str += "  - Unit Number\r";
+                display += "  - Unit Number\r";
             }
             if (DraviVia.My.MyProject.Forms.frmMain.btSetIPSettings.Enabled)
             {
-                str += "  - IP Settings\r";
+                display += "  - IP Settings\r";
             }
             if (DraviVia.My.MyProject.Forms.frmMain.btSetTimeOffset.Enabled)
             {
-                str += "  - Time Offset\r";
+                display += "  - Time Offset\r";
             }
             if (DraviVia.My.MyProject.Forms.frmMain.btSetDST.Enabled)
             {
-                str += "  - Daylight Savings Time\r";
+                display += "  - Daylight Savings Time\r";
             }
             if (DraviVia.My.MyProject.Forms.frmMain.btSetTimeServers.Enabled)
             {
-                str += "  - Time Servers\r";
+                display += "  - Time Servers\r";
             }
             if (DraviVia.My.MyProject.Forms.frmMain.btSetDataFormatting.Enabled)
             {
-                str += "  - Output Formatting\r";
+                display += "  - Output Formatting\r";
             }
             if (DraviVia.My.MyProject.Forms.frmMain.btSendGRData.Enabled)
             {
-                str += "  - Station Routing Data\r";
+                display += "  - Station Routing Data\r";
             }
-            if (Operators.CompareString(str, "", false) == 0)
+            if (Operators.CompareString(display, "", false) == 0)
             {
                 return "none";
             }
-            return str;
+            return display;
         }
 
         /// <summary>
@@ -203,12 +203,12 @@ namespace DraviVia
         /// </summary>
         public static string rndHexNumber()
         {
-            string str = Conversion.Hex((VBMath.Rnd() * 254f) + 1f);
-            if (str.Length == 1)
+            string hexNumber = Conversion.Hex((VBMath.Rnd() * 254f) + 1f);
+            if (hexNumber.Length == 1)
             {
-                return ("0" + str);
+                return ("0" + hexNumber);
             }
-            return str;
+            return hexNumber;
         }
 
         /// <summary>
@@ -331,40 +331,40 @@ namespace DraviVia
         /// </summary>
         public static string getRealStatus(string rawStatus)
         {
-            int num4 = 0x3e8;
-            int num2 = 0;
-            string str = "Unknown";
+            int smallestIndex = 0x3e8;
+            int m = 0;
+            string real = "Unknown";
             using (List<statusEvents>.Enumerator enumerator = eventList.GetEnumerator())
             {
                 while (enumerator.MoveNext())
                 {
                     statusEvents current = enumerator.Current;
-                    num2 = rawStatus.Contains(current.searchFor) ? rawStatus.IndexOf(current.searchFor) : -1;
-                    if (num2 >= 0)
+                    m = rawStatus.Contains(current.searchFor) ? rawStatus.IndexOf(current.searchFor) : -1;
+                    if (m >= 0)
                     {
-                        if (num2 < unknownPoint)
+                        if (m < unknownPoint)
                         {
-                            str = current.display;
-                            num4 = num2;
+                            real = current.display;
+                            smallestIndex = m;
                             break;
                         }
                         continue;
                     }
                 }
             }
-            if (num4 > unknownPoint)
+            if (smallestIndex > unknownPoint)
             {
-                str = "Unknown";
+                real = "Unknown";
             }
-            if (num4 < 0)
+            if (smallestIndex < 0)
             {
-                str = "Unknown";
+                real = "Unknown";
             }
-            while (str.Length < 14)
+            while (real.Length < 14)
             {
-                str += " ";
+                real += " ";
             }
-            return str;
+            return real;
         }
 
         /// <summary>
@@ -374,45 +374,45 @@ namespace DraviVia
         /// </summary>
         public static string getRawCallData(string myData)
         {
-            string str2;
+            string rawData;
             try
             {
-                int num = 0x3e8;
-                int num2 = 0;
+                int smallestIndex = 0x3e8;
+                int m = 0;
                 using (List<statusEvents>.Enumerator enumerator = eventList.GetEnumerator())
                 {
                     while (enumerator.MoveNext())
                     {
                         statusEvents current = enumerator.Current;
-                        num2 = myData.Contains(current.searchFor) ? myData.IndexOf(current.searchFor) : -1;
-                        if (num2 >= 0)
+                        m = myData.Contains(current.searchFor) ? myData.IndexOf(current.searchFor) : -1;
+                        if (m >= 0)
                         {
-                            if (num2 < num)
+                            if (m < smallestIndex)
                             {
-                                num = num2;
+                                smallestIndex = m;
                             }
                             continue;
                         }
                     }
                 }
-                if ((num == 0x3e8) | (num > unknownPoint))
+                if ((smallestIndex == 0x3e8) | (smallestIndex > unknownPoint))
                 {
-                    str2 = myData.Substring(0x21, checked((myData.Length - 1) - 0x21));
+                    rawData = myData.Substring(0x21, checked((myData.Length - 1) - 0x21));
                 }
                 else
                 {
-                    str2 = myData.Substring(num, checked((myData.Length - 1) - num));
+                    rawData = myData.Substring(smallestIndex, checked((myData.Length - 1) - smallestIndex));
                 }
             }
-            catch (Exception exception1)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exception1);
-                Exception exception = exception1;
+                ProjectData.SetProjectError(ex);
+                Exception exception = ex;
                 Interaction.MsgBox("Getting of raw data exception: " + exception.ToString(), MsgBoxStyle.OkOnly, null);
-                str2 = "";
+                rawData = "";
                 ProjectData.ClearProjectError();
             }
-            return str2;
+            return rawData;
         }
 
         /// <summary>
@@ -422,20 +422,20 @@ namespace DraviVia
         public static string findPhone(object phoneId)
         {
             int serials = DraviVia.Mod1.serials;
-            int num3 = 0;
-            while (num3 <= serials)
+            int i = 0;
+            while (i <= serials)
             {
                 int index = 1;
                 do
                 {
-                    if (simFilterData[num3, index].Contains(Conversions.ToString(phoneId)))
+                    if (simFilterData[i, index].Contains(Conversions.ToString(phoneId)))
                     {
-                        return simFilterData[num3, index];
+                        return simFilterData[i, index];
                     }
                     checked { index++; }
                 }
                 while (index <= 50);
-                checked { num3++; }
+                checked { i++; }
             }
             return "Unknown Phone";
         }
@@ -453,9 +453,9 @@ namespace DraviVia
             {
                 return false;
             }
-            int num2 = checked(processesByName.Length - 1);
+            int lastIndex = checked(processesByName.Length - 1);
             int index = 0;
-            while (index <= num2)
+            while (index <= lastIndex)
             {
                 if (DateTime.Compare(processesByName[index].StartTime, currentProcess.StartTime) < 0)
                 {
@@ -474,42 +474,42 @@ namespace DraviVia
         /// </summary>
         public static string getTimeOffset(int hrs, int mins)
         {
-            int num = 0;
-            bool flag;
-            byte num2 = 0;
+            int overallQuarter = 0;
+            bool lateOrEarly;
+            byte quarterByte = 0;
             if (hrs < 0)
             {
                 hrs = checked(hrs * -1);
-                flag = true;
+                lateOrEarly = true;
             }
             else
             {
-                flag = false;
+                lateOrEarly = false;
             }
-            num = checked(num + (hrs * 4));
+            overallQuarter = checked(overallQuarter + (hrs * 4));
             switch (mins)
             {
                 case 0:
                     break;
 
                 case 15:
-                    num = checked(num + 1);
+                    overallQuarter = checked(overallQuarter + 1);
                     break;
 
                 case 0x1e:
-                    num = checked(num + 2);
+                    overallQuarter = checked(overallQuarter + 2);
                     break;
 
                 case 0x2d:
-                    num = checked(num + 3);
+                    overallQuarter = checked(overallQuarter + 3);
                     break;
             }
-            if (flag)
+            if (lateOrEarly)
             {
-                num = checked(num + 0x80);
+                overallQuarter = checked(overallQuarter + 0x80);
             }
-            num2 = Conversions.ToByte(num);
-            return Conversion.Hex(Convert.ToString(num2));
+            quarterByte = Conversions.ToByte(overallQuarter);
+            return Conversion.Hex(Convert.ToString(quarterByte));
         }
 
         /// <summary>
@@ -526,15 +526,15 @@ namespace DraviVia
             buffer[3] = Conversions.ToByte(eMonth);
             buffer[4] = Conversions.ToByte(eDay);
             buffer[5] = Conversions.ToByte(ePos);
-            string str = "";
-            int num2 = 0;
+            string hexString = "";
+            int i = 0;
             do
             {
-                str = str + Conversion.Hex(buffer[num2]);
-                checked { num2++; }
+                hexString = hexString + Conversion.Hex(buffer[i]);
+                checked { i++; }
             }
-            while (num2 <= 5);
-            return str;
+            while (i <= 5);
+            return hexString;
         }
 
         /// <summary>
@@ -543,17 +543,17 @@ namespace DraviVia
         /// </summary>
         public static bool IsCuttingEdge()
         {
-            bool flag = false;
+            bool found = false;
             int[] cutting_edge_versions = DraviVia.Mod1.cutting_edge_versions;
             for (int i = 0; i < cutting_edge_versions.Length; i = checked(i + 1))
             {
-                int num3 = cutting_edge_versions[i];
-                if (Operators.ConditionalCompareObjectEqual(ThisUnitsFirmwareVersion, num3, false))
+                int version = cutting_edge_versions[i];
+                if (Operators.ConditionalCompareObjectEqual(ThisUnitsFirmwareVersion, version, false))
                 {
-                    flag = true;
+                    found = true;
                 }
             }
-            return flag;
+            return found;
         }
 
         /// <summary>
@@ -583,15 +583,15 @@ namespace DraviVia
 
         public static string PrintRTPs()
         {
-            string str = "";
+            string bld = "";
             Dictionary<short, short>.KeyCollection.Enumerator enumerator = RTP_LENGTHS.Keys.GetEnumerator();
             while (enumerator.MoveNext())
             {
                 short key = enumerator.Current;
                 // Prints each key minus 0x15 (21). For example, key 0x5f (95) prints as "Len: 74".
-                str = str + "Len: " + checked(key - 0x15).ToString() + " => " + RTP_LENGTHS[key].ToString() + Environment.NewLine;
+                bld = bld + "Len: " + checked(key - 0x15).ToString() + " => " + RTP_LENGTHS[key].ToString() + Environment.NewLine;
             }
-            return str;
+            return bld;
         }
 
         /// <summary>
@@ -602,8 +602,8 @@ namespace DraviVia
             Dictionary<short, short>.KeyCollection.Enumerator enumerator = RTP_LENGTHS.Keys.GetEnumerator();
             while (enumerator.MoveNext())
             {
-                short num = enumerator.Current;
-                if (num == this_packet_bytes.Length)
+                short rtp_len_key = enumerator.Current;
+                if (rtp_len_key == this_packet_bytes.Length)
                 {
                     return true;
                 }
@@ -617,22 +617,22 @@ namespace DraviVia
         /// </summary>
         public static bool ServerUp(string server)
         {
-            bool flag;
+            bool isUp;
             WebRequest request = WebRequest.Create(server);
             request.Timeout = 0x7d0;
             try
             {
                 request.GetResponse().Close();
-                flag = true;
+                isUp = true;
             }
-            catch (WebException exception1)
+            catch (WebException ex)
             {
-                ProjectData.SetProjectError(exception1);
-                WebException exception = exception1;
-                flag = false;
+                ProjectData.SetProjectError(ex);
+                WebException exception = ex;
+                isUp = false;
                 ProjectData.ClearProjectError();
             }
-            return flag;
+            return isUp;
         }
 
         /// <summary>
@@ -644,16 +644,16 @@ namespace DraviVia
             {
                 return "n/a";
             }
-            string str2 = "";
+            string ret = "";
             foreach (char ch in str.ToArray())
             {
-                int num;
-                if (int.TryParse(ch.ToString(), out num))
+                int curr;
+                if (int.TryParse(ch.ToString(), out curr))
                 {
-                    str2 = str2 + num.ToString();
+                    ret = ret + curr.ToString();
                 }
             }
-            return str2;
+            return ret;
         }
 
         /// <summary>
