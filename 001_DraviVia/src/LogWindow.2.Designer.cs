@@ -37,62 +37,62 @@ namespace DraviVia
                     int.Parse(thirtyTwoBit.Substring(7, 1))
                 };
                 string SIPformat = firstFour[3].ToString() + lastFour[0].ToString();
-                string strOne = firstFour[0].ToString() + firstFour[1].ToString() + firstFour[2].ToString();
-                string strTwo = lastFour[1].ToString() + lastFour[2].ToString() + lastFour[3].ToString();
-                int num = 0;
+                string sigFormatBin1 = firstFour[0].ToString() + firstFour[1].ToString() + firstFour[2].ToString();
+                string multiPacketBin2 = lastFour[1].ToString() + lastFour[2].ToString() + lastFour[3].ToString();
+                int vSize = 0;
                 if (Conversions.ToDouble(Mod1.ThisUnitsFirmwareVersion) >= 112.0)
                 {
                     switch (SIPformat)
                     {
                         case "00":
-                            num = 0;
+                            vSize = 0;
                             break;
                         case "01":
-                            num = 1;
+                            vSize = 1;
                             break;
                         case "10":
-                            num = 2;
+                            vSize = 2;
                             break;
                         case "11":
-                            num = 3;
+                            vSize = 3;
                             break;
                     }
                 }
 
-                MyProject.Forms.frmMain.ndOmitLeadingDigits.Value = new decimal(value: num);
+                MyProject.Forms.frmMain.ndOmitLeadingDigits.Value = new decimal(value: vSize);
 
-                int num2 = 0;
-                switch (strTwo)
+                int multiPackets = 0;
+                switch (multiPacketBin2)
                 {
                     case "000":
-                        num2 = 1;
+                        multiPackets = 1;
                         break;
                     case "001":
-                        num2 = 2;
+                        multiPackets = 2;
                         break;
                     case "010":
-                        num2 = 4;
+                        multiPackets = 4;
                         break;
                     case "011":
-                        num2 = 6;
+                        multiPackets = 6;
                         break;
                     case "100":
-                        num2 = 8;
+                        multiPackets = 8;
                         break;
                     case "101":
-                        num2 = 10;
+                        multiPackets = 10;
                         break;
                     case "110":
-                        num2 = 12;
+                        multiPackets = 12;
                         break;
                     case "111":
-                        num2 = 14;
+                        multiPackets = 14;
                         break;
                 }
 
-                MyProject.Forms.frmMain.ndMultiPackets.Value = new decimal(num2);
+                MyProject.Forms.frmMain.ndMultiPackets.Value = new decimal(multiPackets);
 
-                switch (strOne)
+                switch (sigFormatBin1)
                 {
                     case "000":
                         MyProject.Forms.frmMain.cbSigFormat.SelectedIndex = 0;
