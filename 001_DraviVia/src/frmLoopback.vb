@@ -29,15 +29,15 @@ Public Class frmLoopback
             ' add comProt 
             ' add enum name
             Select Case kvp.Value
-                Case 4
+                Case clsSerialPort.CID_UNIT
                     dgvComList.Rows.Add(kvp.Key, "FenmeMex Unit Detected")
-                Case 0
+                Case clsSerialPort.DENIED
                     dgvComList.Rows.Add(kvp.Key, "Port in use")
-                Case 2
+                Case clsSerialPort.LOOPBACK
                     dgvComList.Rows.Add(kvp.Key, "Loopback Detected")
-                Case 3
+                Case clsSerialPort.MODEM
                     dgvComList.Rows.Add(kvp.Key, "Modem Detected")
-                Case 1
+                Case clsSerialPort.NO_RESPONSE
                     dgvComList.Rows.Add(kvp.Key, "No Response")
                 ' Covers 99 and any unlisted code.
                 Case Else

@@ -465,7 +465,7 @@ Public Class frmSetupWizard
                     For i = 1 To 5
                         pbProgress.Value = i
                         For Each port In scan
-                            If port.Value = 4 Then
+                            If port.Value = clsSerialPort.CID_UNIT Then
                                 GoTo VertexFound
                             End If
                         Next
@@ -481,13 +481,13 @@ VertexFound:
                     Dim messages As New List(Of String)
                     For Each kvp In scan
                         Select Case kvp.Value
-                            Case 0
+                            Case clsSerialPort.DENIED
                                 messages.Add(kvp.Key & " : Another application is connected to this port.")
-                            Case 1
+                            Case clsSerialPort.NO_RESPONSE
                                 messages.Add(kvp.Key & " : This port is available")
-                            Case 2
+                            Case clsSerialPort.LOOPBACK
                                 messages.Add(kvp.Key & " : Loopback")
-                            Case 4
+                            Case clsSerialPort.CID_UNIT
                                 messages.Add(kvp.Key & " : Vertex Found")
                             Case Else
                                 messages.Add(kvp.Key & " : Error")
