@@ -2,7 +2,7 @@
 # Runs a command (the program, or the tests) on a stand-in network: two network namespaces joined by
 # a veth pair, the command in one ("pc") and the unit stand-in (stubs/VertexUnit) in the other ("unit").
 # The program's broadcasts reach the stand-in and nothing else. Starts Xvfb when no display is set.
-#   usage: stubs/run.sh COMMAND [ARGS...]      e.g. stubs/run.sh mono 001_DraviVia/src/bin/Debug/net48/DraviVia.exe
+#   usage: stubs/run.sh COMMAND [ARGS...]      e.g. stubs/run.sh mono DraviVia/src/bin/Debug/net48/DraviVia.exe
 set -u
 here=$(cd "$(dirname "$0")" && pwd)
 id=$$
@@ -49,7 +49,7 @@ serialdev="mount --rbind /dev $ser/old && mount -t overlay overlay -o lowerdir=$
 # stubs/update-site answers HTTP on port 80 of the unit's namespace, serving the folder $VCT_UPDATE_SITE
 # whose version.txt holds the latest version (by default the program's own, from App.vbproj). The
 # command's /etc/hosts (a copy, in its mount namespace) names that address vct.fenmemex.
-mkdir "$ser/site"; sed -n 's#.*<Version>\(.*\)</Version>.*#\1#p' "$here/../001_DraviVia/src/App.vbproj" >"$ser/site/version.txt"
+mkdir "$ser/site"; sed -n 's#.*<Version>\(.*\)</Version>.*#\1#p' "$here/../DraviVia/src/App.vbproj" >"$ser/site/version.txt"
 ip netns exec "$unit" socat TCP-LISTEN:80,fork,reuseaddr EXEC:"$here/update-site $ser/site" & sitepid=$!
 export VCT_UPDATE_SITE="$ser/site" VCT_UPDATE_SITE_PID=$sitepid
 { cat /etc/hosts; echo "192.168.50.2 vct.fenmemex"; } >"$ser/hosts"
