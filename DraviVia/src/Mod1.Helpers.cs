@@ -407,8 +407,7 @@ namespace DraviVia
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception exception = ex;
-                Interaction.MsgBox("Getting of raw data exception: " + exception.ToString(), MsgBoxStyle.OkOnly, null);
+                Interaction.MsgBox("Getting of raw data exception: " + ex.ToString(), MsgBoxStyle.OkOnly, null);
                 rawData = "";
                 ProjectData.ClearProjectError();
             }
@@ -628,7 +627,6 @@ namespace DraviVia
             catch (WebException ex)
             {
                 ProjectData.SetProjectError(ex);
-                WebException exception = ex;
                 isUp = false;
                 ProjectData.ClearProjectError();
             }

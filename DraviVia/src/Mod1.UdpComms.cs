@@ -77,10 +77,9 @@ namespace DraviVia
                         myLocationManagerData = sr.ReadToEnd();
                     }
                 }
-                catch (Exception ex2)
+                catch (Exception ex)
                 {
-                    ProjectData.SetProjectError(ex2);
-                    Exception ex = ex2;
+                    ProjectData.SetProjectError(ex);
                     Interaction.MsgBox("Error loading location manager data." + ex.ToString());
                     ProjectData.ClearProjectError();
                 }
@@ -327,10 +326,9 @@ namespace DraviVia
                 myUdpSlackClient.Send(sendr, sendr.Length, callerEndPoint_direct);
                 myUdpSlackClient.Close();
             }
-            catch (Exception ex2)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(ex2);
-                Exception ex = ex2;
+                ProjectData.SetProjectError(ex);
                 Console.Write("Failed to send: " + ex.ToString());
                 ProjectData.ClearProjectError();
             }
@@ -355,10 +353,9 @@ namespace DraviVia
                 }
 
             }
-            catch (Exception ex2)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(ex2);
-                Exception ex = ex2;
+                ProjectData.SetProjectError(ex);
                 // Any failure is swallowed, and myUdpClient keeps its previous value.
                 ProjectData.ClearProjectError();
             }
@@ -399,10 +396,9 @@ namespace DraviVia
                     myUdpClient.Send(bytesToSend, bytesToSend.Length, myEndPoint);
                 }
             }
-            catch (Exception ex2)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(ex2);
-                Exception ex = ex2;
+                ProjectData.SetProjectError(ex);
                 ProjectData.ClearProjectError();
             }
         }
@@ -416,10 +412,9 @@ namespace DraviVia
                 // remote host set.
                 myEmailData.Send(bytesToSend, bytesToSend.Length);
             }
-            catch (Exception ex2)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(ex2);
-                Exception ex = ex2;
+                ProjectData.SetProjectError(ex);
                 ProjectData.ClearProjectError();
             }
         }
@@ -457,10 +452,9 @@ namespace DraviVia
                     myUdpClient.Send(bytesToSend, bytesToSend.Length, myEndPoint);
                 }
             }
-            catch (Exception ex2)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(ex2);
-                Exception ex = ex2;
+                ProjectData.SetProjectError(ex);
                 ProjectData.ClearProjectError();
             }
         }
@@ -510,10 +504,9 @@ namespace DraviVia
                     myUdpClient.Send(bytesToSend, bytesToSend.Length, myEndPoint);
                 }
             }
-            catch (Exception ex2)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(ex2);
-                Exception ex = ex2;
+                ProjectData.SetProjectError(ex);
                 ProjectData.ClearProjectError();
             }
         }

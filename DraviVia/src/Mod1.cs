@@ -39,10 +39,9 @@ namespace DraviVia
                 catch (Exception ex)
                 {
                     ProjectData.SetProjectError(ex);
-                    Exception exception = ex;
                     // A read failure is reported but not thrown again, so execution moves on to
                     // the format check.
-                    Interaction.MsgBox("The file could not be loaded:" + exception.ToString(), MsgBoxStyle.OkOnly, null);
+                    Interaction.MsgBox("The file could not be loaded:" + ex.ToString(), MsgBoxStyle.OkOnly, null);
                     ProjectData.ClearProjectError();
                 }
                 // Only a file that begins exactly with "<config>" is parsed. If reading failed
