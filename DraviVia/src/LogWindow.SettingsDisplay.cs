@@ -21,45 +21,45 @@ namespace DraviVia
             }
             else
             {
-                string thirtyTwoBit = Convert.ToString(int.Parse(Mod1.slData[19].now), 2).PadLeft(8, '0');
+                string optionBits = Convert.ToString(int.Parse(Mod1.slData[19].now), 2).PadLeft(8, '0');
                 int[] firstFour = new int[]
                 {
-                    int.Parse(thirtyTwoBit.Substring(0, 1)),
-                    int.Parse(thirtyTwoBit.Substring(1, 1)),
-                    int.Parse(thirtyTwoBit.Substring(2, 1)),
-                    int.Parse(thirtyTwoBit.Substring(3, 1))
+                    int.Parse(optionBits.Substring(0, 1)),
+                    int.Parse(optionBits.Substring(1, 1)),
+                    int.Parse(optionBits.Substring(2, 1)),
+                    int.Parse(optionBits.Substring(3, 1))
                 };
                 int[] lastFour = new int[]
                 {
-                    int.Parse(thirtyTwoBit.Substring(4, 1)),
-                    int.Parse(thirtyTwoBit.Substring(5, 1)),
-                    int.Parse(thirtyTwoBit.Substring(6, 1)),
-                    int.Parse(thirtyTwoBit.Substring(7, 1))
+                    int.Parse(optionBits.Substring(4, 1)),
+                    int.Parse(optionBits.Substring(5, 1)),
+                    int.Parse(optionBits.Substring(6, 1)),
+                    int.Parse(optionBits.Substring(7, 1))
                 };
-                string SIPformat = firstFour[3].ToString() + lastFour[0].ToString();
+                string leadingDigitsBin = firstFour[3].ToString() + lastFour[0].ToString();
                 string sigFormatBin1 = firstFour[0].ToString() + firstFour[1].ToString() + firstFour[2].ToString();
                 string multiPacketBin2 = lastFour[1].ToString() + lastFour[2].ToString() + lastFour[3].ToString();
-                int vSize = 0;
+                int leadingDigits = 0;
                 if (Conversions.ToDouble(Mod1.ThisUnitsFirmwareVersion) >= 112.0)
                 {
-                    switch (SIPformat)
+                    switch (leadingDigitsBin)
                     {
                         case "00":
-                            vSize = 0;
+                            leadingDigits = 0;
                             break;
                         case "01":
-                            vSize = 1;
+                            leadingDigits = 1;
                             break;
                         case "10":
-                            vSize = 2;
+                            leadingDigits = 2;
                             break;
                         case "11":
-                            vSize = 3;
+                            leadingDigits = 3;
                             break;
                     }
                 }
 
-                MyProject.Forms.frmMain.ndOmitLeadingDigits.Value = new decimal(value: vSize);
+                MyProject.Forms.frmMain.ndOmitLeadingDigits.Value = new decimal(value: leadingDigits);
 
                 int multiPackets = 0;
                 switch (multiPacketBin2)

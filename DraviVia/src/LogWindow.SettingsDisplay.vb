@@ -20,50 +20,50 @@ Partial Public Class LogWindow
         Else
 
             'Code for Signal Formwatting
-            Dim boolSTR As String
+            Dim optionBits As String
             ' slData(19).now must parse to 0-255 so the padded binary string is exactly 8 digits.
             ' Index 0 is the most significant bit. Example: 77 gives "01001101".
-            boolSTR = Convert.ToString(Int32.Parse(slData(19).now), 2).PadLeft(8, "0"c)
-            Dim vArr(3) As Integer
-            vArr(0) = Int32.Parse(boolSTR.Substring(0, 1))
-            vArr(1) = Int32.Parse(boolSTR.Substring(1, 1))
-            vArr(2) = Int32.Parse(boolSTR.Substring(2, 1))
-            vArr(3) = Int32.Parse(boolSTR.Substring(3, 1))
+            optionBits = Convert.ToString(Int32.Parse(slData(19).now), 2).PadLeft(8, "0"c)
+            Dim firstFour(3) As Integer
+            firstFour(0) = Int32.Parse(optionBits.Substring(0, 1))
+            firstFour(1) = Int32.Parse(optionBits.Substring(1, 1))
+            firstFour(2) = Int32.Parse(optionBits.Substring(2, 1))
+            firstFour(3) = Int32.Parse(optionBits.Substring(3, 1))
 
-            Dim vrhArr(3) As Integer
-            vrhArr(0) = Int32.Parse(boolSTR.Substring(4, 1))
-            vrhArr(1) = Int32.Parse(boolSTR.Substring(5, 1))
-            vrhArr(2) = Int32.Parse(boolSTR.Substring(6, 1))
-            vrhArr(3) = Int32.Parse(boolSTR.Substring(7, 1))
+            Dim lastFour(3) As Integer
+            lastFour(0) = Int32.Parse(optionBits.Substring(4, 1))
+            lastFour(1) = Int32.Parse(optionBits.Substring(5, 1))
+            lastFour(2) = Int32.Parse(optionBits.Substring(6, 1))
+            lastFour(3) = Int32.Parse(optionBits.Substring(7, 1))
 
             ' Bits 3-4 give the omit-leading-digits count. With 77 that is "01", so 1.
-            Dim multiPacketBin1 As String = "" & vArr(3).ToString & vrhArr(0).ToString
+            Dim leadingDigitsBin As String = "" & firstFour(3).ToString & lastFour(0).ToString
             ' Bits 0-2 give the signal format. The lowest of the three is the call-parking flag.
             ' With 77 that is "010", Slow-Start SDP without parking.
-            Dim sigFormatBin1 As String = "" & vArr(0).ToString & vArr(1).ToString & vArr(2).ToString
+            Dim sigFormatBin1 As String = "" & firstFour(0).ToString & firstFour(1).ToString & firstFour(2).ToString
             ' Bits 5-7 give the multi-packet code. With 77 that is "101", so 10 packets.
-            Dim multiPacketBin2 As String = "" & vrhArr(1).ToString & vrhArr(2).ToString & vrhArr(3).ToString
+            Dim multiPacketBin2 As String = "" & lastFour(1).ToString & lastFour(2).ToString & lastFour(3).ToString
 
 
             Dim multiPackets As Integer = 0
-            Dim vSize As Integer = 0
+            Dim leadingDigits As Integer = 0
             ' ThisUnitsFirmwareVersion is set in setFirmwareVersion, so the firmware report must
-            ' be handled first. Below 112, vSize stays 0.
+            ' be handled first. Below 112, leadingDigits stays 0.
             If ThisUnitsFirmwareVersion >= 112 Then
-                If multiPacketBin1 = "00" Then
-                    vSize = 0
-                ElseIf multiPacketBin1 = "01" Then
-                    vSize = 1
-                ElseIf multiPacketBin1 = "10" Then
-                    vSize = 2
-                ElseIf multiPacketBin1 = "11" Then
-                    vSize = 3
+                If leadingDigitsBin = "00" Then
+                    leadingDigits = 0
+                ElseIf leadingDigitsBin = "01" Then
+                    leadingDigits = 1
+                ElseIf leadingDigitsBin = "10" Then
+                    leadingDigits = 2
+                ElseIf leadingDigitsBin = "11" Then
+                    leadingDigits = 3
                 End If
             End If
 
             ' This is written even when the firmware check failed, so older firmware resets the
             ' control to 0.
-            frmMain.ndOmitLeadingDigits.Value = vSize
+            frmMain.ndOmitLeadingDigits.Value = leadingDigits
 
             ' Code 0 means 1 packet, and any other code n means 2*n packets. All eight 3-bit
             ' values are listed, so multiPackets is always set.
