@@ -463,7 +463,7 @@ Partial Public Class LogWindow
 
                 ' The matching is case-sensitive, so "error" in lower case leaves the bar green.
                 ' lastCommand must not be Nothing, or Contains throws.
-                If lastCommand.Contains("No Response") Or lastCommand.Contains("Failed") Or lastCommand.Contains("Error") Then
+                If lastCommand.Contains("No Response") Or lastCommand.Contains("failed") Or lastCommand.Contains("Error") Then
                     frmMain.ssMain.BackColor = Color.LightCoral
                 Else
                     frmMain.ssMain.BackColor = Color.LightGreen

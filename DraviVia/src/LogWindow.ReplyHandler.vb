@@ -718,7 +718,7 @@ Partial Public Class LogWindow
                             fromWho = fromWho.Substring(0, fromWho.IndexOf("@"))
                         ElseIf dataOnly.Contains("From: ") Then
                             Dim myIndex1 As Integer = dataOnly.IndexOf("From: ") + 7
-                            Dim myIndex2 As Integer = fromWho.IndexOf(""""c)
+                            Dim myIndex2 As Integer = If(dataOnly.Chars(myIndex1 - 1) = """"c, dataOnly.IndexOf(""""c, myIndex1) - myIndex1, -1)
                             If myIndex2 < 0 Then
                                 fromWho = dataOnly.Substring(myIndex1 - 1, dataOnly.Length - myIndex1)
                                 fromWho = fromWho.Substring(0, fromWho.IndexOf("<"))
@@ -2018,7 +2018,7 @@ Partial Public Class LogWindow
                                 Dim byte2 As Byte = receivedBytes(slData(7).address + 1)
                                 ' The two bytes are joined as hex text and parsed base 16: 0x13
                                 ' and 0x88 give "1388", which is 5000.
-                                Dim trueSipHostNum As Int32 = Convert.ToInt32((Hex(byte1).ToString + Hex(byte2).ToString), 16)
+                                Dim trueSipHostNum As Int32 = Convert.ToInt32((Hex(byte1).ToString + Hex(byte2).ToString.PadLeft(2, "0"c)), 16)
                                 boxMACShorter = trueSipHostNum.ToString
                                 slData(7).old = boxMACShorter
 
@@ -2384,7 +2384,7 @@ Partial Public Class LogWindow
                                 'sets 14.7 for correct minimum length versions, as box settings is not loaded until datagrid is built, at least for now.
                                 Dim byte1 As Byte = receivedBytes(slData(7).address)
                                 Dim byte2 As Byte = receivedBytes(slData(7).address + 1)
-                                Dim trueSipHostNum As Int32 = Convert.ToInt32((Hex(byte1).ToString + Hex(byte2).ToString), 16)
+                                Dim trueSipHostNum As Int32 = Convert.ToInt32((Hex(byte1).ToString + Hex(byte2).ToString.PadLeft(2, "0"c)), 16)
                                 boxMACShorter = trueSipHostNum.ToString
                                 slData(7).now = boxMACShorter
                                 slData(7).old = boxMACShorter
@@ -2737,7 +2737,7 @@ Partial Public Class LogWindow
 
                                 Dim byte1 As Byte = receivedBytes(slData(7).address)
                                 Dim byte2 As Byte = receivedBytes(slData(7).address + 1)
-                                Dim trueSipHostNum As Int32 = Convert.ToInt32((Hex(byte1).ToString + Hex(byte2).ToString), 16)
+                                Dim trueSipHostNum As Int32 = Convert.ToInt32((Hex(byte1).ToString + Hex(byte2).ToString.PadLeft(2, "0"c)), 16)
                                 boxMACShorter = trueSipHostNum.ToString
                                 slData(7).old = boxMACShorter
 

@@ -352,9 +352,9 @@ Partial Public Class LogWindow
             Me.Invoke(d, New Object() {number})
         Else
 
-            ' Only 1-20 is accepted. Otherwise the control is disabled and its value is kept, and
+            ' Only 1-50 is accepted. Otherwise the control is disabled and its value is kept, and
             ' nothing in this method enables it again.
-            If number <= 20 And number >= 1 Then
+            If number <= 50 And number >= 1 Then
                 frmMain.ndLineOffset.Value = number
             Else
                 frmMain.ndLineOffset.Enabled = False

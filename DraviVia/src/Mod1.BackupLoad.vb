@@ -666,6 +666,8 @@ Partial Module Mod1
                         frmMain.dgvMainRoutingTable.Rows(i).Cells(3).Value = grData(i).phoneID
 
                     Next
+                Else
+                    frmMain.dgvMainRoutingTable.Rows.Clear()
                 End If
 
                 ' The first run of 1-2 digits, dash, 1-2 digits, dash, 4 digits in the file name

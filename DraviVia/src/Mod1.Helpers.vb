@@ -46,7 +46,7 @@ Module Mod1
         fv = fv.ToLower.Replace("(x)", "")
         fv = fv.ToLower.Replace("(g)", "")
         fv = fv.Replace("n/a", "").Trim
-        If fv.Contains("2 Port") = True Then fv = "92"
+        If fv.Contains("2 port") = True Then fv = "92"
         If IsNumeric(fv) Then
             If Integer.Parse(fv) > ver Then Return True
         End If
@@ -285,7 +285,7 @@ Module Mod1
 
     ''' <summary>
     ''' The first list entry found before unknownPoint wins, so populateEventList order decides
-    ''' ties, not position in the text. The result is padded to 14 characters so it lines up as a
+    ''' ties, not position in the text. The result is padded to 13 characters so it lines up as a
     ''' column.
     ''' </summary>
     Public Function getRealStatus(ByVal rawStatus As String) As String
@@ -305,7 +305,7 @@ Module Mod1
             End If
         Next
         If smallestIndex > unknownPoint Or smallestIndex < 0 Then real = "Unknown"
-        Do While real.Length < 14
+        Do While real.Length < 13
             real += " "
         Loop
         Return real

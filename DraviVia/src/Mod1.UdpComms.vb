@@ -265,6 +265,7 @@ Partial Module Mod1
                         Dim props As System.Net.NetworkInformation.IPInterfaceProperties = n.GetIPProperties()
 
                         For Each info As System.Net.NetworkInformation.GatewayIPAddressInformation In props.GatewayAddresses
+                            If info.Address.AddressFamily <> System.Net.Sockets.AddressFamily.InterNetwork Then Continue For
                             If info.Address.ToString.Substring(0, 1) <> "0" Then
                                 GATEWAYS.Add(info.Address.ToString.Substring(0, info.Address.ToString.LastIndexOf(".")) & ".255")
                             End If

@@ -660,6 +660,7 @@ Partial Public Class frmMain
             End If
 
             If anyError = False Then
+                savingAllError = False
                 tMsgBox("All changes saved correctly.", True, 1000, True, False)
             Else
                 savingAllError = True
@@ -769,8 +770,8 @@ Partial Public Class frmMain
 #Region "ADVANCED"
     Private Sub rbDHCP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbDHCP.Click
         slData(9).now = "Y"
-        ' This check covers slData 9, 6, 10 and 11.
-        If slData(9).now <> slData(9).old Or slData(6).now <> slData(6).old Or slData(10).now <> slData(10).old Or slData(11).now <> slData(11).old Then
+        ' This check covers slData 31, 9, 6, 10 and 11.
+        If slData(31).now <> slData(31).old Or slData(9).now <> slData(9).old Or slData(6).now <> slData(6).old Or slData(10).now <> slData(10).old Or slData(11).now <> slData(11).old Then
             btSetIPSettings.Enabled = True
             btSetIPSettings.BackColor = Color.FromArgb(255, 255, 192)
         Else
@@ -781,7 +782,7 @@ Partial Public Class frmMain
 
     Private Sub rbStatic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbStatic.Click
         slData(9).now = "N"
-        If slData(9).now <> slData(9).old Or slData(6).now <> slData(6).old Or slData(10).now <> slData(10).old Or slData(11).now <> slData(11).old Then
+        If slData(31).now <> slData(31).old Or slData(9).now <> slData(9).old Or slData(6).now <> slData(6).old Or slData(10).now <> slData(10).old Or slData(11).now <> slData(11).old Then
             btSetIPSettings.Enabled = True
             btSetIPSettings.BackColor = Color.FromArgb(255, 255, 192)
         Else

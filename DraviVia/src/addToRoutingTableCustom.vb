@@ -66,7 +66,9 @@ Public Class addToRoutingTableCustom
                         Exit For
                     End If
                 Else
+                    isDup = True
                     errMsg = "Empty Phone ID's are not permitted."
+                    Exit For
                 End If
                 'Check for duplicate Phone MACs
                 If grData(i).phoneMAC = miPhoneMAC.Text Then

@@ -124,9 +124,8 @@ Partial Public Class frmMain
                 arpMacs.Add(matchVal.Value)
             Next
 
-            ' An empty pattern on empty input counts as a match with an empty Value, so Success
-            ' starts out True and only the empty-value check below keeps it out of the MAC box.
-            Dim myMatch As Match = Regex.Match("", "")
+            ' Success starts out False, so a gateway in no address/MAC pair gets the message below.
+            Dim myMatch As Match = Match.Empty
 
             For i = 0 To arpMacs.Count - 1
                 If arpMacs(i).Contains(ipGatewayAddress.Text) Then

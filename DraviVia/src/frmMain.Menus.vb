@@ -344,6 +344,9 @@ Partial Public Class frmMain
     Private Sub ResetToDefaultsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResetToDefaultsToolStripMenuItem.Click
         If MsgBox("Reset Vertex to the default settings?", MsgBoxStyle.YesNo, "Reset Hardware To Defaults") = MsgBoxResult.Yes Then
             configSettingsDefaults()
+            ' The defaults load starts the NIC search, which would load the unit's own settings
+            ' over the defaults in the middle of the save below.
+            timerNicCheck.Stop()
             ' With DHCP on the unit's own addresses are never written: the boxes keep what the unit
             ' reported rather than the defaults' zeros, so Save network is not left lit.
             If rbDHCP.Checked Then

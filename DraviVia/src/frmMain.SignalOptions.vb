@@ -159,7 +159,7 @@ Partial Public Class frmMain
                 waitFor(100)
             Loop
             pjFormatting = False
-            savingPjBackup = True
+            savingPjBackup = False
             If timerMsgbox.Visible Then timerMsgbox.Close()
             ' rbDHCP here reflects the restored backup. On DHCP the unit must reboot on its
             ' original network to pick up an address.
@@ -192,7 +192,7 @@ Partial Public Class frmMain
         rbSerial.Enabled = setToThis
         rb1200.Enabled = setToThis
         rb9600.Enabled = setToThis
-        rb1200.Enabled = setToThis
+        rb38400.Enabled = setToThis
         ckbCallAccounting.Enabled = setToThis
         ckbLimitedFormat.Enabled = setToThis
         rbDLBoth.Enabled = setToThis
@@ -746,9 +746,9 @@ Partial Public Class frmMain
             nics = NetworkInterface.GetAllNetworkInterfaces
             For Each singleNic In nics
                 Try
-                    ' Takes the adapter's second unicast address. Adapters with fewer than two
-                    ' addresses throw, and the Catch skips them.
-                    Dim gatewayAddress = singleNic.GetIPProperties.UnicastAddresses(1).Address
+                    ' Takes the adapter's first IPv4 address. An adapter without one throws, and the
+                    ' Catch skips it.
+                    Dim gatewayAddress = singleNic.GetIPProperties.UnicastAddresses.Select(Function(u) u.Address).FirstOrDefault(Function(a) a.AddressFamily = Net.Sockets.AddressFamily.InterNetwork)
                     If gatewayAddress.ToString = "127.0.0.1" Or gatewayAddress.AddressFamily <> Net.Sockets.AddressFamily.InterNetwork Then Continue For
                     cbNetworkAdapters.Text = gatewayAddress.ToString
                     udpConnect("3520", "")

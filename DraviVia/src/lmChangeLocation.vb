@@ -45,19 +45,15 @@ Public Class lmChangeLocation
 
     Private Sub btChange_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btChange.Click
         If Not tbName.Text = "" And Not tbName.Text.Contains("Local") Then
-            If lmEntries < 50 Then
-                lmData(lmCurrentEntry).name = tbName.Text
-                lmData(lmCurrentEntry).ip = ipAddress.Text
-                lmData(lmCurrentEntry).port = Integer.Parse(tbPort.Text)
-                ' The row index is taken before updateDGV so the same row can be reselected after
-                ' the refresh.
-                Dim selectedID As Integer = LocationManager.dgvLocations.CurrentCell.RowIndex
-                LocationManager.updateDGV()
-                LocationManager.dgvLocations.CurrentCell = LocationManager.dgvLocations.Rows(selectedID).Cells(0)
-                Me.Close()
-            Else
-                MsgBox("You have already reached your max number of locations.")
-            End If
+            lmData(lmCurrentEntry).name = tbName.Text
+            lmData(lmCurrentEntry).ip = ipAddress.Text
+            lmData(lmCurrentEntry).port = Integer.Parse(tbPort.Text)
+            ' The row index is taken before updateDGV so the same row can be reselected after
+            ' the refresh.
+            Dim selectedID As Integer = LocationManager.dgvLocations.CurrentCell.RowIndex
+            LocationManager.updateDGV()
+            LocationManager.dgvLocations.CurrentCell = LocationManager.dgvLocations.Rows(selectedID).Cells(0)
+            Me.Close()
 
         Else
             MsgBox("You must enter a name for this location that does not contain the word `Local` in it.")

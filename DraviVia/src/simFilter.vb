@@ -13,6 +13,11 @@ Public Class simFilter
             Next
         End If
         serials = 0
+        For u As Integer = 0 To 3
+            For v As Integer = 0 To 50
+                simFilterData(u, v) = ""
+            Next
+        Next
     End Sub
 
     Private Sub RefreshToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RefreshToolStripMenuItem.Click

@@ -92,7 +92,7 @@ namespace VertexFirmware
                     listenEndPoint = (IPEndPoint)tempRemoteEP;
                     try
                     {
-                        receivedMessage = System.Text.Encoding.UTF8.GetString(tempMem, 0, intReceivedLength);
+                        receivedMessage = System.Text.Encoding.GetEncoding(28591).GetString(tempMem, 0, intReceivedLength);
                         receivedMessageAscii = System.Text.Encoding.ASCII.GetString(tempMem, 0, intReceivedLength);
                         // This is the whole 8101-byte receive buffer, not trimmed to the datagram
                         // length. A new buffer is allocated each pass, so this reference is not

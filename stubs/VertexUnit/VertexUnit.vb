@@ -251,10 +251,12 @@ Module VertexUnit
     Function Frame(from1001 As Boolean, firstLine As String, cseq As String, callNo As Integer) As Byte()
         ' The keep-alive OPTIONS goes to phone 1002 (MAC ending 44), the call to the SIP gateway (MAC ending 55).
         Dim toPhone = firstLine.StartsWith("OPTIONS"), other = If(toPhone, &H44, &H55)
+        ' The gateway's 200 OK to the INVITE carries its session description (SDP).
+        Dim body = If(firstLine.StartsWith("SIP/2.0 200") And cseq = "1 INVITE", "v=0" & vbCrLf & "c=IN IP4 192.168.50.22" & vbCrLf & "m=audio 4000 RTP/AVP 0" & vbCrLf, "")
         Dim sip = A(firstLine & vbCrLf & "Via: SIP/2.0/UDP 192.168.50.21:5060;branch=z9hG4bK" & callNo & vbCrLf &
             "From: ""Desk 1001"" <sip:1001@192.168.50.21>;tag=1001" & vbCrLf &
             "To: <sip:" & If(toPhone, "1002", "18004444444") & "@192.168.50.22>" & If(firstLine.StartsWith("SIP/2.0") Or cseq.EndsWith("BYE") Or cseq.EndsWith("ACK"), ";tag=1002", "") & vbCrLf &
-            "Call-ID: " & callNo.ToString("x4") & "@192.168.50.21" & vbCrLf & "CSeq: " & cseq & vbCrLf & "Content-Length: 0" & vbCrLf & vbCrLf)
+            "Call-ID: " & callNo.ToString("x4") & "@192.168.50.21" & vbCrLf & "CSeq: " & cseq & vbCrLf & "Content-Length: " & body.Length & vbCrLf & vbCrLf & body)
         Dim ends = If(from1001, {&H33, 21, other, 22}, {other, 22, &H33, 21})
         Dim ip = B(&H45, 0, (28 + sip.Length) \ 256, (28 + sip.Length) Mod 256, 0, 0, &H40, 0, 64, 17, 0, 0, 192, 168, 50, ends(1), 192, 168, 50, ends(3))
         Dim sum = Enumerable.Range(0, 10).Sum(Function(i) ip(2 * i) * 256 + ip(2 * i + 1))

@@ -252,8 +252,9 @@ Public Class FirmwareTests
             Dim b = Encoding.ASCII.GetBytes("~V" & New String("0"c, 198))
             Encoding.ASCII.GetBytes("123456").CopyTo(b, 5)
             Encoding.ASCII.GetBytes("123456").CopyTo(b, 28)
-            Encoding.ASCII.GetBytes("ABCDEF").CopyTo(b, 14)
-            Encoding.ASCII.GetBytes("ABCDEF").CopyTo(b, 21)
+            Dim mac As Byte() = {&H0, &H4, &H13, &HC3, &HA9, &H5E} ' C3 A9 would be one character in UTF-8
+            mac.CopyTo(b, 14)
+            mac.CopyTo(b, 21)
             Encoding.ASCII.GetBytes(Firmware).CopyTo(b, 34)
             IPAddress.Parse("127.0.0.2").GetAddressBytes().CopyTo(b, 48)
             b(167) = Asc("N")

@@ -64,6 +64,9 @@ Public Class FormsTests
         cf.btStop.PerformClick()
         Assert.AreEqual("Off", F.frmMain.lbDumpStatus.Text)
         Assert.AreEqual(7, theCall().Nodes.Count, "INVITE, Trying, Ringing, OK, ACK, BYE, OK")
+        Dim events = theCall().Nodes.Cast(Of TreeNode).Select(Function(n) n.Text.Substring(n.Text.IndexOf("  ") + 2)).ToArray()
+        Assert.AreEqual("OK-SessionDes  Desk 1001  18004444444", events(3), "the INVITE's OK carries the session description")
+        Assert.AreEqual("OK             Desk 1001  18004444444", events(6))
     End Sub
 
     <Test>

@@ -53,6 +53,13 @@ Public Class FrmMainTests
         waitFor(500)
         Assert.AreEqual("DC0", slData(7).sent)
         Assert.IsTrue(overallConnected, "the unit answered PRTD")
+        ' Read back whole: port 4100 is the bytes 10 04.
+        Main.cbDestPort.Text = "4100"
+        Main.btSetPorts_Click(Nothing, EventArgs.Empty)
+        downloadAll()
+        Assert.AreEqual("4100", Main.cbDestPort.Text)
+        Main.cbDestPort.Text = "3520"
+        Main.btSetPorts_Click(Nothing, EventArgs.Empty)
     End Sub
 
     <Test>
@@ -65,6 +72,14 @@ Public Class FrmMainTests
         Assert.AreEqual("00-11-22-33-44-55", slData(10).now)
         Main.ipDNSAddress.Text = dns
         Main.miGatewayMACAddress.Text = gatewayMac
+        ' A changed SIP host MAC keeps it lit through Static and back to the unit's DHCP.
+        downloadAll()
+        Dim sipMac As String = Main.miSIPHostMAC.Text
+        Main.miSIPHostMAC.Text = "00-04-13-2A-3B-4D"
+        Click(Main.rbStatic)
+        Click(Main.rbDHCP)
+        Assert.IsTrue(Main.btSetIPSettings.Enabled)
+        Main.miSIPHostMAC.Text = sipMac
     End Sub
 
     <Test>
@@ -178,11 +193,28 @@ Public Class FrmMainTests
     End Sub
 
     <Test>
+    Public Sub StartingLineIsWrittenAndComesBack()
+        mySafeMode = True
+        Main.ndLineOffset.Value = 25
+        Click(Main.btnSaveLnOffset)
+        Main.ndLineOffset.Value = 1
+        downloadAll()
+        Assert.AreEqual(25D, Main.ndLineOffset.Value)
+        Click(Main.btnSaveLnOffset)
+        mySafeMode = False
+    End Sub
+
+    <Test>
     Public Sub BroadcastConnectionFindsTheLocalUnit()
         boxIP = "127.0.0.1"
         Main.BroadcastConnectionToolStripMenuItem.PerformClick()
         Assert.IsTrue(localUnitFound)
         Assert.AreEqual("255.255.255.255", boxIP)
+        ' Not connected, the NIC search tries each adapter's IPv4 address and keeps the one the unit answers on.
+        overallConnected = False
+        GetType(frmMain).GetMethod("timerNicCheck_Tick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {Nothing, EventArgs.Empty})
+        Assert.AreEqual("192.168.50.10", Main.cbNetworkAdapters.Text)
+        Main.cbNetworkAdapters.SelectedIndex = 0
     End Sub
 
     <Test>

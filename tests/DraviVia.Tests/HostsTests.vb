@@ -24,6 +24,15 @@ Public Class HostsTests
         main.ipGatewayAddress.Text = UnitIP
         Click(main, "btGetGatewayMAC_Click")
         Assert.AreEqual(mac.ToUpper, main.miGatewayMACAddress.Text)
+        ' A gateway whose text is in the table ("Interface: 192.168.50.10") but in no address/MAC pair is reported.
+        Dim reported As Boolean
+        WhenDialogOpens("Error", Sub(d)
+                                     reported = True
+                                     d.Close()
+                                 End Sub)
+        main.ipGatewayAddress.Text = "192.168.50.1"
+        Click(main, "btGetGatewayMAC_Click")
+        Assert.IsTrue(WaitUntil(Function() reported))
     End Sub
 
     <Test>

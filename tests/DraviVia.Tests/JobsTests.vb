@@ -117,6 +117,21 @@ Public Class JobsTests
         lmData(18) = Nothing
         locationManagerLoad()
         Assert.AreEqual({19, "Site 18", "10.0.0.18", 3538}, {lmEntries, lmData(18).name, lmData(18).ip, lmData(18).port})
+        ' With 50 stored, a location can still be edited.
+        F.frmMain.RemoteLocationManagerToolStripMenuItem.PerformClick()
+        lm = F.LocationManager
+        lmEntries = 50
+        lm.updateDGV()
+        lm.dgvLocations.CurrentCell = lm.dgvLocations.Rows(0).Cells(0)
+        lm.btEdit.PerformClick()
+        F.lmChangeLocation.tbName.Text = "Site 0 edited"
+        F.lmChangeLocation.btChange.PerformClick()
+        Assert.AreEqual("Site 0 edited", lmData(0).name)
+        ' A 2-port unit is offered the setup wizard too.
+        Dim firmware = F.frmMain.lbFirmwareVersion.Text
+        F.frmMain.lbFirmwareVersion.Text = "81 (2 Port)"
+        Assert.IsTrue(firmwareAbove(73))
+        F.frmMain.lbFirmwareVersion.Text = firmware
         lmData = kept
         lmEntries = keptEntries
         locationManagerSave()
@@ -165,6 +180,10 @@ Public Class JobsTests
             F.addToRoutingTableCustom.tbStationName.Text = "Patio"
             F.addToRoutingTableCustom.ipComIP.Text = "192.168.50.30"
             F.addToRoutingTableCustom.miPhoneMAC.Text = "00-04-13-11-22-55"
+            F.addToRoutingTableCustom.tbPhoneID.Text = ""
+            F.addToRoutingTableCustom.btAdd.PerformClick()
+            Assert.That(shown, Has.Some.Contains("Empty Phone ID's are not permitted."))
+            shown.Clear()
             F.addToRoutingTableCustom.tbPhoneID.Text = "1003"
             F.addToRoutingTableCustom.btAdd.PerformClick()
         ElseIf grEntries = 3 Then
@@ -201,9 +220,16 @@ Public Class JobsTests
         Next
         StringAssert.Contains("PASSED-----------------Old Station Routing Data", log)
 
-        SetEveryTab("000001", "00-04-13-2A-3B-4C", "-5", 1, True, False)
+        boxIP = "192.168.50.77" ' no unit answers: this save fails
         Click(m.btSaveAllToUnit)
-        CollectionAssert.IsEmpty(shown)
+        boxIP = "255.255.255.255"
+        Click(m.btLoadFromUnit)
+        SetEveryTab("000001", "00-04-13-2A-3B-4C", "-5", 1, True, False)
+        ' Closing with "Save these changes? Yes" saves, and the window closes whatever the failed save did.
+        Dim closing As New FormClosingEventArgs(CloseReason.UserClosing, False)
+        GetType(frmMain).GetMethod("frmMain_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, {m, closing})
+        Assert.That(shown, Has.Some.StartsWith("Warning."))
+        Assert.IsFalse(closing.Cancel)
     End Sub
 
     <Test>
@@ -253,7 +279,9 @@ Public Class JobsTests
         Click(m.btSetIPSettings)
         Assert.AreEqual("00-04-13-11-22-55", slData(31).old, "the unit confirmed the SIP host MAC")
 
-        CollectionAssert.Contains(PhonesFound("Desk 1001"), "00-04-13-11-22-33  Desk 1001")
+        Dim afterClear = PhonesFound("Desk 1001")
+        CollectionAssert.Contains(afterClear, "00-04-13-11-22-33  Desk 1001")
+        Assert.IsFalse(afterClear.Any(Function(t) t.Contains("18004444444")), "Clear list emptied the gateway found before")
         m.miSIPHostMAC.Text = "00-04-13-2A-3B-4C"
         Click(m.btSetIPSettings)
     End Sub
@@ -280,6 +308,7 @@ Public Class JobsTests
         Next
         StringAssert.Contains("Baud Rate", If(F.frmMain.rbSerial.Checked, passed, failed))
         Assert.AreEqual("Last Command: Overwrite failed", F.frmMain.tsLastCommand.Text)
+        Assert.AreEqual(Drawing.Color.LightCoral, F.frmMain.ssMain.BackColor)
     End Sub
 
     <Test>

@@ -130,6 +130,14 @@ Public Class Mod1Tests
         Assert.AreEqual("backup.example", main.tbTimeServer2.Text)
         Assert.AreEqual(7, main.ndLineOffset.Value) ' read because the file's firmware is 133
         Assert.AreEqual({12, "1011"}, {grEntries, grData(11).phoneID})
+        ' A backup with no stations empties the grid.
+        grEntries = 0
+        configSettingsLastKnown(True)
+        lastKnown = My.MyProject.Forms.frmLastKnown
+        lastKnown.Show()
+        lastKnown.cbUnitNumber.SelectedItem = main.tbUnitNumber.Text
+        lastKnown.btLoad.PerformClick()
+        Assert.AreEqual(0, main.dgvMainRoutingTable.Rows.Count)
         stations.CopyTo(grData, 0)
         stations.CopyTo(grDataOld, 0)
         grEntries = stations.Length
