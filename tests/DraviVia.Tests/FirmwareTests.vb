@@ -30,6 +30,7 @@ Public Class FirmwareTests
         oldBoxIP = boxIP
         unit = New FakeUnit(CInt(boxPort) + 1)
         OpenWindow(CStr(CInt(boxPort) + 1))
+        Assert.AreEqual("Unit Detected", form.lbNewUnitDetection.Text, "its MAC holds bytes of 0x80 and more")
     End Sub
 
     ''' <summary>Tools > Update firmware, the window made while boxPort names port (its receiver's).</summary>

@@ -129,7 +129,7 @@ Public Class Mod1Tests
         lastKnown.btLoad.PerformClick()
         Assert.AreEqual("backup.example", main.tbTimeServer2.Text)
         Assert.AreEqual(7, main.ndLineOffset.Value) ' read because the file's firmware is 133
-        Assert.AreEqual({12, "1011"}, {grEntries, grData(11).phoneID})
+        Assert.AreEqual({12, "1011", 12}, {grEntries, grData(11).phoneID, main.dgvMainRoutingTable.Rows.Count})
         ' A backup with no stations empties the grid.
         grEntries = 0
         configSettingsLastKnown(True)
