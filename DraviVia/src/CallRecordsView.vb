@@ -39,7 +39,7 @@ Public Class CallRecordsView
             If strData.Length >= 13 AndAlso strData.Substring(0, 13) = "<callRecords>" Then
                 ' Replace removes every occurrence of the tag in the text, not only the leading
                 ' one.
-                strData = strData.Replace("<callRecords>", "") 'remove the <CallRecords> tags
+                strData = strData.Replace("<callRecords>", "").Replace("</callRecords>", "") 'remove the <CallRecords> tags
 
                 rtbCallRecords.Text = strData
 
@@ -60,6 +60,8 @@ Public Class CallRecordsView
         dlgPrintPreview.Document = PreparePrintDocument()
         dlgPrintPreview.WindowState = FormWindowState.Maximized
         dlgPrintPreview.ShowDialog()
+        dlgPrintPreview.Document.Dispose()
+        dlgPrintPreview.Dispose()
     End Sub
 
     Private Sub PrintToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PrintToolStripMenuItem.Click
@@ -69,6 +71,8 @@ Public Class CallRecordsView
         If dlgPrint.ShowDialog() = DialogResult.OK Then
             dlgPrint.Document.Print()
         End If
+        dlgPrint.Document.Dispose()
+        dlgPrint.Dispose()
     End Sub
 
     ''' <summary>
@@ -77,20 +81,32 @@ Public Class CallRecordsView
     ''' </summary>
     Private Function PreparePrintDocument() As PrintDocument
         Dim pd As New PrintDocument
+        intPrintOffset = 0
         AddHandler pd.PrintPage, AddressOf Print_PrintPage
         pd.DefaultPageSettings.Landscape = True
         Return pd
     End Function
 
 
+    Private intPrintOffset As Integer = 0 'character position where the next printed page starts
+
     ''' <summary>
-    ''' The whole text is drawn in one call at 50,50 and HasMorePages is False, so output is always
-    ''' a single page.
+    ''' The text is drawn from the current offset at 50,50 within the page, and HasMorePages stays
+    ''' True while text remains, so output spans as many pages as needed.
     ''' </summary>
     Private Sub Print_PrintPage(sender As System.Object, e As System.Drawing.Printing.PrintPageEventArgs)
-        Dim drawString As String = rtbCallRecords.Text
-        e.Graphics.DrawString(drawString, rtbCallRecords.Font, System.Drawing.Brushes.Black, 50, 50)
-        e.HasMorePages = False
+        Dim drawString As String = rtbCallRecords.Text.Substring(intPrintOffset)
+        Dim area As New System.Drawing.RectangleF(50, 50, e.PageBounds.Width - 100, e.PageBounds.Height - 100)
+        Dim charsFitted As Integer = 0
+        Dim linesFilled As Integer = 0
+        Using fmt As New System.Drawing.StringFormat()
+            fmt.FormatFlags = System.Drawing.StringFormatFlags.LineLimit
+            e.Graphics.MeasureString(drawString, rtbCallRecords.Font, area.Size, fmt, charsFitted, linesFilled)
+            e.Graphics.DrawString(drawString, rtbCallRecords.Font, System.Drawing.Brushes.Black, area, fmt)
+        End Using
+        intPrintOffset += charsFitted
+        e.HasMorePages = charsFitted > 0 AndAlso intPrintOffset < rtbCallRecords.Text.Length
+        If Not e.HasMorePages Then intPrintOffset = 0
     End Sub
 
 End Class
