@@ -175,7 +175,7 @@ Public Class FrmSIPGatewayType
                         If possibleGatewayMac = frmMain.miGatewayMACAddress.Text And frmMain.miSIPHostMAC.Text <> "00-00-00-00-00-00" Then
                             frmFoundGateway.Show()
                             frmFoundGateway.Focus()
-                        ElseIf possibleGatewayMac <> frmMain.miSIPHostMAC.Text Then
+                        ElseIf possibleGatewayMac <> frmMain.miGatewayMACAddress.Text And possibleGatewayMac <> frmMain.miSIPHostMAC.Text Then
                             frmFoundGateway.Show()
                             frmFoundGateway.Focus()
                         End If
