@@ -398,7 +398,7 @@ Partial Public Class LogWindow
 
                             If callingInfo.Contains(">") Then
                                 Dim fullBytes(bpAsByte.Length - 21) As Byte
-                                For z As Integer = 21 To bpAsByte.Length - 21
+                                For z As Integer = 21 To bpAsByte.Length - 1
                                     fullBytes(z - 21) = bpAsByte(z)
                                 Next
 
