@@ -233,7 +233,7 @@ Partial Public Class LogWindow
             appPortThread(0).Start()
         End If
 
-        If AppPort1Receiver.boundPort <> appPort(1) AndAlso UdpReceiver.boundPort <> 3520 Then
+        If AppPort2Receiver.boundPort <> appPort(1) AndAlso UdpReceiver.boundPort <> 3520 Then
             AppPort2Receiver.appPortIndex = 1
             appPortThread(1) = New Threading.Thread(AddressOf AppPort2Receiver.UdpIdleReceiveBindToPort)
             appPortThread(1).IsBackground = True
