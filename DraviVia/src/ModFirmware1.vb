@@ -17,7 +17,7 @@ Module ModFirmware1
             UploadMod.firmwareUdpClient.Connect(remoteEndPoint)
         Catch ex As Exception
             MsgBox("Exception: " & ex.ToString, MsgBoxStyle.OkCancel, "Expection Thrown")
-            Exit Sub
+            Throw
         End Try
 
     End Sub

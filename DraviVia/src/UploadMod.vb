@@ -18,10 +18,15 @@ Public Module UploadMod
             Array.Copy(hex, start, data, 0, data.Length)
             firmware.packets.Add(New FirmwarePacket With {.package = firmware, .packetNumber = firmware.packets.Count, .data = data})
         Next
-        udpFirmwareConnect(ip, port)
+        ' The monitor gives the buttons back when no upload starts.
+        frmFirmwareMain.firmwareMonitor.Start()
+        Try
+            udpFirmwareConnect(ip, port)
+        Catch ex As Exception
+            Exit Sub 'the connect routine has shown why
+        End Try
         firmware.sending = True
         frmFirmwareMain.firmware = firmware
-        frmFirmwareMain.firmwareMonitor.Start()
         firmware.NextPacket.Send()
     End Sub
 End Module
