@@ -50,8 +50,15 @@ Public Class SIMFilterView
 
     End Sub
 
+    Private PrintOffset As Integer = 0
+
+    Private Sub Print_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs)
+        PrintOffset = 0
+    End Sub
+
     Private Function PreparePrintDocument() As System.Drawing.Printing.PrintDocument
         Dim pd As New System.Drawing.Printing.PrintDocument
+        AddHandler pd.BeginPrint, AddressOf Print_BeginPrint
         ' The text is read when each page is drawn, so preview and print show the box's current
         ' contents.
         AddHandler pd.PrintPage, AddressOf Print_PrintPage
@@ -61,20 +68,26 @@ Public Class SIMFilterView
     Private Sub Print_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         'Here is where we actually do the "printing"
 
-        Dim DeviceText As String = rtbDevices.Text
+        Dim DeviceText As String = rtbDevices.Text.Substring(Math.Min(PrintOffset, rtbDevices.Text.Length))
+        Dim area As New RectangleF(50, 50, e.PageBounds.Width - 100, e.PageBounds.Height - 100)
+        Dim charsFitted As Integer = 0
+        Dim linesFilled As Integer = 0
+        e.Graphics.MeasureString(DeviceText, rtbDevices.Font, area.Size, StringFormat.GenericDefault, charsFitted, linesFilled)
 
+        e.Graphics.DrawString(DeviceText.Substring(0, charsFitted), rtbDevices.Font, Brushes.Black, area, StringFormat.GenericDefault)
+        PrintOffset += charsFitted
 
-        e.Graphics.DrawString(DeviceText, rtbDevices.Font, Brushes.Black, 50, 50)
-
-        ' Only one page is ever produced, whatever the length of the text.
-        e.HasMorePages = False
+        ' Further pages are produced until all of the text has been drawn.
+        e.HasMorePages = charsFitted > 0 AndAlso PrintOffset < rtbDevices.Text.Length
     End Sub
 
     Private Sub PrintPreviewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintPreviewToolStripMenuItem.Click
-        Dim PPDialog As New PrintPreviewDialog
-        PPDialog.Document = PreparePrintDocument()
-        PPDialog.WindowState = FormWindowState.Maximized
-        PPDialog.ShowDialog()
+        Using PPDialog As New PrintPreviewDialog
+            PPDialog.Document = PreparePrintDocument()
+            PPDialog.WindowState = FormWindowState.Maximized
+            PPDialog.ShowDialog()
+            PPDialog.Document.Dispose()
+        End Using
     End Sub
 
     Private Sub PrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click
@@ -86,6 +99,8 @@ Public Class SIMFilterView
         If PrintDocument.ShowDialog = Windows.Forms.DialogResult.OK Then
             PrintDocument.Document.Print()
         End If
+        PrintDocument.Document.Dispose()
+        PrintDocument.Dispose()
     End Sub
 
 End Class
