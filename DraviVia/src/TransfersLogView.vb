@@ -3,6 +3,9 @@ Imports System.Drawing.Printing
 Namespace DraviVia
 Public Class TransfersLogView
 
+    ' Index of the first character of the log text still to be printed.
+    Private printOffset As Integer
+
     Private Sub TransfersLogView_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Only a close by the user is cancelled and turned into a hide, so the same instance can
         ' be shown again; closes for other reasons, such as the application exiting, still go
@@ -40,6 +43,8 @@ Public Class TransfersLogView
         If PrintDialog1.ShowDialog = DialogResult.OK Then
             PrintDialog1.Document.Print()
         End If
+        PrintDialog1.Document.Dispose()
+        PrintDialog1.Dispose()
     End Sub
 
     'Private function Prepare Print Document
@@ -53,6 +58,7 @@ Public Class TransfersLogView
         Dim Printdoc As New PrintDocument()
         ' Each call builds a new document with its own handler.
         AddHandler Printdoc.PrintPage, AddressOf Print_PrintPage
+        AddHandler Printdoc.BeginPrint, Sub(s As Object, a As PrintEventArgs) printOffset = 0
         Return Printdoc
     End Function
 
@@ -63,9 +69,15 @@ Public Class TransfersLogView
         ' The text is read when the page is drawn, so print and preview show whatever the box
         ' holds at that moment, including unsaved edits.
         Dim strReport As String = rtbTransfersLog.Text
-        ' All text is drawn on a single page, starting 50 units from the top-left corner.
-        e.Graphics.DrawString(strReport, rtbTransfersLog.Font, Brushes.Black, 50, 50)
-        e.HasMorePages = False
+        ' Text is wrapped within the page margins and continued on further pages as needed.
+        Dim strRemaining As String = strReport.Substring(Math.Min(printOffset, strReport.Length))
+        Dim charsFitted As Integer
+        Dim linesFilled As Integer
+        e.Graphics.MeasureString(strRemaining, rtbTransfersLog.Font, e.MarginBounds.Size, StringFormat.GenericTypographic, charsFitted, linesFilled)
+        e.Graphics.DrawString(strRemaining, rtbTransfersLog.Font, Brushes.Black, e.MarginBounds, StringFormat.GenericTypographic)
+        printOffset += charsFitted
+        e.HasMorePages = (charsFitted > 0 AndAlso printOffset < strReport.Length)
+        If Not e.HasMorePages Then printOffset = 0
     End Sub
 
     'Private Subrountine PrintPreviewButton 
@@ -79,6 +91,8 @@ Public Class TransfersLogView
             .WindowState = FormWindowState.Maximized
         }
         PrintPreviewDialog1.ShowDialog()
+        PrintPreviewDialog1.Document.Dispose()
+        PrintPreviewDialog1.Dispose()
     End Sub
 
     Private Sub SearchAllLogsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SearchAllLogsToolStripMenuItem.Click
