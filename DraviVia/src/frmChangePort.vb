@@ -51,7 +51,10 @@ Public Class frmChangePort
     Private Sub cbPort_Leave(sender As Object, e As EventArgs) Handles cbPort.Leave
         If cbPort.Text = "" Then Exit Sub
         ' Values above 65534 become 65535, so 70000 is shown as 65535.
-        If Integer.Parse(cbPort.Text) > 65534 Then
+        Dim port As Integer
+        If Not Integer.TryParse(cbPort.Text, port) Then
+            cbPort.Text = If(System.Text.RegularExpressions.Regex.IsMatch(cbPort.Text, "^[0-9]+$"), "65535", "")
+        ElseIf port > 65534 Then
             cbPort.Text = "65535"
         End If
     End Sub

@@ -37,7 +37,10 @@ Public Class lmChangeLocation
     ''' </summary>
     Private Sub tbPort_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbPort.Leave
         If Not tbPort.Text = "" Then
-            If Integer.Parse(tbPort.Text) > 65534 Then
+            Dim port As Integer
+            If Not Integer.TryParse(tbPort.Text, port) Then
+                tbPort.Text = ""
+            ElseIf port > 65534 Then
                 tbPort.Text = "65535"
             End If
         End If

@@ -15,7 +15,10 @@ Public Class lmCreateNewLocation
         If tbPort.Text <> "" Then
             ' Anything above 65534 becomes 65535, e.g. 70000 becomes 65535. MaxLength 5 keeps the
             ' text at or below 99999, so it fits an Integer.
-            If Integer.Parse(tbPort.Text) > 65534 Then
+            Dim port As Integer
+            If Not Integer.TryParse(tbPort.Text, port) Then
+                tbPort.Text = ""
+            ElseIf port > 65534 Then
                 tbPort.Text = "65535"
             End If
         End If
