@@ -28,6 +28,7 @@ Public Class frmFirmwareMain
     Public progressBox As Integer
     Public progressBoxMax As Integer
     Public commPort As Integer = 3520
+    Private ReadOnly firmwareLock As New Object
     Public rMessage As String
     Public rMessageB As Byte()
     Public responseMade As Boolean
@@ -41,6 +42,7 @@ Public Class frmFirmwareMain
 
         '****************** Firmware Processing ****************
         Dim found As Boolean
+        SyncLock firmwareLock
         If firmware IsNot Nothing Then
 
             If data.Length > 30 AndAlso testString.Substring(21, 9) = "Vertex v-" And firmware.done = True Then
@@ -88,6 +90,7 @@ Public Class frmFirmwareMain
                 End If
             End If
         End If
+        End SyncLock
 
         Dim our_message As String
 
@@ -331,7 +334,7 @@ Public Class frmFirmwareMain
         If cbFirmwares.Text.Contains("z") AndAlso lblCurrentFirmware.Text.Contains("(Z)") Then correctHardware = True
         If cbFirmwares.Text.Contains("n") AndAlso lblCurrentFirmware.Text.Contains("(N)") Then correctHardware = True
 
-        If cbFirmwares.Text.Substring(8).Contains("x") AndAlso lblCurrentFirmware.Text.Contains("x") Then correctHardware = True 'hack
+        If cbFirmwares.Text.Length >= 8 AndAlso cbFirmwares.Text.Substring(8).Contains("x") AndAlso lblCurrentFirmware.Text.Contains("x") Then correctHardware = True 'hack
         ' =====
 
         If (thisUnitFirmware >= 60 And thisUnitFirmware <= 79 Or thisUnitFirmware = 82) AndAlso cbFirmwares.Text.ToLower.Contains("o") Then correctHardware = True
@@ -706,6 +709,7 @@ Public Class frmFirmwareMain
                 btDetect_Click(Nothing, Nothing)
             End If
         End If
+        SyncLock firmwareLock
         If firmware IsNot Nothing Then
             If firmware.done Then
                 If firmware.failed Then
@@ -737,6 +741,7 @@ Public Class frmFirmwareMain
                 End If
             End If
         End If
+        End SyncLock
     End Sub
 
     Private Sub btnUploadCancel_Click(sender As Object, e As EventArgs) Handles btnUploadCancel.Click
