@@ -112,7 +112,7 @@ Public Class frmLastKnown
             cbDate.SelectedIndex = 0
         Else
             If cbUnitNumber.Items.Count > 0 Then
-                cbUnitNumber.Enabled = False
+                cbUnitNumber.Enabled = True
                 cbDate.Enabled = False
                 btLoad.Enabled = False
 
