@@ -13,8 +13,10 @@ Public Class frmLoopback
         ' Clearing first keeps a rescan from appending duplicate rows.
         dgvComList.Rows.Clear()
         dgvComList.Refresh()
-        ' Integer.Parse throws if text typed into the editable combo box is not a number.
-        Dim results = comPort.Scan(Integer.Parse(cbBaud.Text))
+        ' Text typed into the editable combo box may not be a number; no scan is made then.
+        Dim baud As Integer
+        If Not Integer.TryParse(cbBaud.Text, baud) Then Return
+        Dim results = comPort.Scan(baud)
         'int value of enum VertexModemsSDK.ConnCode
         'No Response = 1,
         'Port in Use = 0,
