@@ -458,7 +458,8 @@ Partial Public Class frmMain
 
     Public Sub btUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btUpdate.Click
         ' While mySafeMode is True, the load and save handlers run even without a connection. It
-        ' is reset after the message box closes.
+        ' is put back after the message box closes.
+        Dim savedSafeMode As Boolean = mySafeMode
         mySafeMode = True
         tMsgBox("Connecting to NTP server and updating. Please wait...", False, 0, False, False)
         btSetTimeOffset_Click(sender, e)
@@ -468,7 +469,7 @@ Partial Public Class frmMain
         If timerMsgbox.Visible = True Then
             timerMsgbox.Close()
         End If
-        mySafeMode = False
+        mySafeMode = savedSafeMode
     End Sub
 
     Private Sub AllRawDataToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllRawDataToolStripMenuItem.Click

@@ -262,9 +262,10 @@ Partial Public Class frmMain
             sync(True)
             If overallConnected Or debugging Then
                 ' mySafeMode is held True only for this one assignment to the menu item.
+                Dim savedSafeMode As Boolean = mySafeMode
                 mySafeMode = True
                 CallMonitoringToolStripMenuItem.Checked = False
-                mySafeMode = False
+                mySafeMode = savedSafeMode
 
                 waitFor(800)
 

@@ -121,11 +121,14 @@ Public Class FrmMainTests
     Public Sub CancelSavesNothing()
         Dim before As Integer = Captures().Length
         Main.ckbDebug.Checked = True
+        mySafeMode = True ' entered on the splash; a capture leaves it on
         Main.btRCStart_Click(Nothing, EventArgs.Empty)
         Main.ckbDebug.Checked = False
         Click(Main.btRCCancel)
         Assert.AreEqual(before, Captures().Length)
         Assert.IsTrue(Main.btRCStart.Enabled)
+        Assert.IsTrue(mySafeMode)
+        mySafeMode = False
     End Sub
 
     <Test>
