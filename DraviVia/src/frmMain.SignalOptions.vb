@@ -607,6 +607,7 @@ Partial Public Class frmMain
             ckbOutbound.Checked = True
         Else
             ckbExtDigits.Enabled = True
+            ndExtDigits.Enabled = ckbExtDigits.Checked
             ckbOutbound.Enabled = True
         End If
 
