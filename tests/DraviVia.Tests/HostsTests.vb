@@ -55,6 +55,11 @@ Public Class HostsTests
         ping.ipPingAddress.Text = UnitIP
         Click(ping, "btnPing_Click")
         Assert.AreEqual("Ping replied.", ping.rtbPingResponse.Text)
+        ' An address that cannot be resolved is reported, and the wait notice closes.
+        ping.ipPingAddress.Text = "999.1.1.1"
+        Click(ping, "btnPing_Click")
+        StringAssert.StartsWith("Ping failed", ping.rtbPingResponse.Text)
+        Assert.IsFalse(My.MyProject.Forms.timerMsgbox.Visible)
         ping.Close()
     End Sub
 
