@@ -114,6 +114,8 @@ Partial Public Class frmMain
 
         ' Blocks until arp closes its output, so the whole table is in hand before parsing.
         output = ARPproc.StandardOutput.ReadToEnd()
+        ARPproc.WaitForExit()
+        ARPproc.Dispose()
 
         If output.Contains(ipGatewayAddress.Text) Then
 

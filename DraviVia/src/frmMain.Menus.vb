@@ -404,6 +404,8 @@ Partial Public Class frmMain
         arp.Start()
         arpTable.Show()
         arpTable.rtbTable.Text = arp.StandardOutput.ReadToEnd()
+        arp.WaitForExit()
+        arp.Dispose()
         arpTable.findAllMACs()
         arpTable.Focus()
     End Sub

@@ -872,6 +872,7 @@ setStaticSuccess:
         rtbMessage.Text = "Step 3 of 5 (Preparing)" & vbNewLine & "Prepare for DHCP negotiation."
         showInstruction("Please wait...")
         pbProgress.Value = 0
+        errorCountSetStatic = 0
 
 SetDHCP:
         wizSaveConfirmed = False
@@ -1075,6 +1076,8 @@ setDHCPSuccess:
                         l_process.StartInfo.RedirectStandardOutput = True
                         l_process.Start()
                         Dim cmdOutputReadToEnd As String = l_process.StandardOutput.ReadToEnd()
+                        l_process.WaitForExit()
+                        l_process.Dispose()
                         cmdOutput = cmdOutputReadToEnd
 
                         pbProgress.Value = pbProgress.Maximum - 40
