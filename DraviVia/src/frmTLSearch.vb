@@ -32,7 +32,7 @@ Public Class frmTLSearch
         'get all files in log directory
         logFiles = dirInfo.GetFiles("*.dat")
 
-        TransfersLogView.pbSearching.Maximum = logFiles.Length - 1
+        TransfersLogView.pbSearching.Maximum = Math.Max(0, logFiles.Length - 1)
 
 
         For Each log As IO.FileInfo In logFiles
@@ -43,10 +43,10 @@ Public Class frmTLSearch
                         Using sRead As New StreamReader(theSearchDirectory & log.Name)
                             logData = sRead.ReadToEnd
                         End Using
+                        allTheLogs.Add(logData)
                     Catch ex As Exception
                         MsgBox("Error reading files...", MsgBoxStyle.OkOnly, "Error")
                     End Try
-                    allTheLogs.Add(logData)
             End Select
         Next
 
