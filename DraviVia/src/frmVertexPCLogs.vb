@@ -73,7 +73,7 @@ Public Class FrmVertexPCLogs
         If Building = -1 Then
             ReceptIndex = 0
             Building = building_index
-            ReceptionParts = New Byte(filelength) {}
+            ReceptionParts = New Byte(filelength - 1) {}
             For X As Integer = 0 To real_length - 1 Step 1
                 If X > ReceptionParts.Length - 1 Then Exit For
                 ReceptionParts(X) = receptbytes(X)
@@ -154,7 +154,11 @@ Public Class FrmVertexPCLogs
         sfdDownloadFile.Filter = "Text Files|*.txt"
         If sfdDownloadFile.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Downloading = True
-            IO.File.WriteAllText(sfdDownloadFile.FileName, rtbLog.Text)
+            If ReceptionParts IsNot Nothing AndAlso Not GetLog Then
+                IO.File.WriteAllBytes(sfdDownloadFile.FileName, ReceptionParts)
+            Else
+                IO.File.WriteAllText(sfdDownloadFile.FileName, rtbLog.Text)
+            End If
         End If
     End Sub
 End Class

@@ -169,6 +169,17 @@ Public Class LogWindowTests
         Receive(Packet("~V", "X", "00000005 0005 0001$x$hello"))
         Assert.IsFalse(GetLog)
         StringAssert.StartsWith("hello", My.MyProject.Forms.FrmVertexPCLogs.rtbLog.Text)
+        ' Download saves the file as the unit sent it, bytes of 0x80 and more too.
+        My.MyProject.Forms.FrmVertexPCLogs.SendGetFile("/tmp/b.bin")
+        Receive(Packet("~V", "X", "00000003 0003 0001$x$", {&H68, &H69, &HE9}))
+        Dim saved = IO.Path.Combine(IO.Path.GetTempPath(), "download.txt")
+        IO.File.Delete(saved)
+        WhenDialogOpens("Save As", Sub(d)
+                                       d.ActiveControl.Text = saved
+                                       CType(d.AcceptButton, Button).PerformClick()
+                                   End Sub)
+        My.MyProject.Forms.FrmVertexPCLogs.bntDownload.PerformClick()
+        Assert.AreEqual({&H68, &H69, &HE9}, IO.File.ReadAllBytes(saved))
         waitFor(300)
         My.MyProject.Forms.FrmVertexPCLogs.Close()
     End Sub
