@@ -38,6 +38,7 @@ Public Class frmWizTimeSelect2
         If btnOkay.Text.Contains("US") Then
             wizCorrectTime = True
             Me.Close()
+            Exit Sub
         End If
 
         Dim successInt As Integer = 0
