@@ -48,9 +48,14 @@ Public Class lmChangeLocation
 
     Private Sub btChange_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btChange.Click
         If Not tbName.Text = "" And Not tbName.Text.Contains("Local") Then
+            Dim portNumber As Integer
+            If Integer.TryParse(tbPort.Text, portNumber) = False Then
+                MsgBox("You must enter a port number for this location.")
+                Exit Sub
+            End If
             lmData(lmCurrentEntry).name = tbName.Text
             lmData(lmCurrentEntry).ip = ipAddress.Text
-            lmData(lmCurrentEntry).port = Integer.Parse(tbPort.Text)
+            lmData(lmCurrentEntry).port = portNumber
             ' The row index is taken before updateDGV so the same row can be reselected after
             ' the refresh.
             Dim selectedID As Integer = LocationManager.dgvLocations.CurrentCell.RowIndex

@@ -63,9 +63,14 @@ Public Class lmCreateNewLocation
                 ' The new entry goes in slot lmEntries before the count grows, so at most 50 are
                 ' stored.
                 If lmEntries < 50 Then
+                    Dim portNumber As Integer
+                    If Integer.TryParse(tbPort.Text, portNumber) = False Then
+                        MsgBox("You must enter a port number for this location.")
+                        Exit Sub
+                    End If
                     lmData(lmEntries).name = tbName.Text 'name
                     lmData(lmEntries).ip = ipAddress.Text 'ip address
-                    lmData(lmEntries).port = Integer.Parse(tbPort.Text) 'port number
+                    lmData(lmEntries).port = portNumber 'port number
 
                     'add one;
                     lmEntries += 1

@@ -78,6 +78,13 @@ Public Class JobsTests
             F.lmCreateNewLocation.tbPort.Text = "6699"
             F.lmCreateNewLocation.btCreate.PerformClick()
         Next
+        ' A location without a port is refused.
+        lm.btCreate.PerformClick()
+        F.lmCreateNewLocation.tbName.Text = "No port"
+        F.lmCreateNewLocation.tbPort.Text = ""
+        F.lmCreateNewLocation.btCreate.PerformClick()
+        StringAssert.Contains("You must enter a port number", shown.Last())
+        F.lmCreateNewLocation.Close()
         lm.dgvLocations.CurrentCell = lm.dgvLocations.Rows(lmEntries - 2).Cells(0)
         lm.btEdit.PerformClick()
         F.lmChangeLocation.tbName.Text = "Bench 2"
