@@ -820,7 +820,7 @@ X:
 
     Private Sub checkGateways()
         Dim gatewayStatic = False
-        Dim productivityVariable As Integer
+        Dim errorCountSave As Integer
         rtbInstruction.Text = ""
         pbProgress.Value = 0
         rtbMessage.Text = "Step 1 of 5 (Preparing)" & vbNewLine & "Preparing Vertex for Gateway Setup."
@@ -831,7 +831,7 @@ X:
         pbProgress.Value = 0
         ' This records whether the unit was Static before the wizard forces Static below. It is
         ' used only for the summary and step numbering.
-        Dim throwAway As Boolean = frmMain.rbStatic.Checked
+        Dim wasStatic As Boolean = frmMain.rbStatic.Checked
         Dim errorCountSetStatic As Integer = 0
 SetStatic2:
         wizSaveConfirmed = False
@@ -1122,7 +1122,7 @@ setDHCPSuccess:
                         finalResults &= "-- ERROR : Acquiring of Gateway IP and MAC failed." & vbNewLine
                     Else
                         finalResults &= "-- Gateway MAC set to: " & gatewayMac & vbNewLine
-                        productivityVariable = 0
+                        errorCountSave = 0
 SetGatewayMacAndIP:
                         wizSaveConfirmed = False
                         frmMain.rbStatic.Checked = True
@@ -1156,7 +1156,7 @@ SetGatewayMacAndIP:
                         Else
                             ' Each save is tried up to 4 times in all (first try plus 3 retries)
                             ' before the step asks for Retry.
-                            If productivityVariable >= 3 Then
+                            If errorCountSave >= 3 Then
                                 rtbMessage.Text = "Trouble connecting to Vertex."
                                 showInstruction("If problem continues, contact FenmeMex.")
                                 pbProgress.Value = 0
@@ -1164,7 +1164,7 @@ SetGatewayMacAndIP:
                                 btNext.Text = "Retry"
                                 Exit Sub
                             Else
-                                productivityVariable += 1
+                                errorCountSave += 1
                                 GoTo SetGatewayMacAndIP
                             End If
                         End If
@@ -1191,7 +1191,7 @@ setStaticAndGatewaySuccess:
         End If
 
 
-        If throwAway Then
+        If wasStatic Then
             finalResults &= "-- Vertex already set to Static - no changes" & vbNewLine
         Else
             If Not gatewayStatic Then
@@ -1204,7 +1204,7 @@ setGateways:
 
         Dim rtbGatewayText As String
         rtbGatewayText = "Step 5 of 5:" & vbNewLine & "Attempting to determine your SIP Gateway."
-        If throwAway Then
+        If wasStatic Then
             rtbGatewayText = "Step 1 of 1:" & vbNewLine & "Attempting to determine your SIP Gateway."
         End If
 
@@ -1235,7 +1235,7 @@ setGateways:
             rtbMessage.Text = "-- SIP Gateway Found: " & possibleGatewayMac & vbNewLine
             showInstruction("Setting SIP Gateway in Vertex. Please wait...")
             finalResults = finalResults & "-- SIP Gateway Found: " & possibleGatewayMac & vbNewLine
-            productivityVariable = 0
+            errorCountSave = 0
 SetSIPMac:
             wizSaveConfirmed = False
             frmMain.miSIPHostMAC.Text = possibleGatewayMac
@@ -1243,7 +1243,7 @@ SetSIPMac:
             If wizSaveConfirmed Then
                 GoTo deterSIPgatewaySuccess
             Else
-                If productivityVariable >= 3 Then
+                If errorCountSave >= 3 Then
                     rtbMessage.Text = "Trouble connecting to Vertex."
                     showInstruction("If problem continues, contact FenmeMex.")
                     pbProgress.Value = 0
@@ -1251,7 +1251,7 @@ SetSIPMac:
                     btNext.Text = "Retry"
                     Exit Sub
                 Else
-                    productivityVariable += 1
+                    errorCountSave += 1
                     GoTo SetSIPMac
                 End If
             End If
@@ -1281,7 +1281,7 @@ dataGatewayNotSeen:
                 Dim macVariable As String = InputBox("Enter MAC address in format shown below.", "Data Gateway", "XX-XX-XX-XX-XX-XX")
                 Dim ipResult As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(macVariable, "([a-fA-F0-9]{2}-[a-fA-F0-9]{2}-[a-fA-F0-9]{2}-[a-fA-F0-9]{2}-[a-fA-F0-9]{2}-[a-fA-F0-9]{2})")
                 If ipResult.Success Then
-                    productivityVariable = 0
+                    errorCountSave = 0
 SetGatewayMacAndIP2:
                     wizSaveConfirmed = False
                     finalResults &= "-- Data Gateway MAC set manually to: " & macVariable & vbNewLine
@@ -1318,7 +1318,7 @@ SetGatewayMacAndIP2:
                     If wizSaveConfirmed Then
                         GoTo setStaticAndGatewaySuccess2
                     Else
-                        If productivityVariable >= 3 Then
+                        If errorCountSave >= 3 Then
                             rtbMessage.Text = "Trouble connecting to Vertex."
                             showInstruction("If problem continues, contact FenmeMex.")
                             pbProgress.Value = 0
@@ -1326,7 +1326,7 @@ SetGatewayMacAndIP2:
                             btNext.Text = "Retry"
                             Exit Sub
                         Else
-                            productivityVariable += 1
+                            errorCountSave += 1
                             GoTo SetGatewayMacAndIP2
                         End If
                     End If
