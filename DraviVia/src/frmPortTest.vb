@@ -36,12 +36,12 @@ Public Class frmPortTest
         If portTest.p364 = False And portTest.p393 = False And portTest.p427 = False Then
             timerMsgbox.lbMessage.Text = "Port test could not be started."
         ElseIf portTest.p364 = True And portTest.p393 = True And portTest.p427 = False Then
-            timerMsgbox.lbMessage.Text = "Port 2 failed."
+            timerMsgbox.lbMessage.Text = "Port 3 failed."
 
         ElseIf portTest.p364 = True And portTest.p393 = False And portTest.p427 = False Then
             timerMsgbox.lbMessage.Text = " Ports 2 and 3 failed."
         ElseIf portTest.p364 = True And portTest.p393 = False And portTest.p427 = True Then
-            timerMsgbox.lbMessage.Text = "Port 3 failed."
+            timerMsgbox.lbMessage.Text = "Port 2 failed."
         ElseIf portTest.p364 = True And portTest.p393 = True And portTest.p427 = True Then
             timerMsgbox.lbMessage.Text = "Ports test passed!"
         End If

@@ -192,6 +192,26 @@ Public Class LogWindowTests
         Assert.AreEqual("6699", searchingForPort)
     End Sub
 
+    ''' <summary>The unit answers the port test with a datagram of 322, 351 and 385 bytes for its ports 1, 2 and 3.</summary>
+    <TestCase(351, "Port 2 failed.")>
+    <TestCase(385, "Port 3 failed.")>
+    Public Sub PortTestNamesThePortThatDidNotAnswer(missing As Integer, message As String)
+        boxPort = "3531" ' no unit listens there, so the answers are the ones given below
+        Dim answer As New System.Windows.Forms.Timer With {.Interval = 300}
+        AddHandler answer.Tick, Sub()
+                                    answer.Stop()
+                                    For Each size In {322, 351, 385}.Where(Function(s) s <> missing)
+                                        Receive(Packet("~T", "T", New String("U"c, size - 21)))
+                                    Next
+                                End Sub
+        answer.Start()
+        My.MyProject.Forms.frmPortTest.Show()
+        My.MyProject.Forms.frmPortTest.btnTest.PerformClick()
+        Assert.AreEqual(message, My.MyProject.Forms.timerMsgbox.lbMessage.Text)
+        My.MyProject.Forms.timerMsgbox.Close()
+        My.MyProject.Forms.frmPortTest.Close()
+    End Sub
+
     ''' <summary>The unit answers to its network's broadcast address, which every socket on the port hears.</summary>
     <Test>
     Public Sub ABroadcastToTheUnitsPortIsHandledOnce()
